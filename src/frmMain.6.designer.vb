@@ -1,0 +1,60 @@
+Partial Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Public WithEvents fraSpecialFunctions As System.Windows.Forms.GroupBox
+	Public WithEvents _lbl_10 As System.Windows.Forms.Label
+	Public WithEvents _fraBase_9 As System.Windows.Forms.GroupBox
+	Public WithEvents TabSpecial As System.Windows.Forms.TabPage
+	Public WithEvents _cboTerms_0 As System.Windows.Forms.ComboBox
+	Public WithEvents _cboTerms_1 As System.Windows.Forms.ComboBox
+	Public WithEvents _lbl_5 As System.Windows.Forms.Label
+	Public WithEvents fraNewEntity As System.Windows.Forms.GroupBox
+	Public WithEvents cboCustMsg As System.Windows.Forms.ComboBox
+	Public WithEvents txtVendorMsg As System.Windows.Forms.TextBox
+	Public WithEvents cboTemplatePurchase As System.Windows.Forms.ComboBox
+	Public WithEvents cboClassPurchase As System.Windows.Forms.ComboBox
+	Public WithEvents cboClassSales As System.Windows.Forms.ComboBox
+	Public WithEvents cboTemplateSales As System.Windows.Forms.ComboBox
+	Public WithEvents cboAccntReceivables As System.Windows.Forms.ComboBox
+	Public WithEvents cboAccntPayables As System.Windows.Forms.ComboBox
+	Public WithEvents _lbl_3 As System.Windows.Forms.Label
+	Public WithEvents _lbl_11 As System.Windows.Forms.Label
+	Public WithEvents _lbl_4 As System.Windows.Forms.Label
+	Public WithEvents _lbl_0 As System.Windows.Forms.Label
+	Public WithEvents _fraBase_11 As System.Windows.Forms.GroupBox
+	Public WithEvents TabOther As System.Windows.Forms.TabPage
+	Public WithEvents SSTab1 As System.Windows.Forms.TabControl
+	Public WithEvents cmdGo As System.Windows.Forms.Button
+	Public WithEvents lblWorkingFolder As System.Windows.Forms.Label
+	Public WithEvents lblCopyRight As System.Windows.Forms.Label
+	Public WithEvents lblMsg As System.Windows.Forms.Label
+	Public WithEvents mnuViews As Microsoft.VisualBasic.Compatibility.VB6.ToolStripMenuItemArray
+	Public WithEvents mnuClose As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuQuit As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuMappingWizardFromFile As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuSaveSettings As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuQBOESep As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuCloseOpenQB As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuLoadQBCustomers As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuLoadQBItems As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuLoadQBVendors As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuAddQBCompany As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuFolderMonitorStart As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuFolderMonitorStop As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuClearColDropDownsAll As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuCustomFields As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuEditInternal As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuSettingsBase As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuMappingWizard As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuXtraSettings As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuToolsMappingWiz As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuToolsOptions As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents _mnuViews_0 As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents _mnuViews_1 As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents _mnuViews_2 As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents _mnuViews_3 As System.Windows.Forms.ToolStripMenuItem
+#End Region 
+End Class

@@ -1,0 +1,74 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region "Windows Form Designer generated code "
+    Public WithEvents cmdHideShowTransFrames As System.Windows.Forms.Button
+    Public WithEvents optCheck As System.Windows.Forms.RadioButton
+    Public WithEvents _chks_1 As System.Windows.Forms.CheckBox
+    Public WithEvents optPurchaseNeither As System.Windows.Forms.RadioButton
+    Public WithEvents OptBill As System.Windows.Forms.RadioButton
+    Public WithEvents optItemReceipt As System.Windows.Forms.RadioButton
+    Public WithEvents optBillPaymentCheck As System.Windows.Forms.RadioButton
+    Public WithEvents optVendorCredit As System.Windows.Forms.RadioButton
+    Public WithEvents _fraTrans_0 As System.Windows.Forms.GroupBox
+    Public WithEvents optInvoicePayment As System.Windows.Forms.RadioButton
+    Public WithEvents optReceivePayment As System.Windows.Forms.RadioButton
+    Public WithEvents optCreditMemo As System.Windows.Forms.RadioButton
+    Public WithEvents optSalesNone As System.Windows.Forms.RadioButton
+    Public WithEvents optInvoice As System.Windows.Forms.RadioButton
+    Public WithEvents optSalesReceipt As System.Windows.Forms.RadioButton
+    Public WithEvents optSalesOrder As System.Windows.Forms.RadioButton
+    Public WithEvents optEstimate As System.Windows.Forms.RadioButton
+    Public WithEvents optStatementCharges As System.Windows.Forms.RadioButton
+    Public WithEvents _Label18_1 As System.Windows.Forms.Label
+    Public WithEvents _Label18_0 As System.Windows.Forms.Label
+    Public WithEvents _fraTrans_1 As System.Windows.Forms.GroupBox
+    Public WithEvents optCreditCardBySignNegIsCharge As System.Windows.Forms.RadioButton
+    Public WithEvents optCreditCardBySignNegIsCredit As System.Windows.Forms.RadioButton
+    Public WithEvents chkCreditCard As System.Windows.Forms.CheckBox
+    Public WithEvents optCreditCardCredit As System.Windows.Forms.RadioButton
+    Public WithEvents optCreditCardChg As System.Windows.Forms.RadioButton
+    Public WithEvents optCreditCardNone As System.Windows.Forms.RadioButton
+    Public WithEvents _fraTrans_2 As System.Windows.Forms.GroupBox
+    Public WithEvents optTimeTracking As System.Windows.Forms.RadioButton
+    Public WithEvents optOtherNone As System.Windows.Forms.RadioButton
+    Public WithEvents optTransfer As System.Windows.Forms.RadioButton
+    Public WithEvents optDeposit As System.Windows.Forms.RadioButton
+    Public WithEvents _chks_12 As System.Windows.Forms.CheckBox
+    Public WithEvents _fraTrans_5 As System.Windows.Forms.GroupBox
+    Public WithEvents optListNone As System.Windows.Forms.RadioButton
+    Public WithEvents optItemAssmb As System.Windows.Forms.RadioButton
+    Public WithEvents optItems As System.Windows.Forms.RadioButton
+    Public WithEvents optVendors As System.Windows.Forms.RadioButton
+    Public WithEvents optCustomers As System.Windows.Forms.RadioButton
+    Public WithEvents fraLists As System.Windows.Forms.GroupBox
+    Public WithEvents optInvAdjAdd As System.Windows.Forms.RadioButton
+    Public WithEvents optInvAdjSubtract As System.Windows.Forms.RadioButton
+    Public WithEvents optInvAdjReplace As System.Windows.Forms.RadioButton
+    Public WithEvents txtAccntInvAdj As System.Windows.Forms.TextBox
+    Public WithEvents chkInventoryAdjustments As System.Windows.Forms.CheckBox
+    Public WithEvents cboAccntInvAdj As System.Windows.Forms.ComboBox
+    Public WithEvents _fraTrans_4 As System.Windows.Forms.GroupBox
+    Public WithEvents optRPApplyNot As System.Windows.Forms.RadioButton
+    Public WithEvents chkRPDoPartialPayments As System.Windows.Forms.CheckBox
+    Public WithEvents chkRPCombineRowsInto1 As System.Windows.Forms.CheckBox
+    Public WithEvents cboAccntARPayments As System.Windows.Forms.ComboBox
+    Public WithEvents _chkPaymentARAccnt_1 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkPaymentARAccnt_0 As System.Windows.Forms.CheckBox
+    Public WithEvents chkRPChangeSign As System.Windows.Forms.CheckBox
+    Public WithEvents txtRPDaysBack As System.Windows.Forms.TextBox
+    Public WithEvents chkRPMulti As System.Windows.Forms.CheckBox
+    Public WithEvents chkRPMultiDoMatchingAmtsFirst As System.Windows.Forms.CheckBox
+    Public WithEvents optRPApplyByAmt As System.Windows.Forms.RadioButton
+    Public WithEvents optRPApplyByTrans As System.Windows.Forms.RadioButton
+    Public WithEvents optRPApplyAuto As System.Windows.Forms.RadioButton
+    Public WithEvents optRPApplyAutoBySPL As System.Windows.Forms.RadioButton
+    Public WithEvents _lbl_74 As System.Windows.Forms.Label
+    Public WithEvents _fraTrans_6 As System.Windows.Forms.GroupBox
+    Public WithEvents _fraBase_1 As System.Windows.Forms.GroupBox
+    Public WithEvents TabImportTypes As System.Windows.Forms.TabPage
+    Public WithEvents txtRowStart As System.Windows.Forms.TextBox
+    Public WithEvents txtMaxBlankRows As System.Windows.Forms.TextBox
+    Public WithEvents txtRowHeader As System.Windows.Forms.TextBox
+#End Region
+End Class

@@ -1,0 +1,75 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+#Region "Windows Form Designer generated code "
+	Public WithEvents _Frame5_5 As System.Windows.Forms.GroupBox
+	Public WithEvents chkBPDateIgnore As System.Windows.Forms.CheckBox
+	Public WithEvents txtCustNameTrancChars As System.Windows.Forms.TextBox
+	Public WithEvents _lbl_6 As System.Windows.Forms.Label
+	Public WithEvents fraAdjustCustomerName As System.Windows.Forms.GroupBox
+	Public WithEvents _txtNamePhoneDigits_0 As System.Windows.Forms.TextBox
+	Public WithEvents _lstOptsName_0 As System.Windows.Forms.CheckedListBox
+	Public WithEvents chkAddTerms As System.Windows.Forms.CheckBox
+	Public WithEvents chkDynaAddPaymentMethod As System.Windows.Forms.CheckBox
+	Public WithEvents chkDynaAddShipMethod As System.Windows.Forms.CheckBox
+	Public WithEvents _chkQBOEUseShippingItems_0 As System.Windows.Forms.CheckBox
+	Public WithEvents _chkQBOEUseTaxItems_0 As System.Windows.Forms.CheckBox
+	Public WithEvents _fraQBOE_0 As System.Windows.Forms.GroupBox
+	Public WithEvents chkSortShow As System.Windows.Forms.CheckBox
+	Public WithEvents chkSortHeaderRow As System.Windows.Forms.CheckBox
+	Public WithEvents _chkSortDesc_2 As System.Windows.Forms.CheckBox
+	Public WithEvents _cboColSort_2 As System.Windows.Forms.ComboBox
+	Public WithEvents _chkSortDesc_1 As System.Windows.Forms.CheckBox
+	Public WithEvents _cboColSort_1 As System.Windows.Forms.ComboBox
+	Public WithEvents _chkSortDesc_0 As System.Windows.Forms.CheckBox
+	Public WithEvents _cboColSort_0 As System.Windows.Forms.ComboBox
+	Public WithEvents _lbl_4 As System.Windows.Forms.Label
+	Public WithEvents _lbl_3 As System.Windows.Forms.Label
+	Public WithEvents frmSort As System.Windows.Forms.GroupBox
+	Public WithEvents chkVendor1099 As System.Windows.Forms.CheckBox
+	Public WithEvents optAddIfErrCustomer As System.Windows.Forms.RadioButton
+	Public WithEvents optAddIfErrEmployee As System.Windows.Forms.RadioButton
+	Public WithEvents optAddIfErrVendor As System.Windows.Forms.RadioButton
+	Public WithEvents optAddIfErrOther As System.Windows.Forms.RadioButton
+	Public WithEvents optAddIfErrNone As System.Windows.Forms.RadioButton
+	Public WithEvents fraAddIfErr As System.Windows.Forms.GroupBox
+	Public WithEvents _lbl_5 As System.Windows.Forms.Label
+	Public WithEvents _fraBase_1 As System.Windows.Forms.GroupBox
+	Public WithEvents ssTab1_Other As System.Windows.Forms.TabPage
+	Public WithEvents chkDontSetCustomerTaxCodeIfTaxAmt As System.Windows.Forms.CheckBox
+	Public WithEvents _chkTaxDoLineSetNonTax_0 As System.Windows.Forms.CheckBox
+	Public WithEvents opttTaxSetCustTaxCodeToZeroTax As System.Windows.Forms.RadioButton
+	Public WithEvents optTaxLetQBCalculate As System.Windows.Forms.RadioButton
+	Public WithEvents optTaxAmtAndCodeDecide As System.Windows.Forms.RadioButton
+	Public WithEvents optTaxLetQBCalculateCheckWarning As System.Windows.Forms.RadioButton
+	Public WithEvents optTaxLetQBCalculateCheckChange As System.Windows.Forms.RadioButton
+	Public WithEvents _chkTaxDoLineSetNonTax_1 As System.Windows.Forms.CheckBox
+	Public WithEvents _chkTaxDoLineSetNonTax_2 As System.Windows.Forms.CheckBox
+	Public WithEvents fraTaxes As System.Windows.Forms.GroupBox
+	Public WithEvents _optTaxesNewCust_0 As System.Windows.Forms.RadioButton
+	Public WithEvents _optTaxesNewCust_1 As System.Windows.Forms.RadioButton
+	Public WithEvents _optTaxesNewCust_2 As System.Windows.Forms.RadioButton
+	Public WithEvents _optTaxesNewCust_3 As System.Windows.Forms.RadioButton
+	Public WithEvents _optTaxesNewCust_4 As System.Windows.Forms.RadioButton
+	Public WithEvents _optTaxesNewCust_5 As System.Windows.Forms.RadioButton
+	Public WithEvents _optTaxesNewCust_6 As System.Windows.Forms.RadioButton
+	Public WithEvents fraTaxesCustomer As System.Windows.Forms.GroupBox
+	Public WithEvents _txtSalesTaxState_5 As System.Windows.Forms.TextBox
+	Public WithEvents _cboTaxCode_5 As System.Windows.Forms.ComboBox
+	Public WithEvents _txtSalesTaxState_4 As System.Windows.Forms.TextBox
+	Public WithEvents _cboTaxCode_4 As System.Windows.Forms.ComboBox
+	Public WithEvents _txtSalesTaxState_3 As System.Windows.Forms.TextBox
+	Public WithEvents _cboTaxCode_3 As System.Windows.Forms.ComboBox
+	Public WithEvents _txtSalesTaxState_2 As System.Windows.Forms.TextBox
+	Public WithEvents _cboTaxCode_2 As System.Windows.Forms.ComboBox
+	Public WithEvents _txtSalesTaxState_1 As System.Windows.Forms.TextBox
+	Public WithEvents _cboTaxCode_1 As System.Windows.Forms.ComboBox
+	Public WithEvents _cboTaxCode_0 As System.Windows.Forms.ComboBox
+	Public WithEvents _cboItemTax_0 As System.Windows.Forms.ComboBox
+	Public WithEvents _txtSalesTaxState_0 As System.Windows.Forms.TextBox
+	Public WithEvents optTaxUseStateCodeExternalFile As System.Windows.Forms.RadioButton
+	Public WithEvents optTaxUsePostalCodeExternalFile As System.Windows.Forms.RadioButton
+	Public WithEvents optTaxUseDropDown As System.Windows.Forms.RadioButton
+	Public WithEvents optTaxUseNone As System.Windows.Forms.RadioButton
+#End Region 
+End Class
