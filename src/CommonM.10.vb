@@ -13,9 +13,7 @@ Partial Module CommonM
     '*
 
 
-    Public Const NL As String = vbCrLf, t As String = vbTab, Ts4 As String = vbTab & vbTab & vbTab & vbTab
-    Public MyCustAR() As String, MyCustLevelAR() As String, MyRegOwnerAR() As String,
-    MyRegOrgAR() As String, MyRegLevelAR() As Short
+    Public MyCustAR() As String
 
 #Region "----- Customer and Registration  Stuff "
     Public Function CustomerSetup(ByRef pCust As String, Optional ByRef pReportErr As Boolean = False) As Short
@@ -234,7 +232,7 @@ L0:
 
         Dim yr As String = Format(ValDecSymFun(Year(MyToday)), "0000"),
             mo As String = Format(ValDecSymFun(Month(MyToday)), "00"),
-            dy As String = Format(ValDecSymFun(Day(MyToday)), "00")
+            dy As String = Format(ValDecSymFun(DateAndTime.Day(MyToday)), "00")
 
 
         Dim strResult As String = yr & mo & dy

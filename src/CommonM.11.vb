@@ -12,12 +12,9 @@ Module CommonM
     Public L As Integer
 
     Public sAR() As String
-    Public Const NL = vbNewLine
 
     Public Dt1 As Date
-    Public Const t = vbTab
 
-    Public Const Ts3 = vbTab & vbTab & vbTab
     Public Const MsgYesNo As String = "YES to continue, NO to terminate"
 
     Public Msg As String
@@ -34,7 +31,6 @@ Module CommonM
     Public Const Info As String = "INFO"
     Public Ern As Int32, Erd As String
 
-    Public pvLevelsAR() As String
 
 
    Public Function DeleteOldFiles(Optional ByRef pPath As String = "", _

@@ -7,7 +7,6 @@ Imports TransImporter4.PublicFunctions
 Imports TransImporter4.CommonFunctionsM
 
 Partial Module CommonM
-    Public Const t As String = vbTab
 
 
     ''' <summary>

@@ -5,11 +5,6 @@ Imports TransImporter4.qbCommon
 
 Partial Module CommonM
 
-    ''' <summary>
-    ''' These are the literal two-character codes backslash-n, backslash-l and backslash-r, since VB
-    ''' strings have no escapes.
-    ''' </summary>
-    Public Const NLc = "\n", LFc = "\l", CRc = "\r"
     Public Function GetIndex(pCTL As Control) As Short
         GetIndex = GetCTLIndex(pCTL)
     End Function
@@ -228,7 +223,7 @@ Err_:
     ''' <summary>
     ''' Does not trim, and an empty string stays empty.
     ''' </summary>
-    Public Function SlashAdd(ByRef pS As String, Optional pChar As String = "\") As String
+    <System.Runtime.CompilerServices.Extension()> Public Function SlashAdd(ByRef pS As String, Optional pChar As String = "\") As String
         Dim RtS = pS
         If RtS <> "" AndAlso Not RtS.EndsWith(pChar) Then RtS = RtS & pChar
         Return RtS

@@ -4,7 +4,6 @@ Imports System.Reflection
 
 
 Partial Module CommonM
-    Public Const t As String = vbTab
 
     Public Function CleanFileName(pS As String) As String
         ' Strips / \ * ? < > " | and then trims, e.g. " a/b?.csv " gives "ab.csv". Backslashes go

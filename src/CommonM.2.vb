@@ -8,7 +8,6 @@ Option Strict Off
 
 Partial Module CommonM
 
-    Public Const t As String = vbTab
 
     '-----------------------------------------
     '     set on development computers
@@ -214,7 +213,7 @@ Partial Module CommonM
             iCurrMM = CShort(Month(Today()))    'numeric conversion
             CurrMM = Format(iCurrMM, "00")      '2 digit string
 
-            iCurrDD = CShort(Day(Today()))    'numeric conversion
+            iCurrDD = CShort(DateAndTime.Day(Today()))    'numeric conversion
             ThisDD = Format(iCurrDD, "00")      '2 digit string
 
             'set dim of required and corresponding values with values to ignore

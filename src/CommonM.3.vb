@@ -6,8 +6,6 @@ Imports System.Text.RegularExpressions
 
 Partial Module CommonM
 
-    Public Const NL As String = vbCrLf
-    Public Const t As String = vbTab
 
     Public Function fnDebug(ByRef pID As String, Optional ByVal pLevel As Short = 5, Optional ByVal pJustData As Boolean = False, Optional ByVal pOpen As Boolean = True, Optional ByVal pClose As Boolean = True, Optional ByVal pMayBeOpened As Boolean = False, Optional ByVal pReset As Boolean = False, Optional ByVal pForceNewSuffix As Boolean = False, Optional ByVal pMaxRecsPerFile As Integer = 2000000, Optional ByVal pTaskNo As Short = 0, Optional ByVal pFrom As String = "") As Boolean
         Dim sChk As String
@@ -48,7 +46,7 @@ Partial Module CommonM
 
         ' Timer counts seconds since midnight, so the gap goes negative across midnight. Example:
         ' last 100.5 and now 103.25 gives "0002.75000". The first call shows "0000.00".
-        tNow = Timer ' time since midnight in seconds
+        tNow = DateAndTime.Timer ' time since midnight in seconds
         tDiff = tNow - FnDebug_LastTime 'get since last DO in seconds
 
         If FnDebug_LastTime = 0 Then

@@ -6,7 +6,6 @@ Imports clsMapR2 = TransImporter4.clsMapR
 Imports aTransImporterM2 = TransImporter4.aTransImporterM
 
 Partial Module CommonM
-    Public Const NL = vbCrLf
 
 
     Public Function DoErrorsNoReturnStd(ByRef pMsg As String, ByRef pErrCode As String _

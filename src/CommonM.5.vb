@@ -10,13 +10,7 @@ Imports Microsoft.VisualBasic.Strings
 
 Partial Module CommonM
 
-   ''' <summary>
-   ''' These escape markers replace line breaks in saved values.
-   ''' </summary>
-   Public Const NLc As String = "\n"
 
-   Public Const NL As String = ControlChars.NewLine
-   Public Const t As String = ControlChars.Tab
 
    ''' <summary>
    ''' Writes one "[FormName]" section of key=value lines for the controls listed for that form.

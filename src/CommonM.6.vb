@@ -8,7 +8,6 @@ Imports Renci.SshNet.Sftp
 
 Partial Module CommonM
 
-    Public Const t As String = vbTab
     Private w As Boolean
 
 

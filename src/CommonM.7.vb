@@ -3,9 +3,6 @@ Imports System.Runtime.CompilerServices
 Imports Renci.SshNet
 
 Partial Module CommonM
-    Public Const NL As String = vbCrLf
-    Public Const t As String = vbTab
-    Public Const Ts5 As String = vbTab & vbTab & vbTab & vbTab & vbTab
 
     ''' <summary>
     ''' Writes one line to the error log, then, for INFO messages with more than one tab field, also

@@ -14,18 +14,7 @@ Imports Microsoft.VisualBasic.FileIO
 
 Partial Module CommonM
 
-    ''' <summary>
-    ''' Two double-quote characters, the escaped form of a quote inside a quoted field.
-    ''' </summary>
-    Public Const DDQ As String = """"""
-    Public Const NL As String = vbNewLine
-    Public Const t As String = vbTab
 
-    Public Declare Sub Sleep Lib "Kernel32" (ByVal dwMilliseconds As Integer)
-    ''' <summary>
-    ''' The ANSI entry point of the Win32 call.
-    ''' </summary>
-    Public Declare Function SetFileAttributes Lib "kernel32.dll" Alias "SetFileAttributesA" (ByRef lpFileName As String, ByVal dwFileAttributes As Integer) As Integer
 
 
     Public Function ParseViaParser(ByRef pS As String, ByRef pFlds() As String,

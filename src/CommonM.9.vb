@@ -1,6 +1,4 @@
 Partial Module CommonM
-    Public Const NL As String = vbCrLf
-    Public Const t As String = vbTab
 
 #Region "CommonProcedures for Platform"
     '===================================================================================

@@ -218,6 +218,7 @@ Module FTPCommonSFTP
             End If
             sUrlAR = sURL.Split(":")
             If sUrlAR.Length > 1 Then
+                sURL = sUrlAR(0)
                 If IsNumeric(sUrlAR(1)) Then
                     sPort1 = sUrlAR(1)
                 ElseIf sUrlAR.Length > 2 AndAlso IsNumeric(sUrlAR(2)) Then

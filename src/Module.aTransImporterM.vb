@@ -28,7 +28,7 @@ Partial Module aTransImporterM
         Dim y As String
         Dim x As String
 
-        fnDebug("Do Command Args Entry  args=" & MyCommand, EventLevel:=5)
+        fnDebug("Do Command Args Entry  args=" & MyCommand, pLevel:=5)
         ' With no "/" in the command line, the whole command is taken as the file path and ArgAR
         ' is not parsed at all.
         T = InStr(1, MyCommand, "/")
@@ -130,7 +130,7 @@ Partial Module aTransImporterM
 
                     End Select
                 End If
-                fnDebug("formMain Ixvonex form Go Args" & i & "=" & ArgAR(i), EventLevel:=5)
+                fnDebug("formMain Ixvonex form Go Args" & i & "=" & ArgAR(i), pLevel:=5)
             Next 'Next Input line arg 
         End If
 
@@ -153,7 +153,7 @@ Partial Module aTransImporterM
 
                 End If
             End If
-            fnDebug("formMain Ixvonex form Go Args" & i & "=" & ArgAR(i), EventLevel:=5)
+            fnDebug("formMain Ixvonex form Go Args" & i & "=" & ArgAR(i), pLevel:=5)
         Next 'Next Input line arg 
 
         ' Reached only when parsing raised no error and any named file exists.
@@ -175,7 +175,7 @@ DoButtonErr:
         If MyTesting = True Then Stop : Resume
 
         DoErrorsNoReturn(pOutReason, "ERROR" & vbTab & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7,
-                         pInRet6:=False, pInRet7:=False, pInRet8:=True, pInRet5:=False)
+                         pForce:=False, pUseMyBox:=False, pDoDontAsk:=True, pSetSkip:=False)
         Resume DoCommandArgsX
     End Function
 
@@ -231,7 +231,7 @@ FillNdxArFromCBOsX:
             DoErrorsNoReturn(pOutReason,
                        "CRITICAL" & vbTab & InCntWorkingOn & vbTab & TheName & vbTab & pOutReason,
                         "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7,
-                    pInRet6:=False, pInRet7:=False, pInRet8:=True, pInRet5:=False)
+                    pForce:=False, pUseMyBox:=False, pDoDontAsk:=True, pSetSkip:=False)
 
         End Try
     End Function
@@ -369,7 +369,7 @@ ItemLookupByMPNErr:
         DoErrorsNoReturn(Msg,
                     "ERROR" & vbTab & vbTab & vbTab & Msg,
                     "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7,
-                    pInRet6:=False, pInRet7:=False, pInRet8:=True, pInRet5:=False)
+                    pForce:=False, pUseMyBox:=False, pDoDontAsk:=True, pSetSkip:=False)
 
         Resume ItemLookupByMPNX 'Per ComboStuff
     End Function

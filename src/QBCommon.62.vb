@@ -7,7 +7,6 @@ Imports Interop
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
 Public Function BillPaymentCreditCardLineAddSub(ByRef pAmtStr As String, _
         Optional ByRef pTxnID As String = "", _

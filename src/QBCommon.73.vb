@@ -8,7 +8,6 @@ Imports Interop
 Partial Module qbCommon
     '*** declarations section ***********************************************
 
-    Public Const qbErrNotInVer As Int32 = &H8004030B 'SDK function/method not supported for company version
 
     ''' <summary>
     ''' Adds pName, a colon-separated full name, as a customer, first adding any missing parent

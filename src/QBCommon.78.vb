@@ -3,7 +3,6 @@ Option Explicit On
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725	'Version Error Not In <Vers>
 
 
     Public Function EntityQuerySub(Optional ByRef pName As String = "", Optional ByRef pListID As String = "", Optional ByRef pMatchCriterion As String = "", Optional ByRef pOutObj As Object = Nothing, Optional ByRef pOutType As Interop.QBFC16.ENOREntityRet = -1, Optional ByRef pOutRetType As Object = Nothing, Optional ByRef pOutRetTypeStr As String = "", Optional ByRef pOutOrType As String = "", Optional ByRef pOutEditSequence As String = "", Optional ByRef pOutListID As String = "", Optional ByRef pDoReverseAlso As Boolean = False, Optional ByRef pOutIsOrigCustNm As String = "", Optional ByRef pOutName As String = "", Optional ByRef pOutReason As String = "") As Boolean

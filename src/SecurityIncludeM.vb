@@ -1399,7 +1399,7 @@ CheckExit:
         Next
 
         sMM = Format(Month(UseTodaysDate), "00")
-        sDD = Format(Day(UseTodaysDate), "00")
+        sDD = Format(DateAndTime.Day(UseTodaysDate), "00")
         iX = Year(UseTodaysDate)
         If iX > 2000 Then iX = iX - 2000
         sYY = Format(iX, "00")

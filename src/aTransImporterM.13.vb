@@ -180,7 +180,7 @@ Hell:
         Msg = cSub & " Err=" & Ern & " " & Erd
         ' Under MyTesting, Resume retries the line that failed, after the debugger stops.
         If MyTesting Then Stop : Resume
-        Call DoErrorsNoReturn(Msg, cSub & vbTab & vbTab & vbTab & Msg, SiAaDbg:=7)
+        Call DoErrorsNoReturn(Msg, cSub & vbTab & vbTab & vbTab & Msg, pTermOn:=7)
         Exit Function
     End Function
     ''' <summary>
@@ -233,7 +233,7 @@ Hell:
         Msg = cSub & " Err=" & Ern & " " & Erd
         If MyTesting Then Stop : Resume
         pOutReason = Msg
-        Call DoErrorsNoReturn(Msg, cSub & vbTab & vbTab & vbTab & Msg, SiAaDbg:=7)
+        Call DoErrorsNoReturn(Msg, cSub & vbTab & vbTab & vbTab & Msg, pTermOn:=7)
         Exit Function
     End Function
 
@@ -344,7 +344,7 @@ Hell:
             'item cancelled operation
             fnDebug(Msg)
         Else
-            Call DoErrorsNoReturnCancel(Msg, cSub & vbTab & vbTab & vbTab & Msg, SiAaDbg:=7)
+            Call DoErrorsNoReturnCancel(Msg, cSub & vbTab & vbTab & vbTab & Msg, pTermOn:=7)
             ' Other errors still go through ExitFun, so the exit is logged with the count.
             Resume ExitFun
         End If

@@ -299,9 +299,9 @@ ExitNow:
 
         Dim Ndx As Integer
         Dim Len1 As Integer = Len(pTxt)
-        Dim LeadingJunk As Integer = Timer
-        Sleep((CDbl(Right(CStr(Timer), 2)) * 3))
-        Dim TrailingJunk As Integer = Timer
+        Dim LeadingJunk As Integer = DateAndTime.Timer
+        Sleep((CDbl(Right(CStr(DateAndTime.Timer), 2)) * 3))
+        Dim TrailingJunk As Integer = DateAndTime.Timer
         pTxt = Right(CStr(LeadingJunk), 4) & pTxt & Right(CStr(TrailingJunk), 5)
         Dim Asc1 As String
         Dim OrigTxt As String = pTxt

@@ -8,7 +8,6 @@ Imports System.Text.RegularExpressions
 
 Partial Module aTransImporterM
 
-    Private d() As String
 
     ''' <summary>
     ''' Call a helper function to extract Invoices from a customer specified by Amount 
@@ -354,7 +353,7 @@ ErrHandler:
             End If
 
             If IsDate(pDt) Then
-                yyyy = Format(Year(pDt), "0000") & "-" & Format(Month(pDt), "00") & "-" & Format(Day(pDt), "00")
+                yyyy = Format(Year(pDt), "0000") & "-" & Format(Month(pDt), "00") & "-" & Format(DateAndTime.Day(pDt), "00")
             End If
 
         Catch ex As Exception

@@ -121,7 +121,7 @@ Partial Public Class frmFTPSettings
             End If
 
             ' zFile holds the decoded password until it is reused for list item names further
-            ' down. FTPGetFilesInFolder below depends on it still being the password.
+            ' down.
             zFile = DecodePSWD(Trim(txtFTPPw.Text))
 
             zFTPC = New AaaTeXFTPclient.FTPClient(Trim(txtFTPURL.Text), Trim(txtFTPUser.Text), zFile, True)
@@ -136,10 +136,6 @@ Partial Public Class frmFTPSettings
 
             zS = FormMain.filInput.Items.Count
             zS.Equals(FormMain.filInput.SelectedItems.Count)
-
-            For Each xFile As String In myFilesAR
-                FTPGetFilesInFolder(Trim(txtFTPURL.Text), Trim(txtFTPUser.Text), zFile, xFile, zMsg, "", True, Nothing, Nothing, 1, "", False, pOutReason)
-            Next
 
             If zFTPC.DownloadFiles(myFilesAR, , DataPath, chkFTPOverwrite.Checked, , pOutReason) Then
                 ' The count shown is the item count of this form's file list, not the number of

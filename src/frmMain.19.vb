@@ -20,32 +20,32 @@ Partial Friend Class frmMain
 
         GetFldIfThere(TempTDt, pgmFTrnsType)
         If Chks(13).Checked Then
-            GetIfThereEither(Accnt, 56, , HdrRowFlds)
+            GetIfThereEither(Accnt, 56, , , HdrRowFlds)
             ' Field 116 is used only when field 56 is empty. The default combo text is the last
             ' fallback.
-            If Accnt = Nothing Then GetIfThereEither(Accnt, 116, , HdrRowFlds)
-            GetIfThereEither(TmpS, 56, , nxtFlds)
-            If Accnt = Nothing Then GetIfThereEither(TmpS, 116, , nxtFlds)
+            If Accnt = Nothing Then GetIfThereEither(Accnt, 116, , , HdrRowFlds)
+            GetIfThereEither(TmpS, 56, , , nxtFlds)
+            If Accnt = Nothing Then GetIfThereEither(TmpS, 116, , , nxtFlds)
         Else
-            GetIfThereEither(Accnt, 56, , Flds)
-            If Accnt = Nothing Then GetIfThereEither(Accnt, 116, , Flds)
-            GetIfThereEither(TmpS, 56, , nxtFlds)
-            If Accnt = Nothing Then GetIfThereEither(TmpS, 116, , nxtFlds)
+            GetIfThereEither(Accnt, 56, , , Flds)
+            If Accnt = Nothing Then GetIfThereEither(Accnt, 116, , , Flds)
+            GetIfThereEither(TmpS, 56, , , nxtFlds)
+            If Accnt = Nothing Then GetIfThereEither(TmpS, 116, , , nxtFlds)
         End If
         If Accnt = Nothing Then Accnt = B4DLM(FormMain.cboAccnt3Default.Text)
         GetIfThereEither(sRefNo, 36)
         TheRefNoRaw = sRefNo
-        GetIfThereEither(NxtRefNo, 36, , nxtFlds)
+        GetIfThereEither(NxtRefNo, 36, , , nxtFlds)
         L1 = L1
         GetIfThereEither(ThisBreakData, 67)
-        GetIfThereEither(NxtBreakData, 67, , nxtFlds)
+        GetIfThereEither(NxtBreakData, 67, , , nxtFlds)
         GetIfThereEither(TempTDt, 35)
         ' TrnsDate is only replaced when FixDate succeeds. Otherwise the previous row's date
         ' stays.
         If TempTDt <> "" Then
             If FixDate(s, TempTDt) Then TrnsDate = s
         End If
-        GetIfThereEither(TempTDt, 35, , nxtFlds)
+        GetIfThereEither(TempTDt, 35, , , nxtFlds)
         If TempTDt <> "" Then
             If FixDate(s, TempTDt) Then NxtTrnsDate = s
         End If
@@ -83,7 +83,7 @@ Partial Friend Class frmMain
         If HdrDone Then
         End If
         If Chks(13).Checked Then
-            GetIfThereEither(TmpS2, 49, , HdrRowFlds)
+            GetIfThereEither(TmpS2, 49, , , HdrRowFlds)
         Else
             GetIfThereEither(TmpS2, 49)
         End If

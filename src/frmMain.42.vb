@@ -15,26 +15,6 @@ Imports Microsoft.Office.Interop
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-	Public cboVendors As List(Of System.Windows.Forms.ComboBox)
-	Private QBTag As String
-	Private TemplatePurchase As String
-	Public cboCustomer As List(Of System.Windows.Forms.ComboBox)
-	Public lblCboCols As List(Of System.Windows.Forms.Label)
-	Public cmdMapping As List(Of System.Windows.Forms.Button)
-	Public WithEvents Timer1 As System.Windows.Forms.Timer
-	Public WithEvents cboItem As System.Windows.Forms.ComboBox
-	Public WithEvents cboProfiles As System.Windows.Forms.ComboBox
-	Public WithEvents filProfiles As Microsoft.VisualBasic.Compatibility.VB6.FileListBox
-	Public WithEvents lstOptSettings As System.Windows.Forms.CheckedListBox
-	Public WithEvents SSTab1 As System.Windows.Forms.TabControl
-	Public WithEvents lblWorkingFolder As System.Windows.Forms.Label
-	Public WithEvents lblMsg As System.Windows.Forms.Label
-	Public WithEvents cboItemExtraDiscount As System.Windows.Forms.ComboBox
-	Public WithEvents cboItemExtraShipping As System.Windows.Forms.ComboBox
-	Friend WithEvents pnlFileStuff As System.Windows.Forms.Panel
-	Friend WithEvents pnlPlacementFileStuffExpert As System.Windows.Forms.Panel
-	Friend WithEvents cboCreditLookNotFoundSeverity As System.Windows.Forms.ComboBox
-	Friend WithEvents cboInvFromSORunEvery As System.Windows.Forms.ComboBox
 
 	Private Function DoBreakPurchase(ByRef pVendor As String, Optional ByRef pOutReason As String = "") As Boolean 'break or finish
 		Dim lInc As Integer

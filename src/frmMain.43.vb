@@ -648,7 +648,6 @@ Partial Friend Class frmMain
             fnDebug("form main Logical load - main complete being set, checking commands ", 5, False, True, True, False, False, False, 2000000, 0, "")
             ' MainComplete is set before the command-line file runs below.
             MainComplete = True     '' Main is setup
-            frmSplash.Close()
 
             ' To make sure the work around to get chars inside of the pbs work
             ' the txt has them as :: instead of pb

@@ -153,7 +153,7 @@ Partial Friend Class frmMain
                         sMsg = "SUADAP,  SOB "
                         CommonM.fnDebug(sMsg, 5, False, True, True, False, False, False, 2000000, 0, "")
                         'first go through setting all to not starting with a ~ and if string then that is the MRV
-                        If Left(SecurityIncludeM.AntiPCustAR(0), 1) <> "~" OrElse iPopd < CommonM.VersionLevelEnum.PV_ENTERPRISE Then
+                        If Strings.Left(SecurityIncludeM.AntiPCustAR(0), 1) <> "~" OrElse iPopd < CommonM.VersionLevelEnum.PV_ENTERPRISE Then
                             UpperBound = CShort(UBound(SecurityIncludeM.AntiPCustAR))
                             ' Used an assert 4/24/13 removed processmsgs -
                             For iRet = 0 To UpperBound
@@ -178,7 +178,7 @@ Partial Friend Class frmMain
                             CommonM.fnDebug(sMsg, 5, False, True, True, False, False, False, 2000000, 0, "")
                             If Not OSCommon.ThisRegistrerdOrgIsBad Then
                                 If CommonM.thisPV < CommonM.VersionLevelEnum.PV_DOES_NOT_EXIST Then ' -9999 check for ~ or for <0 (-9999) check for MRV
-                                    If Left(SecurityIncludeM.AntiPCustAR(0), 1) = "~" Then
+                                    If Strings.Left(SecurityIncludeM.AntiPCustAR(0), 1) = "~" Then
                                         sMsg = "SUADAP, ent " & UpperBound & "/" & iTrialX
                                         CommonM.fnDebug(sMsg, 5, False, True, True, False, False, False, 2000000, 0, "")
                                         ' starts with ~ check for registered org name exact match
@@ -206,7 +206,7 @@ Partial Friend Class frmMain
                                     rqCoName = Replace(Replace(Replace(Replace(Replace(UCase(qbCommon.QBCompanyName), " ", ""), ",", ""), ".", ""), "\", ""), "'", "")
 
                                     compMin = UCase(Replace(Replace(Replace(Replace(Replace(Replace(SecurityIncludeM.AntiPCustAR(iRet), " ", ""), ",", ""), ".", ""), ".", ""), "\", ""), "'", ""))
-                                    If Left(SecurityIncludeM.AntiPCustAR(iRet), 1) = "~" Then
+                                    If Strings.Left(SecurityIncludeM.AntiPCustAR(iRet), 1) = "~" Then
                                         rqCoName = Replace(Replace(Replace(Replace(Replace(UCase(OSCommon.RegisteredOrg), " ", ""), ",", ""), ".", ""), "\", ""), "'", "")
                                         compMin = Mid(compMin, 2)
                                     End If
@@ -238,7 +238,7 @@ Partial Friend Class frmMain
                             SSTab1.Enabled = False
                             cmdGo.Enabled = False
                         End If
-                        If CommonM.thisPV = CommonM.VersionLevelEnum.PV_PRIMITIVE_DEMO And Left(qbCommon.QBEditionStr, 1) = "E" Then
+                        If CommonM.thisPV = CommonM.VersionLevelEnum.PV_PRIMITIVE_DEMO And Strings.Left(qbCommon.QBEditionStr, 1) = "E" Then
                             lblMsg.Text = "The Free Edition cannot be used with QuickBooks " & qbCommon.QBEditionStr & " Edition. Please purchase one of the fee editions "
                             CommonM.thisPV = CommonM.VersionLevelEnum.PV_DOES_NOT_EXIST
                             For Each CommonM.FRA In fraBase

@@ -227,7 +227,6 @@ Partial Class frmMain
 
         Dim C As Integer
         Dim Temp As String = ""
-        Dim NoDateCon As Integer = CommonM.NoDateCon 'InCnt
 
         ' Fills Temp and sets CommonM.B. When B is False, the date picker value is used instead of
         ' row data.

@@ -37,21 +37,21 @@ Partial Friend Class frmMain
         If IsNothing(pColLines) = False Then CollectionClear(pColLines, "")
 
         qbcommon.QBOpen("", ENOpenMode.omDontCare, "", False, "")
-        With qbcommon
+        ' qbcommon is a module, so its members are named in full below
             ' The request set lives on qbcommon and is reused, so earlier requests must be removed
             ' before appending this one.
-            .RequestMsgSetQ.ClearRequests()
-            .RequestMsgSetQ.Attributes.OnError = ENRqOnError.roeContinue
-            .EstimateQuery = .RequestMsgSetQ.AppendEstimateQueryRq()
+            qbcommon.RequestMsgSetQ.ClearRequests()
+            qbcommon.RequestMsgSetQ.Attributes.OnError = ENRqOnError.roeContinue
+            qbcommon.EstimateQuery = qbcommon.RequestMsgSetQ.AppendEstimateQueryRq()
 
             ' Owner ID 0 asks QuickBooks to return the public custom fields, which are read as
             ' data extensions below.
-            .EstimateQuery.OwnerIDList.Add(0)
+            qbcommon.EstimateQuery.OwnerIDList.Add(0)
 
             ' A TxnID wins over a RefNo, and a RefNo wins over the date range. Dates are applied
             ' only when neither id is given.
             If Len(pTxnID) > 0 Then
-                .EstimateQuery.OREstimateQuery.TxnIDList.Add(pTxnID)
+                qbcommon.EstimateQuery.OREstimateQuery.TxnIDList.Add(pTxnID)
             ElseIf Len(pRefNo) = 0 And Len(pTxnID) = 0 Then
                 If Len(pFromDate) > 0 And Len(pToDate) > 0 Then
                     ' A reversed range becomes a single day. For example, From 5/10 and To 5/1
@@ -65,48 +65,48 @@ Partial Friend Class frmMain
                     End If
                 End If
                 If pFromDate <> "" Or pToDate <> "" Then
-                    If pFromDate <> "" Then .EstimateQuery.ORTxnQuery.TxnFilter.ORDateRangeFilter.TxnDateFilter.FromTxnDate.setValue(CDate(pFromDate))
-                    If pToDate <> "" Then .EstimateQuery.ORTxnQuery.TxnFilter.ORDateRangeFilter.TxnDateFilter.ToTxnDate.setValue(CDate(pToDate))
+                    If pFromDate <> "" Then qbcommon.EstimateQuery.ORTxnQuery.TxnFilter.ORDateRangeFilter.TxnDateFilter.FromTxnDate.setValue(CDate(pFromDate))
+                    If pToDate <> "" Then qbcommon.EstimateQuery.ORTxnQuery.TxnFilter.ORDateRangeFilter.TxnDateFilter.ToTxnDate.setValue(CDate(pToDate))
                 End If
             Else
                 ' do it by refno
-                .QBAddVal(.EstimateQuery.ORTxnQuery.RefNumberList, pRefNo, False)
+                qbcommon.QBAddVal(qbcommon.EstimateQuery.ORTxnQuery.RefNumberList, pRefNo, False)
             End If
 
 
-            If pGetLines Then .EstimateQuery.IncludeLineItems.SetValue(True)
+            If pGetLines Then qbcommon.EstimateQuery.IncludeLineItems.SetValue(True)
 
-            If Len(pCust) > 0 Then .EstimateQuery.OREstimateQuery.EstimateFilter.EntityFilter.OREntityFilter.FullNameList.Add(pCust)
-            .RequestMsgSetQ.ToXMLString()
+            If Len(pCust) > 0 Then qbcommon.EstimateQuery.OREstimateQuery.EstimateFilter.EntityFilter.OREntityFilter.FullNameList.Add(pCust)
+            qbcommon.RequestMsgSetQ.ToXMLString()
 
-            .ResponseMsgSetQ = .QBSessionManager.DoRequests(.RequestMsgSetQ)
-            .rsList = .ResponseMsgSetQ.ResponseList
-            .Response = .rsList.GetAt(0)
+            qbcommon.ResponseMsgSetQ = qbcommon.QBSessionManager.DoRequests(qbcommon.RequestMsgSetQ)
+            qbcommon.rsList = qbcommon.ResponseMsgSetQ.ResponseList
+            qbcommon.Response = qbcommon.rsList.GetAt(0)
             ' Every non-zero status returns False. Status 1 means nothing matched. Status 530 is
             ' silent, and warnings are only logged, never shown.
-            If .Response.StatusCode <> 0 Then
-                Msg = "Error occured.  Status Code = " & .Response.StatusCode & ", Status Message = " & .Response.StatusMessage & ", Status Severity = " & .Response.StatusSeverity
-                If .Response.StatusCode = 1 Then
+            If qbcommon.Response.StatusCode <> 0 Then
+                Msg = "Error occured.  Status Code = " & qbcommon.Response.StatusCode & ", Status Message = " & qbcommon.Response.StatusMessage & ", Status Severity = " & qbcommon.Response.StatusSeverity
+                If qbcommon.Response.StatusCode = 1 Then
                     On Error GoTo 0
                     Msg = "No Estimates were found within  range"
                     fnDebug("Estimate Query Sub " & Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
-                ElseIf .Response.StatusCode = 530 Then
+                ElseIf qbcommon.Response.StatusCode = 530 Then
                     'ignore
                 Else
-                    If LCase(Strings.Left(.Response.StatusSeverity, 4)) <> "warn" Then MyMsgBox(Msg, MsgBoxStyle.Exclamation, "Message from QuickBooks", Nothing, Nothing)
+                    If LCase(Strings.Left(qbcommon.Response.StatusSeverity, 4)) <> "warn" Then MyMsgBox(Msg, MsgBoxStyle.Exclamation, "Message from QuickBooks", Nothing, Nothing)
                 End If
                 EstimateQuerySub = False
                 GoTo EXITH
             End If
-            .EstimateRetList = .Response.Detail
-            fnDebug("Estimate Query Sub count=" & .EstimateRetList.Count, 5, False, True, True, False, False, False, 2000000, 0, "")
+            qbcommon.EstimateRetList = qbcommon.Response.Detail
+            fnDebug("Estimate Query Sub count=" & qbcommon.EstimateRetList.Count, 5, False, True, True, False, False, False, 2000000, 0, "")
             lpCount = 0
-            For lp = 0 To .EstimateRetList.Count - 1
+            For lp = 0 To qbcommon.EstimateRetList.Count - 1
                 fnDebug("Estimatendx=" & lp, 5, False, True, True, False, False, False, 2000000, 0, "")
-                .EstimateRet = .EstimateRetList.GetAt(lp)
-                If Len(pPending) > 0 And .pEnding <> pPending Then Continue For
+                qbcommon.EstimateRet = qbcommon.EstimateRetList.GetAt(lp)
+                If Len(pPending) > 0 And qbcommon.pEnding <> pPending Then Continue For
                 If Len(pShipMeth) > 0 Then
-                    .QBGetValFN(.EstimateRet.ShipMethodRef, tmp, False)
+                    qbcommon.QBGetValFN(qbcommon.EstimateRet.ShipMethodRef, tmp, False)
                     ' Ship method names are compared without regard to case.
                     If UCase(tmp) <> UCase(pShipMeth) Then Continue For
                 End If
@@ -114,9 +114,9 @@ Partial Friend Class frmMain
                 ' TxnID or RefNo already has the id.
                 If Len(pRefNo) = 0 And Len(pTxnID) = 0 Then
 
-                    .TxnID = .EstimateRet.TxnID.GetValue
-                    .EditSequence = .EstimateRet.EditSequence.GetValue
-                    If IsNothing(pCol) = False Then pCol.Add(, .TxnID)
+                    qbcommon.TxnID = qbcommon.EstimateRet.TxnID.GetValue
+                    qbcommon.EditSequence = qbcommon.EstimateRet.EditSequence.GetValue
+                    If IsNothing(pCol) = False Then pCol.Add(, qbcommon.TxnID)
                 End If
                 ' Set as soon as one estimate survives the filters. A later error still leaves
                 ' True as the result.
@@ -124,37 +124,37 @@ Partial Friend Class frmMain
                 On Error GoTo ERH
                 Dim PaymentRet As ILinkedTxn
 
-                If .EstimateRet.LinkedTxnList IsNot Nothing Then
-                    For lp2 = 0 To .EstimateRet.LinkedTxnList.Count - 1
-                        PaymentRet = .EstimateRet.LinkedTxnList.GetAt(lp2)
+                If qbcommon.EstimateRet.LinkedTxnList IsNot Nothing Then
+                    For lp2 = 0 To qbcommon.EstimateRet.LinkedTxnList.Count - 1
+                        PaymentRet = qbcommon.EstimateRet.LinkedTxnList.GetAt(lp2)
                         Dim ttype = PaymentRet.TxnType.GetValue
                     Next
                 End If
 
-                If .EstimateRet.OREstimateLineRetList IsNot Nothing Then
-                    For lpLine = 0 To .EstimateRet.OREstimateLineRetList.Count - 1
-                        If .EstimateRet.OREstimateLineRetList.Count <= 0 Or lpLine < 0 Then
+                If qbcommon.EstimateRet.OREstimateLineRetList IsNot Nothing Then
+                    For lpLine = 0 To qbcommon.EstimateRet.OREstimateLineRetList.Count - 1
+                        If qbcommon.EstimateRet.OREstimateLineRetList.Count <= 0 Or lpLine < 0 Then
                             Msg = "Estimate Query Sub Line Count <=0"
                             fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
                             retB = MyMsgBox(Msg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "TransImporter4", Nothing, Nothing)
                             End
                         End If
-                        .Item = ""
+                        qbcommon.Item = ""
 
-                        .orEstimateLineRet = .EstimateRet.OREstimateLineRetList.GetAt(lpLine)
-                        .EstimateLineRet = .orEstimateLineRet.EstimateLineRet
+                        qbcommon.orEstimateLineRet = qbcommon.EstimateRet.OREstimateLineRetList.GetAt(lpLine)
+                        qbcommon.EstimateLineRet = qbcommon.orEstimateLineRet.EstimateLineRet
                         ' Filled only while empty, so it keeps the first line id seen unless the
                         ' caller clears it between calls.
-                        If Len(.TxnLineID) = 0 Then .TxnLineID = .EstimateLineRet.TxnLineID.GetValue
-                        If .EstimateLineRet Is Nothing Then
+                        If Len(qbcommon.TxnLineID) = 0 Then qbcommon.TxnLineID = qbcommon.EstimateLineRet.TxnLineID.GetValue
+                        If qbcommon.EstimateLineRet Is Nothing Then
                         Else
 
-                            If .orEstimateLineRet.EstimateLineRet.ItemRef IsNot Nothing Then .Item = .orEstimateLineRet.EstimateLineRet.ItemRef.FullName.GetValue
+                            If qbcommon.orEstimateLineRet.EstimateLineRet.ItemRef IsNot Nothing Then qbcommon.Item = qbcommon.orEstimateLineRet.EstimateLineRet.ItemRef.FullName.GetValue
 
                             If IsNothing(pColLines) = False Then
                                 ' The OR wrapper is stored, not the EstimateLineRet, so callers
                                 ' must unwrap each item.
-                                pColLines.Add(.orEstimateLineRet)
+                                pColLines.Add(qbcommon.orEstimateLineRet)
                             End If
                         End If
                         lpCount = lpCount + 1
@@ -168,18 +168,18 @@ Partial Friend Class frmMain
                         End If
                     Next
                 End If
-                If .EstimateRet.OREstimateLineRetList Is Nothing Then
+                If qbcommon.EstimateRet.OREstimateLineRetList Is Nothing Then
                 Else
                     ' .EstimateLineRet still holds the last line from the loop above, so only that
                     ' line's custom fields are read.
-                    If .EstimateLineRet.DataExtRetList IsNot Nothing Then
-                        For lpExt = 0 To .orEstimateLineRet.EstimateLineRet.DataExtRetList.Count - 1
-                            .DataExtRet = .EstimateLineRet.DataExtRetList.GetAt(lpExt)
+                    If qbcommon.EstimateLineRet.DataExtRetList IsNot Nothing Then
+                        For lpExt = 0 To qbcommon.orEstimateLineRet.EstimateLineRet.DataExtRetList.Count - 1
+                            qbcommon.DataExtRet = qbcommon.EstimateLineRet.DataExtRetList.GetAt(lpExt)
                             Dim ownerid = ""
-                            If .DataExtRet.OwnerID Is Nothing = False Then ownerid = .DataExtRet.OwnerID.GetValue
-                            Dim DataExtName = .DataExtRet.DataExtName.GetValue
-                            Dim DataExtType = .DataExtRet.DataExtType.GetValue
-                            Dim DataExtValue = .DataExtRet.DataExtValue.GetValue
+                            If qbcommon.DataExtRet.OwnerID Is Nothing = False Then ownerid = qbcommon.DataExtRet.OwnerID.GetValue
+                            Dim DataExtName = qbcommon.DataExtRet.DataExtName.GetValue
+                            Dim DataExtType = qbcommon.DataExtRet.DataExtType.GetValue
+                            Dim DataExtValue = qbcommon.DataExtRet.DataExtValue.GetValue
 
                             Select Case UCase(DataExtName)
                                 Case "DOMAINE"
@@ -191,7 +191,6 @@ Partial Friend Class frmMain
                 End If
             Next
             fnDebug("Estimate Query Sub Exit OK", 5, False, True, True, False, False, False, 2000000, 0, "")
-        End With
 EXITH:
         fnDebug("Estimate Query Sub Exit " & EstimateQuerySub & " " & pOutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
         Exit Function

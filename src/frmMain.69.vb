@@ -436,7 +436,7 @@ ExitPoint:
         Else
             With FormSettings
                 Dim SettingsStr As String = ""
-                If .Logical_Form_Load(vbNullString, SettingsStr) Then
+                If .Logical_Form_Load(Nothing, SettingsStr) Then
                     FormSettings.ShowDialog()
                 End If
             End With

@@ -205,7 +205,7 @@ DoErr:
                     End If
 
                 Else
-                    lblMsg.Text = "Customers loaded count=" & Format(CustomerCollection.Count, FormatLarge)
+                    lblMsg.Text = "Customers loaded count=" & VB6.Format(CustomerCollection.Count, FormatLarge)
                 End If
             End If
             ' Controls are always re-enabled, whether or not a load ran.

@@ -13,7 +13,7 @@ Partial Friend Class frmProfiles
 			' Takes only the first selected item and stops there.
 			For Ctr = 0 To lstProfiles.Items.Count - 1
                 If lstProfiles.GetSelected(Ctr) = True Then
-                    Tmp2 = GetItemString(lstProfiles, Ctr)
+                    Tmp2 = Microsoft.VisualBasic.Compatibility.VB6.GetItemString(lstProfiles, Ctr)
                     Exit For
                 End If
             Next Ctr
@@ -49,7 +49,7 @@ Partial Friend Class frmProfiles
 		lstProfiles.Items.Clear()
 		' Starts at 1, so item 0 of the main window's profile combo is never offered here.
 		For Ctr = 1 To frmMain.cboProfiles.Items.Count - 1
-			lstProfiles.Items.Add(GetItemString(frmMain.cboProfiles, Ctr))
+			lstProfiles.Items.Add(Microsoft.VisualBasic.Compatibility.VB6.GetItemString(frmMain.cboProfiles, Ctr))
         Next Ctr
 	End Sub
 	

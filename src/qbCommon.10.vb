@@ -14,7 +14,6 @@ Imports System.Reflection
 
 Partial Module qbCommon
 
-    Public Const QBErrQBOENotInVer As Integer = -2147220734         'QBOE and not in that version
     Public Sub QBGetValFN(pObj As Object, ByRef pDat As Object, Optional ByRef pDoSpec As Object = false)
         pDat = ""
         On Error Resume Next

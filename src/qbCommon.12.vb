@@ -311,7 +311,7 @@ NotInList:
                         End If
 
 
-                        FormMain.DoWriteLog(CustomerRet, , , , myFullName, LListId, , "Added")
+                        FormMain.DoWriteLog(myEntity, , , , myFullName, LListId, , "Added")
 
                         RetryCnt += 1
                         GoTo TryRetry

@@ -2,11 +2,6 @@ Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module qbCommon
 
-    ''' <summary>
-    ''' Error number for a feature that is not in the current country version. The handlers below
-    ''' treat it as a failure without prompting the user.
-    ''' </summary>
-    Public Const qbErrNotInVer = -2147220725
 
 
     Function DataExtAddSub(ByVal pField As Object, ByRef pData As Object, ByRef pTxnID As Object,

@@ -33,7 +33,7 @@ Partial Module qbCommon
                                                     Optional ByRef pWithChild As Boolean = True,
        Optional ByRef pUseIteration As Boolean = True,
        Optional ByRef pIterationMax As Integer = 500,
-       Optional pPaidStatus = "",
+       Optional pPaidStatus As Object = "",
        Optional pForceIteration As Boolean = False,
                                                     Optional ByRef pMaxReturned As Integer = 0,
        Optional pUseColKey As Boolean = True,

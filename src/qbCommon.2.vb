@@ -10,7 +10,6 @@ Partial Module qbCommon
 
 #Region "Data Declarations for monkeySee"
 
-	Public Const qbErrNotInVer As Integer = -2147220725 'This function is not defined in this version of QBFC '00040119
 
 #End Region ' "Data Declarations for monkeySee"
 

@@ -10,8 +10,8 @@ Partial Module qbCommon
 
     'Common for Bill/BillAddCredit/BillCredit that have Item/Job lines, we 
     'add/query for just the item list here since the XML layout is different for level 1 and 2 adds, and query adds
-    Public Desc$, TxnID As String, EditSequence As String
-    Public StatusMessage$, StatusSeverity$
+    Public Desc$
+    Public StatusMessage$
     Public StatusCode%
 
     Public Function BillQuerySub(Optional ByRef pName$ = "", Optional ByRef pRefNo$ = "",
@@ -19,12 +19,12 @@ Partial Module qbCommon
                              Optional ByRef pToDate$ = "", Optional ByRef pMaxNum$ = "",
                              Optional ByRef pJob$ = "", Optional ByRef pGetLineItems As Boolean = False, Optional ByRef pGetLinkedTxns As Boolean = True, Optional pUseIteration As Boolean = True,
                              Optional pIterationMax As Short = 200, Optional pDoCollection As Boolean = True,
-                             Optional ByVal pTxnIDAR = "", Optional ByVal pPaidStatus As ENPaidStatus = 0,
+                             Optional ByVal pTxnIDAR As Object = "", Optional ByVal pPaidStatus As ENPaidStatus = 0,
                              Optional ByVal pUseTxnIdAsColKey As Boolean = False,
                              Optional ByRef pOutBillRetLO As List(Of IBillRet) = Nothing, Optional ByVal pDoOutLO As Boolean = False, Optional ByVal pSkipVoids As Boolean = True,
                              Optional ByVal pVoidMemoStartsWith As String = "VOID:", Optional ByRef pOutReason$ = "") As Boolean
 
-        Dim i As Integer, Name$, Memo$, AmountDue$,
+        Dim i As Integer, Name As String, Memo As String, AmountDue As String,
           LinkedTxns As Boolean
         Dim GetLineItems As Boolean
         Dim pUseIterationMustInit As Boolean

@@ -2,11 +2,6 @@ Option Explicit On
 Imports Interop.QBFC16
 
 Partial Module qbCommon
-    ''' <summary>
-    ''' ChargeAddSub logs this error and skips the field that raised it, so the rest of the request
-    ''' is still built.
-    ''' </summary>
-    Public Const qbErrNotInVer = -2147220725
 
     ''' <summary>
     ''' Builds an invoice request in RequestMsgSet but does not send it. Returns False only when

@@ -3,7 +3,6 @@ Imports Interop.QBFC16
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     ''' <summary>
     ''' Builds one SalesOrderAdd request in the shared RequestMsgSet and leaves it there; nothing in

@@ -2,7 +2,6 @@ Imports Interop.QBFC16
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer = -2147220725
 
     'Vars for Custom fields
 

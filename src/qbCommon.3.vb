@@ -3,10 +3,7 @@ Imports Microsoft.Office.Interop
 
 Partial Module qbCommon
 
-    Public AccntNameAR() As String, AccntFNAR() As String, AccntARAR() As String,
-      AccntAPAR() As String, AccntBanksAR() As String, AccntNoAR() As String,
-      AccntListIDAR() As String, AccntEditSequenceAR() As String,
-      AccntDescAR() As String, AccntConfirmedAR() As Boolean
+    Public AccntNameAR() As String
 
     ''' <summary>
     ''' Records one account in the parallel arrays and, when pObjRet is given, adds or replaces it
@@ -115,7 +112,6 @@ CATCH_EXCEPTION:
         DoErrorsNoReturnStd(Msg, "ERROR", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7)
         Resume EXITP
     End Function
-    Public Const qbErrNotInVer As Integer = -2147220725 ' 8004030B
 
     ''' <summary>
     ''' Fills the array slot for pAccnt from pAccntObj. With pAddToORCol it also removes or replaces

@@ -3,7 +3,6 @@ Option Explicit On
 Imports Interop
 Partial Module qbCommon
     '^*************************************************************************************************
-    Public Const qbErrNotInVer As Integer = -2147220725 'QBFC16_hresult.QBFC8_ERR_FEATURE-> -2147220725
 #Region "Transactions"
     ''' <summary>
     ''' Appends one line to the current EstimateAdd, either an item line or an item-group line.

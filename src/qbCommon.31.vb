@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     Public Function EstimateAddSub(Optional ByRef pName As String = "", Optional ByRef pListID As String = "", Optional ByRef pDate As String = "", Optional ByRef pMemo As String = "", Optional ByRef pPending As String = "", Optional ByRef pTemplate As String = "", Optional ByRef pTemplateListid As String = "", Optional ByRef pClass As String = "", Optional ByRef pRefNo As String = "", Optional ByRef pTerms As String = "", Optional ByRef pMsg As String = "", Optional ByRef pPO As String = "", Optional ByRef pBAddrAR As String() = Nothing, Optional ByRef pSAddrAR As String() = Nothing, Optional ByRef pShipMethod As String = "", Optional ByRef pFOB As String = "", Optional ByRef pDueDate As String = "", Optional ByRef pRep As String = "", Optional ByRef pTaxCode As String = "", Optional ByRef pTaxItem As String = "", Optional ByRef pOther As String = "", Optional ByRef pCFAR() As String = Nothing, Optional ByVal pToPrint As String = "", Optional ByVal pToEmail As String = "", Optional ByRef pOutReason As String = "") As Boolean
 

@@ -9,11 +9,6 @@ Imports Interop.QBFC16
 
 
 Partial Module qbCommon
-    ''' <summary>
-    ''' Both error handlers resume at the next statement on this error number, so the one failing
-    ''' assignment is skipped and the rest of the request is still built.
-    ''' </summary>
-    Public Const qbErrNotInVer As Integer = -2147220725
 
 
 #Region "Receive Payments"

@@ -4,10 +4,6 @@ Partial Module qbCommon
 
     'PaymentMethod subs
 
-    ''' <summary>
-    ''' Error number that PaymentMethodQuerySub's handler resumes past instead of reporting.
-    ''' </summary>
-    Public Const qbErrNotInVer = -2147220725
 
     Public Function CustomerQuerySub(Optional ByRef pOutRet As QBFC16.ICustomerRet = Nothing _
             , Optional ByVal pName As String = "" _

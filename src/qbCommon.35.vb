@@ -3,7 +3,6 @@ Imports System.Collections.Generic
 Imports System.Math
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer = -2147220725  'Hex &H8004030B, returned when an element is not in this SDK version
     'Long names
 
     Public Function SalesRepQuerySub(Optional ByRef pName As Object = "", Optional ByRef pListID As Object = "", Optional ByRef pActive As Object = "") As Boolean

@@ -7,7 +7,6 @@ Imports TransImporter4.DialogResource
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer = -2147220725
 
     Public Function PurchaseOrderAddSub(Optional pName As String = "", Optional pDate As String = "", Optional pMemo As String = "",
                                         Optional pPending As String = "", Optional pListID As String = "", Optional pTemplate As String = "", Optional pTemplateListid As String = "",

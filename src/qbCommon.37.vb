@@ -91,13 +91,13 @@ Partial Module qbCommon
                 ' 2021-03-05 14:07:09. Without a time, the date alone is sent with the flag True.
                 ' An unparsable date or time throws in CDate and ends in the Catch prompt.
                 If IsNothing(pFromModTime) = False And pFromModTime <> "" Then
-                    myName = Year(CDate(pFromModDate)) & "-" & Format(Month(CDate(pFromModDate)), "00") & "-" & Format(Day(CDate(pFromModDate)), "00") & " " & Format(Hour(CDate(pFromModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Minute(CDate(pFromModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Second(CDate(pFromModTime)), "00")
+                    myName = Year(CDate(pFromModDate)) & "-" & Format(Month(CDate(pFromModDate)), "00") & "-" & Format(DateAndTime.Day(CDate(pFromModDate)), "00") & " " & Format(Hour(CDate(pFromModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Minute(CDate(pFromModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Second(CDate(pFromModTime)), "00")
                     MyEmployeeQuery.ORListQuery.ListFilter.FromModifiedDate.SetValue(CDate(myName), False)
                 Else
                     If pFromModDate <> "" Then MyEmployeeQuery.ORListQuery.ListFilter.FromModifiedDate.SetValue(CDate(pFromModDate), True)
                 End If
                 If IsNothing(pToModTime) = False AndAlso pToModTime <> "" Then
-                    myName = Year(CDate(pToModDate)) & "-" & Format(Month(CDate(pToModDate)), "00") & "-" & Format(Day(CDate(pToModDate)), "00") & " " & Format(Hour(CDate(pToModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Minute(CDate(pToModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Second(CDate(pToModTime)), "00")
+                    myName = Year(CDate(pToModDate)) & "-" & Format(Month(CDate(pToModDate)), "00") & "-" & Format(DateAndTime.Day(CDate(pToModDate)), "00") & " " & Format(Hour(CDate(pToModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Minute(CDate(pToModTime)), "00") & ":" & Microsoft.VisualBasic.Compatibility.VB6.Format(Second(CDate(pToModTime)), "00")
                     MyEmployeeQuery.ORListQuery.ListFilter.ToModifiedDate.SetValue(CDate(myName), False)
                 Else
                     If pToModDate <> "" Then MyEmployeeQuery.ORListQuery.ListFilter.ToModifiedDate.SetValue(CDate(pToModDate), True)

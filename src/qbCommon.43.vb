@@ -10,7 +10,6 @@ Imports Renci.SshNet.Common
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     ''' <summary>
     ''' Appends one line (blank, group or item) to the current credit memo, starting the memo header

@@ -5,7 +5,6 @@ Imports Interop.QBFC16
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     ''' <summary>
     ''' Adds one item line to the current purchase order, creating the header first when needed.

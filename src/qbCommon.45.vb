@@ -4,7 +4,6 @@ Option Explicit On
 Imports Interop.QBFC16
 
 Partial Module qbCommon
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     Public Function PurchaseLineAddSub(ByVal pObj As Object, ByVal pName As String, ByVal pDate As Object, ByVal pItem As String, ByVal pQty As String, ByVal pCost As String, Optional ByVal pAmt As String = gcBlankStr, Optional ByVal pDesc As String = gcBlankStr, Optional ByVal pCust As String = gcBlankStr, Optional ByVal pClass As String = gcBlankStr, Optional ByVal pMemo As String = gcBlankStr, Optional ByVal pAccnt As String = gcBlankStr, Optional ByVal pTaxCode As String = gcBlankStr, Optional ByVal pTaxAmt As String = gcBlankStr, Optional ByRef pOutORLineAdd As Object = Nothing, Optional ByRef pOutLineAdd As Object = Nothing, Optional ByVal pIsGroup As Boolean = False, Optional ByVal pBillableStr As String = gcBlankStr, Optional ByVal pInventorySite As String = gcBlankStr, Optional ByVal pPOTxnID As String = "", Optional ByRef pOutReason As String = "") As Boolean
         Dim ErrMsg As String = ""
@@ -236,7 +235,7 @@ ErrorHandler:
     ''' Appends one item or group line to pObj. It returns True only when every step succeeds, and
     ''' on error it leaves fReturn False.
     ''' </summary>
-    Public Function PurchaseLineAddSubDoItem(ByVal pObj As Object, ByRef pLineObj As IItemLineAdd, ByRef pOutLineAdd As IItemLineAdd, ByRef ItIsGroupItem As Boolean, ByRef pItem As String, ByRef rItemNdx As Integer, ByRef pAmt As String, ByRef pDesc As String, ByRef pCost As String, ByRef pQty As String, Optional ByRef pOutReason As String = "") As Boolean
+    Public Function PurchaseLineAddSubDoItem(ByVal pObj As Object, ByRef pLineObj As Object, ByRef pOutLineAdd As IItemLineAdd, ByRef ItIsGroupItem As Boolean, ByRef pItem As String, ByRef rItemNdx As Integer, ByRef pAmt As String, ByRef pDesc As String, ByRef pCost As String, ByRef pQty As String, Optional ByRef pOutReason As String = "") As Boolean
         Dim fReturn As Boolean
         Dim sItemQty As String = ""
         Dim ResultMsg As String = ""

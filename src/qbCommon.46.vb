@@ -4,7 +4,6 @@ Imports Microsoft.Office.Interop
 Imports System.Math
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer = -2147220725
     Public Function InventoryAdjustmentAddSub(ByRef pItem As String, Optional ByRef pQtyNew As String = "", Optional ByRef pQtyAdj As String = "", Optional ByRef pRequestMsgSet As IMsgSetRequest = Nothing, Optional ByRef pResponseMsgSet As IMsgSetResponse = Nothing, Optional ByRef pClear As Boolean = True, Optional ByRef pDoRequest As Boolean = True, Optional ByRef pCust As String = "", Optional ByRef pClass As String = "", Optional ByRef pDate As String = "", Optional ByRef pRefNo As String = "", Optional ByRef pMemo As String = "", Optional ByRef pValNew As String = "", Optional ByRef pValAdj As String = "", Optional ByVal pAccnt As String = "", Optional ByVal pInventorySite As String = "", Optional ByVal pNew As Boolean = False, Optional ByRef pOutReason As String = "") As Boolean
         Dim ACCOUNTToUse As String
         Dim RetVal As Boolean

@@ -5,10 +5,6 @@ Imports Microsoft.VisualBasic.Compatibility
 Partial Module qbCommon
 
     ''' <summary>
-    ''' Error number that the handlers resume past instead of reporting.
-    ''' </summary>
-    Public Const qbErrNotInVer As Integer = -2147220725
-    ''' <summary>
     ''' Adds one journal line, choosing debit or credit by the amount's sign and the side. Returns
     ''' True only when that line was written.
     ''' </summary>

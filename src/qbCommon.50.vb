@@ -6,7 +6,6 @@ Imports Interop.QBFC16
 Partial Module qbCommon
 
     'QBFC support
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     Public Function BuildCustomDetailReportQuerySub(Optional pName As String = "", Optional pTxnNo As String = "", Optional pFromModDate As String = "", Optional pToModDate As String = "", Optional pFromRepDate As String = "", Optional pToRepDate As String = "", Optional pJob As String = "", Optional pMaxNum As String = "", Optional pGetLineItems As String = "", Optional pGetLinkedTxns As String = "", Optional pTypeBefore As Object = "", Optional pTypeAfter As Object = "", Optional pDoTypeAfter As Boolean = True, Optional pDetailLevel As ENReportDetailLevelFilter = ENReportDetailLevelFilter.rdlfAll, Optional pDisplay As Boolean = False, Optional pColumnsAR As Object = "", Optional pSummarize As Object = Nothing, Optional pPostingStatus As String = "") As Boolean
         Dim CustomDetailReportQuery As ICustomDetailReportQuery

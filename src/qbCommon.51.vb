@@ -2,7 +2,6 @@ Imports Interop.QBFC16
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer = -2147220725 'not in QB version feature
 
 
     Dim cn As Integer

@@ -5,7 +5,6 @@ Imports Microsoft.VisualBasic.FileIO
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer = -2147220725
 
 
     ''' <summary>

@@ -10,7 +10,6 @@ Imports Interop.Excel
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     '10/01/09
     Public Function ItemLineAddSub(ByRef pItem As String, ByRef pObj As Object, Optional ByRef pQty As String = "", Optional ByRef pAmt As String = "", Optional ByRef pDesc As String = "", Optional ByVal pTaxCode As String = "", Optional ByVal pTaxAmt As String = "", Optional ByRef pClass As String = "", Optional ByRef pCost As String = "", Optional ByRef pCust As String = "", Optional ByRef pGroup As Boolean = False, Optional ByRef pAccnt As String = "", Optional ByRef pBillable As String = "", Optional ByVal pInventorySite As String = "", Optional ByVal pPOTxnID As String = "", Optional ByVal pInventorySiteLocation As String = "", Optional ByRef pOutReason As String = "") As Boolean

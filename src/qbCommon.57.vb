@@ -2,12 +2,6 @@ Imports Interop.QBFC16
 
 Partial Module qbCommon
 
-    ''' <summary>
-    ''' Error numbers checked in the handlers: NotInVer is resumed past, and CommErr gets its
-    ''' request and response logged.
-    ''' </summary>
-    Public Const qbErrNotInVer As Integer = -2147220725
-    Public Const qbErrCommErr As Integer = -2147220477
 
     ''' <summary>
     ''' Fills pCol with discount item objects and pAR with their full names, and returns True only

@@ -4,7 +4,6 @@ Option Explicit On
 Imports Interop.QBFC16
 
 Partial Module qbCommon
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     Function ItemSalesTaxGroupQuerySub(ByRef pCol As Collection) As Boolean
 

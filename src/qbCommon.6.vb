@@ -11,7 +11,6 @@ Partial Module qbCommon
 
 #Region "QuickBooks"
 
-    Public Const qbErrNotInVer As Integer = -2147220725
     Public QBFileMode As Object
 
     Function GetQBPreferences(Optional ByRef pOutReason As String = "") As Boolean

@@ -3,10 +3,6 @@ Imports Interop.QBFC16
 Partial Module qbCommon
 
 
-    ''' <summary>
-    ''' ClearedStatusModSub skips an error with this number and resumes at the next statement.
-    ''' </summary>
-    Public Const qbErrNotInVer As Integer = -2147220725
 
 
 

@@ -12,7 +12,6 @@ Partial Module qbCommon
 	'----------------------------------------------------------------
 	
 	' Declarations for AddressInfo fields
-	Public Const qbErrNotInVer As Integer = &H80040429
 	
 	''' <summary>
 	''' Copies the company record returned by QuickBooks into the shared Company* fields and applies

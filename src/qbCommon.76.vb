@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Imports Interop.QBFC16
 Partial Module qbCommon
-	Public Const qbErrNotInVer As Integer = -2147220725   'typically QB version isn't supported
     ''' <summary>
     ''' Queries the unit-of-measure sets and loads them into the module tables. Returns True once
     ''' any set has been read. pOutReason receives the status or error text.

@@ -1,7 +1,6 @@
 Imports Interop.QBFC16
 
 Partial Module qbCommon
-    Public Const qbErrNotInVer As Int32 = -2147220725
 
     Public Function TransferInventoryLineAddSub(ByVal pItem As String, ByVal pQty As Double, ByVal pFrom As String, ByVal pTo As String,
                           Optional pDate As String = "", Optional ByVal pRefNo As String = "",

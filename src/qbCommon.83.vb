@@ -7,24 +7,10 @@ Partial Module qbCommon
     ''' These are shared by every call, and each call overwrites them, so after a query
     ''' CustomerTypeRet holds the last record returned.
     ''' </summary>
-    Public CustomerTypeQuery As Interop.QBFC16.ICustomerTypeQuery,
-CustomerTypeRetList As Interop.QBFC16.ICustomerTypeRetList,
-CustomerTypeRet As Interop.QBFC16.ICustomerTypeRet,
-CustomerTypeCollection As Collection,
-CustomerTypeAdd As Interop.QBFC16.ICustomerTypeAdd
+    Public CustomerTypeQuery As Interop.QBFC16.ICustomerTypeQuery
 
-    Public VendorTypeAdd As Interop.QBFC16.IVendorTypeAdd,
-VendorTypeQuery As Interop.QBFC16.IVendorTypeQuery,
-VendorTypeRetList As Interop.QBFC16.IVendorTypeRetList,
-VendorTypeRet As Interop.QBFC16.IVendorTypeRet,
-VendorTypeCollection As Collection
-    Public Const qbErrNotInVer As Integer = -2147220725
-    Public Response As Interop.QBFC16.IResponse,
-        ResponseType As Object,
-        ResponseList As Interop.QBFC16.IResponseList,
-        RequestMsgSetX As Interop.QBFC16.IMsgSetRequest,
-        ResponseMsgSetX As Interop.QBFC16.IMsgSetResponse,
-        QBSessionManager As Interop.QBFC16.QBSessionManager
+    Public VendorTypeAdd As Interop.QBFC16.IVendorTypeAdd
+    Public Response As Interop.QBFC16.IResponse
 
     ''' <summary>
     ''' Adds one customer type named pName and appends the returned record to

@@ -6,7 +6,6 @@ Imports Interop
 
 Partial Module qbCommon
 #Region "OthName"
-    Public Const qbErrNotInVer As Integer = -2147220725
     Public Function OtherNameQuerySub(Optional ByVal pName As String = "", Optional ByVal pMatchCriterion As String = "", Optional ByRef pListID As String = "", Optional ByVal pActive As QBFC16.ENActiveStatus = QBFC16.ENActiveStatus.asAll, Optional ByRef pCol As Collection = Nothing, Optional ByRef pAR() As String = Nothing, Optional ByVal pFromModDate As String = "", Optional ByVal pFromModTime As String = "", Optional ByVal pToModDate As String = "", Optional ByVal pToModTime As String = "", Optional ByVal pOwner As String = "0", Optional ByVal pUseIteration As Boolean = True, Optional ByVal pIterationMax As Integer = 250, Optional ByVal pAddToAR As Boolean = True, Optional ByVal pAddToCol As Boolean = True, Optional ByVal pCollectionClear As Boolean = True, Optional ByRef pOutReason As String = "") As Boolean
         Dim cnt As Long = 0
         Dim IterationRemaining As Integer = 1

@@ -8,7 +8,6 @@ Imports Microsoft.VisualBasic.FileIO
 Partial Module qbCommon
     ' so it is the same name as the other module variable for AR and AP
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
     ''' <summary>
     ''' Get the index for the Other name in the arrays

@@ -2,9 +2,7 @@ Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Integer = -2147220725
 
-    Public Const qbErrAlreadyInList As Int32 = 3100
 
     ''' <summary>
     ''' Returns True only once at least one site record has been read. An empty result or
@@ -171,7 +169,7 @@ Partial Module qbCommon
                     ' A failure while updating the splash label is ignored so that it does not
                     ' abort the query. Normal error handling is restored right after.
                     On Error Resume Next
-                    frmSplash.lblMsg.Text = "Getting Items Cnt=" & VB6.Format(cntA, FormatLarge) & ", togo=" & VB6.Format(RemainingCnt, FormatLarge) & " doing now Item=" & ThisItem
+                    FormSplash.lblMsg.Text = "Getting Items Cnt=" & VB6.Format(cntA, FormatLarge) & ", togo=" & VB6.Format(RemainingCnt, FormatLarge) & " doing now Item=" & ThisItem
                     On Error GoTo PROC_ERR
                 End If
 

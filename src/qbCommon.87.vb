@@ -12,7 +12,6 @@ Partial Module qbCommon
 	'==========================================================
 
 
-	Public Const qbErrNotInVer As Integer = -2147220725
 
     Public Function AccountTypeFromStr(ByVal pTypeStr As String, Optional pDefType As Interop.QBFC16.ENAccountType = ENAccountType.atBank) As Interop.QBFC16.ENAccountType
         'Account Type to Enum

@@ -6,8 +6,6 @@ Imports qbFC16 = Interop.QBFC16
 
 Partial Module qbCommon
 
-    Public Const qbErrNotInVer As Int32 = &H8004030B '-2147220725 object not included in this version
-    Public Const qbErrCommErr As Int32 = &H80040403 '-2147220477 something went wrong while talking with QB
 
 #Region "copied decl from class"
 #End Region

@@ -143,7 +143,7 @@ Partial Module qbCommon
                 ' Builds a year-month-day hour:minute:second string with two-digit parts, so month
                 ' 3 becomes 03. With a time given, the full timestamp is sent; without one, only
                 ' the date is sent.
-                Qfilter = Year(pFromModDate) & "-" & VB6.Format(Month(pFromModDate), "00") & "-" & VB6.Format(Day(pFromModDate), "00") & " " &
+                Qfilter = Year(pFromModDate) & "-" & VB6.Format(Month(pFromModDate), "00") & "-" & VB6.Format(DateAndTime.Day(pFromModDate), "00") & " " &
                     VB6.Format(Hour(pFromModTime), "00") & ":" & VB6.Format(Minute(pFromModTime), "00") & ":" & VB6.Format(Second(pFromModTime), "00")
                 ItemQuery.ORListQuery.ListFilter.FromModifiedDate.SetValue(CDate(Qfilter), False)
             ElseIf pFromModDate <> "" Then
@@ -151,7 +151,7 @@ Partial Module qbCommon
             End If
             If pToModTime <> "" Then
                 ' The time part is applied to pToModDate, so a to-time needs a to-date as well.
-                Qfilter = Year(pToModDate) & "-" & VB6.Format(Month(pToModDate), "00") & "-" & VB6.Format(Day(pToModDate), "00") & " " &
+                Qfilter = Year(pToModDate) & "-" & VB6.Format(Month(pToModDate), "00") & "-" & VB6.Format(DateAndTime.Day(pToModDate), "00") & " " &
                     VB6.Format(Hour(pToModTime), "00") & ":" & VB6.Format(Minute(pToModTime), "00") & ":" & VB6.Format(Second(pToModTime), "00")
                 ItemQuery.ORListQuery.ListFilter.ToModifiedDate.SetValue(CDate(Qfilter), False)
             ElseIf pToModDate <> "" Then
@@ -613,7 +613,7 @@ Partial Module qbCommon
                 If MainComplete = False Then
                     ' A failure updating the splash form must not end the query.
                     On Error Resume Next
-                    frmSplash.lblMsg.Text = "Getting Items Cnt=" & VB6.Format(cnt, FormatLarge) & ", togo=" & VB6.Format(localCnt, FormatLarge) & " doing now Item=" & sItemFN
+                    FormSplash.lblMsg.Text = "Getting Items Cnt=" & VB6.Format(cnt, FormatLarge) & ", togo=" & VB6.Format(localCnt, FormatLarge) & " doing now Item=" & sItemFN
                     On Error GoTo ItemQuerySubEINTErr
                 End If
 

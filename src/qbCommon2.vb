@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Imports Interop
 Partial Module qbCommon
-    Public Const qbErrNotInVer As Integer = -2147220725
     Public Quantity As Object
     Public Rate_Renamed As Object
     Public Function PurchaseOrderQuerySub(

@@ -1,21 +1,15 @@
-' Stand-in for the program Excel (Microsoft.Office.Interop.Excel): skeleton, members to be filled.
+' Stand-in for the program Excel (Microsoft.Office.Interop.Excel): the constants the program passes to it,
+' and the Global object the upgraded code keeps one of.
 Namespace Microsoft.Office.Interop.Excel
-    Public Class Application
-    End Class
     Public Class [Global]
     End Class
     Public Class GlobalClass
-    End Class
-    Public Class Workbook
-    End Class
-    Public Class Worksheet
-    End Class
-    Public Class Range
-    End Class
-    Public Class FormatCondition
+        Inherits [Global]
     End Class
     Public Enum Constants
         xlAscending = 1
+        xlNo = 2
+        xlTopToBottom = 1
     End Enum
     Public Enum XlSortOrder
         xlAscending = 1
