@@ -369,7 +369,7 @@ L0:
                 Fn1 = ProdPath & iniFn
                 ProgFn = LorveTorProductProgramFiles & "*.*"
                 Dr = ProdPath
-                Dim Dr3 As String, PP1 As String
+                Dim Dr3 As String, PP1 As String = LorveTorProductProgramFiles
 
                 Dim tMsg As String
                 tMsg = "VistaMsg: checking " & NL & iniFFn & NL & "AllUsersPr=" & Fn1
@@ -400,15 +400,9 @@ L0:
                         Dim i As Integer
                         i = i
                     End Try
-                    ' Kill raises an error when a pattern matches no file. That lands in the outer
-                    ' Catch, which switches ProdPath back to Program Files, so each pattern needs
-                    ' at least one match in ProdPath.
-                    Kill(ProdPath & "*.bak")
-                    Kill(ProdPath & "*.exe")
-                    Kill(ProdPath & "*.dll")
-                    Kill(ProdPath & "*.ocx")
-                    Kill(ProdPath & "*.tlb")
-                    Kill(ProdPath & "*.OLB")
+                    For Each KillFFn As String In My.Computer.FileSystem.GetFiles(ProdPath, FileIO.SearchOption.SearchTopLevelOnly, "*.bak", "*.exe", "*.dll", "*.ocx", "*.tlb", "*.OLB")
+                        Kill(KillFFn)
+                    Next
 
                 End If
                 iniFFn = Fn1

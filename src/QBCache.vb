@@ -1202,7 +1202,7 @@ Err_Renamed:
                 kk = 0
                 ThisCacheItemNdx = -99
                 CheckItemXBounds(False, 2000, 1000, -33)
-                ItemDeltaRet = GetItemRetFromOrType(ORItemDeltaRet, False, False, -111, "")
+                ItemDeltaRet = GetItemRetObjFromOrItemRet(ORItemDeltaRet)
                 ' Uses the full name, or the plain name when the full name is empty.
                 QBGetValFN(ItemDeltaRet, S1U, True)
                 If S1U = "" Then
@@ -1217,7 +1217,7 @@ Err_Renamed:
                     For Each qbCommon.ORItemRet In qbCommon.ItemCollection
                         IT = Nothing
                         If qbCommon.ORItemRet IsNot Nothing Then
-                            IT = GetItemRetFromOrType(qbCommon.ORItemRet, False, False, -111, "")
+                            IT = GetItemRetObjFromOrItemRet(qbCommon.ORItemRet)
                         End If
                         kk = kk + 1                                    '  start subscripts at 1
                         ' The collection is 1-based and the arrays are 0-based. k = kk - 1 relies
@@ -1268,10 +1268,10 @@ Err_Renamed:
                 ItemXNameAR(ItemXNdx) = ItemDeltaRet.Name.getValue
                 QBGetValFN(ItemDeltaRet, ItemXFNAR(ItemXNdx), False)
                 AddItemToARandCollection(ItemXFNAR(ItemXNdx), ORItemDeltaRet, Nothing, ORItemDeltaRet.ortype, -9999, False, Nothing, "")
-                ItemXConfirmedAR(ItemXNdx) = True
+                ItemXConfirmedAR(k) = True
 
-                ThisCacheItemNdx = ItemXNdx
-                ItemXNdx = ItemXNdx + 1
+                ThisCacheItemNdx = k
+                ItemXNdx = k + 1
                 sWhatU = "N"
 AddToItemCollection:
                 'mark objects used for caching

@@ -27,6 +27,7 @@ Partial Module qbCommon
         Dim Names() As String
         Dim mParent As String
         Dim mNameWasTooLong As Boolean = False
+        Dim DidName As Integer
         If Not IsNothing(pOutListID) Then
             pOutListID = ""
         End If

@@ -291,7 +291,7 @@ SomethingSelected:
                         frmMain.cboCol(28).Text = "P"
                         frmMain.cboCol(29).Text = "Q"
                         frmMain.cboCol(30).Text = "R"
-                        frmMain.cboCol(31).Text = "Q"
+                        frmMain.cboCol(31).Text = "S"
                         frmMain.cboCol(32).Text = "T"
                         frmMain.cboCol(33).Text = "U"
 

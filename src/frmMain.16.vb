@@ -57,9 +57,9 @@ Partial Friend Class frmMain
             fCnt2 = UBound(sAR) 'this is the position in the array of the period
             NewFName = Fn
 
-            If DoingFTPRun Then
-                ' Remote disposition runs only after import. The two after-download choices do
-                ' nothing in this function.
+            If DoingFTPRun AndAlso (LCase(FormFTPSettings.txtFTPURL.Text).StartsWith("sftp.") OrElse LCase(FormFTPSettings.txtFTPURL.Text).StartsWith("sftp:")) Then
+                ' Remote disposition of SFTP files runs only after import (FTP files were handled at
+                ' download). The two after-download choices do nothing in this function.
                 If Not FormFTPSettings.optFTPDispRenameFileDont.Checked Then
                     'only do one of the two depending on the first option button set
                     If FormFTPSettings.optFTPDispAfterDownloadEach.Checked Then

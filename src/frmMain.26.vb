@@ -37,6 +37,7 @@ Partial Friend Class frmMain
 		Dim C1 As String
 		Dim ModifyBatchesOrTransactions As Short
 		Dim iIAB As Short
+		Static ax As Short
 		Dim QOH As Integer
 		Dim TransQty As Integer
 		Dim reqSet As IMsgSetRequest

@@ -40,6 +40,8 @@ Partial Friend Class frmMain
         Dim LineFldList As Object = Nothing
 
         Dim bTaxEligable As Boolean
+        Dim bTaxAmtDone As Boolean
+        Static iRowMsgCnt As Short
         Dim B5 As Boolean
         Dim Cnt As Short
         Dim L4 As Short

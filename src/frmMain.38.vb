@@ -261,7 +261,7 @@ Partial Friend Class frmMain
                 TCmbColAr = FormCustomFlds.cboColCFCust
                 TCmbAr = FormCustomFlds.cboCFCust
                 'Check that a UI value is there
-                For Cnt = 0 To FormCustomFlds.cboColCFCust.Count - 1
+                For Cnt = 0 To FormCustomFlds.optCFCustomerUpdate.Count - 1
                     Bb(Cnt) = FormCustomFlds.optCFCustomerUpdate(Cnt).Checked
                 Next
             ElseIf Microsoft.VisualBasic.Left(TestStr, 1) = "V" Then

@@ -11,6 +11,7 @@ Partial Class frmSettings
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+        Static bu As Boolean
         If Disposing Then
             If Not bu Then
                 Call Form_Terminate_Renamed()

@@ -48,6 +48,7 @@ PopulateListOfsErr:
 	End Sub
     Private Sub DesignerExtensions()
         PopulateListOFs()
+        AddDLMCtls()
 
     End Sub
     Private Sub cmdCacheTransRptWrite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCacheTransRptWrite.Click

@@ -69,7 +69,7 @@ Partial Module qbCommon
             N = pMemo
         End If
         If N = "" Then
-            Call GetIfThereEither(N, ItemDesc_Col)
+            Call GetIfThereEither(N, cboColsDescEn)
         End If
 
         Call QBSetVal(ChargeAdd.Desc, N)

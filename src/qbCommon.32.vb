@@ -95,7 +95,7 @@ Partial Module qbCommon
                 If Not ReceivePaymentAddSub(pName, "", dat, RefNo, Amnt, PayMeth, Memo, pDepositTo, False, False, pAutoApply, pTxnID, False, False, pARAccnt, Nothing, True, pOutReason) Then
 
                     Msg = "Unable to create Receive Payment reason= " & pOutReason
-                    DoErrorsNoReturnCancelStop(Msg, "ERROR" & HT & Row & HT & TheName & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
+                    DoErrorsNoReturnCancelStop(Msg, "ERROR" & t & Row & t & TheName & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
 
                     ' Clearing Doing makes the next call try to create a new header instead of
                     ' adding to a failed one.
@@ -166,7 +166,7 @@ ErrHandler:
             Resume
         End If
 
-        DoErrorsNoReturn(Msg, "INFO" & HT & Row & HT & HT & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
+        DoErrorsNoReturn(Msg, "INFO" & t & Row & t & t & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
 
         ' The result stays as it was when the error hit, which is False unless already set.
         Resume ExitHandler
@@ -310,7 +310,7 @@ ErrHandler:
 
             ' Any other error ends the call with a False result and the message in pOutReason.
             pOutReason = Msg
-            DoErrorsNoReturn(Msg, "CRITICAL" & HT & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
+            DoErrorsNoReturn(Msg, "CRITICAL" & t & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
             Resume ExitHandler
         End With
 

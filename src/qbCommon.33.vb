@@ -359,7 +359,7 @@ Partial Module qbCommon
             CommonM.Msg = CommonM.Msg & vbNewLine & "YES to continue, NO to terminate"
             ' The user sees the failing status. Answering No ends the application through
             ' CloseEnd.
-            Call DoErrors("ERROR" & vbTab & pName & vbTab & CommonM.Msg, "YES to continue, NO to terminate", vbYesNo, ERR_SOURCE_USER, ERR_SOURCE_CODE)
+            Call DoErrors(CommonM.Msg, vbYesNo, "ERROR" & vbTab & pName & vbTab & CommonM.Msg)
             If CommonM.retB = vbNo Then
                 CommonM.CloseEnd()
             End If
@@ -447,7 +447,7 @@ oops:
         CommonM.Msg = "Unable to complete Customer Query " & vbNewLine & CommonM.Msg
         ' On Cancel the main form shows the abort. The function returns whatever rows were stored
         ' before the error.
-        Call DoErrorsStd("NOTFOUND", "YES to continue, NO to terminate, Cancel to cancel operation", vbYesNoCancel, , , , , , 1, , )
+        Call DoErrorsNoReturnStd(CommonM.Msg, "NOTFOUND", "YES to continue, NO to terminate, Cancel to cancel operation", vbYesNoCancel, , , , , 1, , )
         If CommonM.retB = vbCancel Then
             FormMain.lblMsg.Text = "Operation aborted (CUQ38)"
         End If

@@ -74,7 +74,7 @@ ErrorHandler:
         Msg = "An internal error has prevented this transactions from being imported" & vbCrLf & Msg
         pOutReason = Msg
         DoErrorsNoReturnStd(Msg, "ERROR", "YES to continue, NO to terminate",
-                            vbYesNo, vbResume, vbExit, , True, 1)
+                            vbYesNo, 7, False, , True, 1)
         Resume ExitFunction
     End Function
 
@@ -110,7 +110,7 @@ ErrorHandler:
         End If
         Msg = "An internal error has prevented this transactions from being imported" & vbCrLf & Msg
         DoErrorsNoReturnStd(Msg, "ERROR", "YES to continue, NO to terminate",
-                            vbYesNo, vbResume, vbExit, , True, 1)
+                            vbYesNo, 7, False, , True, 1)
         ' After any other error, this returns the default value False.
         Return VendorCreditAddSub
     End Function
@@ -178,7 +178,7 @@ ErrorHandler:
         End If
         poutReason = Msg
         DoErrorsNoReturnStd(Msg, ErrorToString(), "YES to continue, NO to terminate",
-                            vbYesNo, vbResume, vbExit, , True, 1)
+                            vbYesNo, 7, False, , True, 1)
         Resume ExitFunction
     End Function
 

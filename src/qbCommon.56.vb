@@ -17,7 +17,7 @@ Partial Module qbCommon
         Dim ThisLineAdd As IItemLineAdd
         Dim ThisGroupLineAdd As IItemGroupLineAdd
         Dim xType As String
-        Dim formMI As FormSetMSG = FormMain
+        Dim formMI As frmMain = FormMain
         '07/09/10
         Dim AcctNo As String = ""
 

@@ -78,9 +78,11 @@ Namespace AaaTeXFTPclient
             Try
                 Using Rs As WebResponse = FtpRequest(pUrl, WebRequestMethods.Ftp.ListDirectoryDetails, pUser, pPassword, pKeepAlive).GetResponse
                     Using Rd As New StreamReader(Rs.GetResponseStream)
-                        Do While Rd.Peek >= 0
-                            Dim Fi As FTPfileInfo = FtpParseLine(Rd.ReadLine, pUnixOnly)
+                        Dim Line As String = Rd.ReadLine
+                        Do While Line IsNot Nothing
+                            Dim Fi As FTPfileInfo = FtpParseLine(Line, pUnixOnly)
                             If Fi IsNot Nothing AndAlso Fi.Filename <> "." AndAlso Fi.Filename <> ".." Then Rt.Add(Fi)
+                            Line = Rd.ReadLine
                         Loop
                     End Using
                 End Using
