@@ -18,7 +18,7 @@ L1:
             pOutReason = pOutReason & ex.InnerException.Message
         End If
         FormMain.chkAlertEmailActive.Checked = False
-        DoErrors(pOutReason, "CRITICAL" & vbTab & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate", vbYesNo, 7)
+        DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate", vbYesNo, 7)
         ' Resume reruns the send. Alerts were switched off above, so the rerun stops at "Not
         ' active" instead of failing again, and pOutReason is overwritten with that text.
         Resume L0
