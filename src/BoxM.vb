@@ -27,7 +27,8 @@ Module BoxM
     Public bolDoDontAskAgain As Boolean
     Public OnTopNow As Boolean
     Public bolDontAskAgain As Boolean
-    Public Declare Function SetWindowPos Lib "user32" ( _
+    ' There is no user32 here: HWND_TOPMOST and HWND_NORMAL become the form's TopMost.
+    Public Function SetWindowPos( _
                  ByVal hwnd As Integer, _
                  ByVal hWndInsertAfter As Integer, _
                  ByVal x As Integer, _
@@ -35,6 +36,11 @@ Module BoxM
                  ByVal cx As Integer, _
                  ByVal cy As Integer, _
                  ByVal wFlags_ As Integer) As Integer
+        Dim frm As Form = TryCast(Control.FromHandle(New IntPtr(hwnd)), Form)
+        If frm Is Nothing Then Return 0
+        frm.TopMost = (hWndInsertAfter = HWND_TOPMOST)
+        Return 1
+    End Function
     ''' <summary>
     ''' Copies its arguments into module globals for frmBox and shows that form. When
     ''' frmBox.Logical_Form_Load is False, it falls back to a plain MsgBox. The result is whatever

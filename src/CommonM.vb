@@ -578,16 +578,33 @@ Partial Module CommonM
     Public Const faNORMALcon As Short = &H80S, faHIDDENcon As Short = &H2S, faSYSTEMcon As Short = &H4S, faARCHIVEcon As Short = &H20S, faREADONLYcon As Short = &H1S
 
     'Function Declarations
-    Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+    ' There is no shell32 here: the file or address goes to the system's opener. As with the API,
+    ' more than 32 means it was opened.
+    Public Function ShellExecute(ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+        Try
+            Process.Start(New ProcessStartInfo(lpFile, lpParameters) With {.UseShellExecute = True, .WorkingDirectory = lpDirectory})
+            Return 33
+        Catch ex As Exception
+            Return 2
+        End Try
+    End Function
 
 
     ' *** API functions for file attributes and read-only file types or directory types
-    Public Declare Sub Sleep Lib "Kernel32" (ByVal dwMilliseconds As Integer)
+    Public Sub Sleep(ByVal dwMilliseconds As Integer)
+        System.Threading.Thread.Sleep(dwMilliseconds)
+    End Sub
     ''' <summary>
-    ''' ANSI entry points convert the path to the current code page, so characters outside it do not
-    ''' survive. Returns 0 on failure.
+    ''' Returns 0 on failure.
     ''' </summary>
-    Public Declare Function SetFileAttributes Lib "kernel32.dll" Alias "SetFileAttributesA" (ByVal lpFileName As String, ByVal dwFileAttributes As Integer) As Integer
+    Public Function SetFileAttributes(ByVal lpFileName As String, ByVal dwFileAttributes As Integer) As Integer
+        Try
+            System.IO.File.SetAttributes(lpFileName, CType(dwFileAttributes, System.IO.FileAttributes))
+            Return 1
+        Catch ex As Exception
+            Return 0
+        End Try
+    End Function
     ''' <summary>
     ''' Returns -1, INVALID_FILE_ATTRIBUTES as a signed Integer, when the attributes cannot be read.
     ''' That value has every bit set, so test for -1 before masking with the fa* constants.

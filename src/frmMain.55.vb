@@ -310,8 +310,8 @@ Partial Friend Class frmMain
                     End If
                 End If
                 If CreditLimit <> "" Then
-                    qbCommon.QBGetVal(qbCommon.CustomerRet.CreditLimit.Phone, S, False, False, False)
-                    If 85 <> CDbl(S) Then
+                    qbCommon.QBGetVal(qbCommon.CustomerRet.CreditLimit, S, False, False, False)
+                    If CDbl(CreditLimit) <> CDbl(S) Then
                         bChanged = True
                     End If
                 End If
