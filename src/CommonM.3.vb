@@ -193,8 +193,8 @@ Err:
         Dim iMaybeFree As Integer
         Dim iOpenRetryMaxSec As Integer
 
-        iMaybeFree = Val(FormSettingsBase.txtDebugErrMaxRetryPer.Text)
-        iOpenRetryMaxSec = Val(FormSettingsBase.txtDebugErrMaxRetrySec.Text)
+        iMaybeFree = Val(frmSettingsBase.txtDebugErrMaxRetryPer.Text)
+        iOpenRetryMaxSec = Val(frmSettingsBase.txtDebugErrMaxRetrySec.Text)
         ' Retries are capped at 30 and the seconds per retry at 10. A negative seconds value
         ' becomes 1. An empty or zero retry box gives 0, so the first error skips any wait and
         ' turns tracing off.

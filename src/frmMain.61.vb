@@ -241,7 +241,7 @@ ERH:
             If Not (VendorCreditRet.ORItemLineRetList Is Nothing) Then
                 'hdr doesnt have memo only detail .0021
                 For ISequence = 0 To VendorCreditRet.ORItemLineRetList.Count - 1
-                    VendorCreditRet = VendorCreditRet.ORItemLineRetList.GetAt(ISequence)
+                    ORItemLineRet = VendorCreditRet.ORItemLineRetList.GetAt(ISequence)
                     QBGetVal(ORItemLineRet.VendorCreditLineRet.ItemRef.FullName, TmpStr, False, False, False)
                     'below write over memo
                     QBGetVal(ORItemLineRet.VendorCreditLineRet.Desc, TmpStr, False, False, False)

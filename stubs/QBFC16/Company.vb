@@ -22,7 +22,8 @@ Namespace Interop.QBFC16
         End Sub
 
         Friend Shared Function Open(ByVal pPath As String) As Company
-            Dim full As String = IO.Path.GetFullPath(pPath)
+            ' a Windows path is kept as it is (MONO_IOMAP lets the file calls take it)
+            Dim full As String = If(pPath.Contains("\"), pPath, IO.Path.GetFullPath(pPath))
             If IO.File.Exists(full) Then Return New Company(full, XDocument.Load(full))
             Dim c As New Company(full, New XDocument(New XElement("Company", New XAttribute("NextID", 1))))
             c.Seed(IO.Path.GetFileNameWithoutExtension(full))
@@ -37,15 +38,20 @@ Namespace Interop.QBFC16
                 Insert(NewList("Account", New XElement("Name", a(0)), New XElement("FullName", a(0)), New XElement("IsActive", "true"),
                                New XElement("Sublevel", 0), New XElement("AccountType", a(1))))
             Next
-            Insert(NewList("SalesTaxCode", New XElement("Name", "Tax"), New XElement("IsActive", "true"), New XElement("IsTaxable", "true")))
-            Insert(NewList("SalesTaxCode", New XElement("Name", "Non"), New XElement("IsActive", "true"), New XElement("IsTaxable", "false")))
+            Dim tax As XElement = NewList("SalesTaxCode", New XElement("Name", "Tax"), New XElement("IsActive", "true"), New XElement("IsTaxable", "true"))
+            Dim non As XElement = NewList("SalesTaxCode", New XElement("Name", "Non"), New XElement("IsActive", "true"), New XElement("IsTaxable", "false"))
+            Insert(tax)
+            Insert(non)
             Insert(New XElement("CompanyRet", New XElement("IsSampleCompany", "false"), New XElement("CompanyName", pName), New XElement("LegalCompanyName", pName)))
             Insert(New XElement("PreferencesRet",
                 New XElement("AccountingPreferences", New XElement("IsUsingAccountNumbers", "false")),
                 New XElement("JobsAndEstimatesPreferences", New XElement("IsUsingEstimates", "true")),
                 New XElement("MultiCurrencyPreferences", New XElement("IsMultiCurrencyOn", "false")),
                 New XElement("MultiLocationInventoryPreferences", New XElement("IsMultiLocationInventoryAvailable", "false"), New XElement("IsMultiLocationInventoryEnabled", "false")),
-                New XElement("SalesTaxPreferences", New XElement("IsUsingVendorTaxCode", "false"), New XElement("IsUsingCustomerTaxCode", "false"), New XElement("IsUsingAmountsIncludeTax", "false")),
+                New XElement("SalesTaxPreferences",
+                    New XElement("DefaultTaxableSalesTaxCodeRef", New XElement("ListID", tax.Element("ListID").Value), New XElement("FullName", "Tax")),
+                    New XElement("DefaultNonTaxableSalesTaxCodeRef", New XElement("ListID", non.Element("ListID").Value), New XElement("FullName", "Non")),
+                    New XElement("IsUsingVendorTaxCode", "false"), New XElement("IsUsingCustomerTaxCode", "false"), New XElement("IsUsingAmountsIncludeTax", "false")),
                 New XElement("CurrentAppAccessRights", New XElement("IsPersonalDataAccessAllowed", "true"))))
         End Sub
 
@@ -76,7 +82,8 @@ Namespace Interop.QBFC16
 
         Friend Sub SaveIfChanged()
             If Not mChanged Then Return
-            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilePath))
+            Dim folder As String = IO.Path.GetDirectoryName(FilePath)
+            If folder <> "" Then IO.Directory.CreateDirectory(folder)
             mDoc.Save(FilePath)
             mChanged = False
         End Sub

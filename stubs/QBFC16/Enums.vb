@@ -115,7 +115,7 @@ Namespace Interop.QBFC16
     End Enum
 
     Public Enum ENMatchCriterion
-        mcEndsWith = 0
+        mcEndsWith = 2
     End Enum
 
     Public Enum ENOREntityRet

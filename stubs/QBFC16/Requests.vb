@@ -147,12 +147,20 @@ Namespace Interop.QBFC16
             Next
             ResolveRefs(c, ret, pKind, ret)
             If IsTxn(pKind) Then
-                Transactions.Added(c, pKind, ret)
+                ' stored first, so that the transactions it links to see it when they are worked out again
+                c.Insert(ret)
+                Try
+                    Transactions.Added(c, pKind, ret)
+                Catch ex As StatusException
+                    Transactions.Deleted(c, pKind, ret)
+                    c.Remove(ret)
+                    Throw
+                End Try
             Else
                 SetListNames(c, pKind, ret)
                 If ret.Element("IsActive") Is Nothing Then ret.Add(New XElement("IsActive", "true"))
+                c.Insert(ret)
             End If
-            c.Insert(ret)
             Return Answer(pKind & "Add", New XElement(ret), pKind)
         End Function
 

@@ -31,9 +31,9 @@ Namespace Interop.QBFC16
                 If account IsNot Nothing Then pRet.Add(New XElement(DefaultAccounts(i, 1), New XElement("ListID", Text(account, "ListID")), New XElement("FullName", FullNameOf(account))))
             Next
             If pRet.Element("TxnDate") Is Nothing Then pRet.Add(New XElement("TxnDate", Date.Today.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture)))
-            pRet.Add(New XElement("TxnNumber", c.RecordsOf(Requests.TxnKinds).Count() + 1))
+            pRet.Add(New XElement("TxnNumber", c.RecordsOf(Requests.TxnKinds).Count()))
             If pRet.Element("RefNumber") Is Nothing AndAlso NumberedKinds.Contains(pKind) Then
-                Dim last As Double = c.RecordsOf({pKind}).Select(Function(r) Val(Text(r, "RefNumber"))).DefaultIfEmpty(0).Max()
+                Dim last As Double = c.RecordsOf({pKind}).Where(Function(r) r IsNot pRet).Select(Function(r) Val(Text(r, "RefNumber"))).DefaultIfEmpty(0).Max()
                 pRet.Add(New XElement("RefNumber", CLng(last) + 1))
             End If
             Lines(c, pKind, pRet)
@@ -48,7 +48,7 @@ Namespace Interop.QBFC16
         ''' part of the same name. Links are then made again.
         ''' </summary>
         Friend Sub Modified(ByVal c As Company, ByVal pKind As String, ByVal pRec As XElement, ByVal pChanges As XElement)
-            Unlink(c, pRec)
+            Unlink(c, pRec, False)
             Dim lineMods As List(Of XElement) = pChanges.Elements().Where(Function(e) IsLine(e)).ToList()
             If lineMods.Count > 0 Then
                 Dim old As List(Of XElement) = pRec.Elements().Where(Function(e) IsLine(e)).ToList()
@@ -83,18 +83,22 @@ Namespace Interop.QBFC16
 
         ''' <summary>Takes the transaction's links off the transactions it was linked to.</summary>
         Friend Sub Deleted(ByVal c As Company, ByVal pKind As String, ByVal pRec As XElement)
-            Unlink(c, pRec)
+            Unlink(c, pRec, True)
         End Sub
 
-        Private Sub Unlink(ByVal c As Company, ByVal pRec As XElement)
+        ''' <summary>
+        ''' Takes off the links this transaction made (payments it applied, orders its lines came
+        ''' from), or with pAll every link to it. A credit set on an invoice stays until one of the
+        ''' two is deleted.
+        ''' </summary>
+        Private Sub Unlink(ByVal c As Company, ByVal pRec As XElement, ByVal pAll As Boolean)
             Dim id As String = Text(pRec, "TxnID")
             For Each other As XElement In c.RecordsOf(Requests.TxnKinds).ToList()
-                Dim links As List(Of XElement) = other.Elements("LinkedTxn").Where(Function(l) Text(l, "TxnID") = id).ToList()
-                If links.Count = 0 AndAlso Not other.Descendants("LinkToTxn").Any(Function(l) Text(l, "TxnID") = id) Then Continue For
+                Dim links As List(Of XElement) = other.Elements("LinkedTxn").Where(Function(l) CStr(l.Attribute("by")) = id OrElse (pAll AndAlso Text(l, "TxnID") = id)).ToList()
+                If links.Count = 0 Then Continue For
                 links.ForEach(Sub(l) l.Remove())
                 If other IsNot pRec Then Totals(c, other.Name.LocalName.Replace("Ret", ""), other)
             Next
-            pRec.Elements("LinkedTxn").Remove()
             ' sales orders and purchase orders this transaction's lines came from
             For Each target As XElement In LinkedTargets(c, pRec)
                 Totals(c, target.Name.LocalName.Replace("Ret", ""), target, Text(pRec, "TxnID"))
@@ -120,8 +124,10 @@ Namespace Interop.QBFC16
                     Next
                     SetLineID(c, line)
                     line.SetElementValue("TotalAmount", Money(line.Elements(inner).Sum(Function(l) Num(l, "Amount"))))
-                Else
+                ElseIf SalesKinds.Contains(pKind) OrElse PurchaseKinds.Contains(pKind) Then
                     LineAmount(c, pKind, line)
+                Else
+                    SetLineID(c, line)
                 End If
             Next
         End Sub
@@ -210,12 +216,12 @@ Namespace Interop.QBFC16
                 applied.SetElementValue("TxnType", target.Name.LocalName.Replace("Ret", ""))
                 applied.SetElementValue("TxnDate", Text(target, "TxnDate"))
                 applied.SetElementValue("RefNumber", Text(target, "RefNumber"))
-                AddLink(target, pRec, -amt)
+                AddLink(target, pRec, -amt, pRec)
                 For Each credit As XElement In applied.Elements("SetCredit")
                     Dim memo As XElement = FindTxn(c, {"CreditMemo", "VendorCredit"}, Text(credit, "CreditTxnID"))
                     Dim used As Double = Num(credit, "AppliedAmount")
-                    AddLink(target, memo, -used)
-                    AddLink(memo, target, -used)
+                    AddLink(target, memo, -used, pRec)
+                    AddLink(memo, target, -used, pRec)
                     Totals(c, memo.Name.LocalName.Replace("Ret", ""), memo)
                 Next
                 Totals(c, target.Name.LocalName.Replace("Ret", ""), target)
@@ -224,20 +230,20 @@ Namespace Interop.QBFC16
             For Each credit As XElement In pRec.Elements("SetCredit").ToList()
                 Dim memo As XElement = FindTxn(c, {"CreditMemo"}, Text(credit, "CreditTxnID"))
                 Dim used As Double = Num(credit, "AppliedAmount")
-                AddLink(pRec, memo, -used)
-                AddLink(memo, pRec, -used)
+                AddLink(pRec, memo, -used, Nothing)
+                AddLink(memo, pRec, -used, Nothing)
                 Totals(c, "CreditMemo", memo)
                 credit.Remove()
             Next
             For Each id As XElement In pRec.Elements("LinkToTxnID")
                 Dim target As XElement = FindTxn(c, Requests.TxnKinds, id.Value)
-                AddLink(target, pRec, 0)
-                AddLink(pRec, target, 0)
+                AddLink(target, pRec, 0, pRec)
+                AddLink(pRec, target, 0, pRec)
                 Totals(c, target.Name.LocalName.Replace("Ret", ""), target)
             Next
             For Each target As XElement In LinkedTargets(c, pRec)
-                If Not target.Elements("LinkedTxn").Any(Function(l) Text(l, "TxnID") = Text(pRec, "TxnID")) Then AddLink(target, pRec, 0)
-                If Not pRec.Elements("LinkedTxn").Any(Function(l) Text(l, "TxnID") = Text(target, "TxnID")) Then AddLink(pRec, target, 0)
+                If Not target.Elements("LinkedTxn").Any(Function(l) Text(l, "TxnID") = Text(pRec, "TxnID")) Then AddLink(target, pRec, 0, pRec)
+                If Not pRec.Elements("LinkedTxn").Any(Function(l) Text(l, "TxnID") = Text(target, "TxnID")) Then AddLink(pRec, target, 0, pRec)
                 Totals(c, target.Name.LocalName.Replace("Ret", ""), target)
             Next
         End Sub
@@ -248,8 +254,9 @@ Namespace Interop.QBFC16
             Return c.RecordsOf(Requests.TxnKinds).Where(Function(r) ids.Contains(Text(r, "TxnID"))).ToList()
         End Function
 
-        Private Sub AddLink(ByVal pOn As XElement, ByVal pTo As XElement, ByVal pAmount As Double)
-            pOn.Add(New XElement("LinkedTxn", New XElement("TxnID", Text(pTo, "TxnID")), New XElement("TxnType", pTo.Name.LocalName.Replace("Ret", "")),
+        ''' <summary>A LinkedTxn on pOn naming pTo; "by" keeps which transaction made it (none for a credit set on an invoice).</summary>
+        Private Sub AddLink(ByVal pOn As XElement, ByVal pTo As XElement, ByVal pAmount As Double, ByVal pBy As XElement)
+            pOn.Add(New XElement("LinkedTxn", If(pBy Is Nothing, Nothing, New XAttribute("by", Text(pBy, "TxnID"))), New XElement("TxnID", Text(pTo, "TxnID")), New XElement("TxnType", pTo.Name.LocalName.Replace("Ret", "")),
                                  New XElement("TxnDate", Text(pTo, "TxnDate")), New XElement("RefNumber", Text(pTo, "RefNumber")),
                                  New XElement("LinkType", If(pAmount = 0, "Quantity", "Amount")), New XElement("Amount", Money(pAmount))))
         End Sub

@@ -187,16 +187,25 @@ Namespace Interop.QBFC16
 
     ''' <summary>
     ''' A value out of one of the EN... enumerations. Its text is the member name without its
-    ''' lower-case prefix (atAccountsReceivable is kept as AccountsReceivable).
+    ''' lower-case prefix (atAccountsReceivable is kept as AccountsReceivable). A stored text that
+    ''' the enumeration has no member for (a transaction type the program never names) keeps its
+    ''' text and reads as -1.
     ''' </summary>
     Public Class QBEnumValue(Of T As Structure)
         Inherits QBValue(Of T)
 
+        Public Shadows Function GetValue() As T
+            If TypeOf Raw Is String Then Return CType([Enum].ToObject(GetType(T), -1), T)
+            Return MyBase.GetValue()
+        End Function
+
         Friend Overrides Function ToRaw(ByVal pValue As Object) As Object
+            If TypeOf pValue Is String AndAlso Not EnumText.IsMember(GetType(T), CStr(pValue)) Then Return CStr(pValue)
             Return EnumText.Parse(GetType(T), pValue)
         End Function
 
         Friend Overrides Function ToText() As String
+            If TypeOf Raw Is String Then Return CStr(Raw)
             Return EnumText.TextOf(Raw)
         End Function
     End Class
@@ -210,6 +219,17 @@ Namespace Interop.QBFC16
                 i += 1
             End While
             Return If(i < name.Length, name.Substring(i), name)
+        End Function
+
+        ''' <summary>True for a number, or for a member's name or text form.</summary>
+        Friend Function IsMember(ByVal pType As System.Type, ByVal pText As String) As Boolean
+            Dim n As Double
+            If Double.TryParse(pText.Trim(), NumberStyles.Any, CultureInfo.InvariantCulture, n) Then Return True
+            For Each v As Object In [Enum].GetValues(pType)
+                If String.Equals([Enum].GetName(pType, v), pText.Trim(), StringComparison.OrdinalIgnoreCase) OrElse
+                   String.Equals(TextOf(v), pText.Trim(), StringComparison.OrdinalIgnoreCase) Then Return True
+            Next
+            Return False
         End Function
 
         ''' <summary>Takes a member, its number, its full name or its text form.</summary>
