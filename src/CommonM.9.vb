@@ -434,9 +434,9 @@ NextCont:
                     End If
                     Nam = ""
                     Buf = ""
-                    ' A separator among the drop-down items fails the cast with error 13, which
-                    ' the handler resumes past.
-                    For Each Mnu2 As ToolStripMenuItem In MNU.DropDownItems
+                    ' Separators among the drop-down items are passed over (Mono's cast error
+                    ' does not name the types the handler looks for).
+                    For Each Mnu2 As ToolStripMenuItem In MNU.DropDownItems.OfType(Of ToolStripMenuItem)()
                         Buf = Mnu2.Name
                         Nam = LCase(Mnu2.ToolTipText)
                         If InStr(Nam, LCase(pTesting)) > 0 Or InStr(Nam, LCase(pInternal)) > 0 Then

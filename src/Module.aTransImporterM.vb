@@ -93,8 +93,8 @@ Partial Module aTransImporterM
 
                         ' These are listed so they don't fall through to the unknown-command case
                         ' below.
-                        Case "DOWNLOAD", "DOWNLOAD_ALL"
-                            'handled elsewhere
+                        Case "DOWNLOAD", "DOWNLOAD_ALL", "SERVER"
+                            'handled elsewhere (SERVER in Main)
 
                         Case "TIMER", "MONITOR"
                             ' The timer is started only when pDoActionNow is True, so the

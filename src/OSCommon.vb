@@ -616,8 +616,10 @@ DoEnviron_Err:
                     If retB <> vbYes Then End
 
                 End If
-                ' Keeps these in step with the final ProdPath.
+                ' Keeps these in step with the final ProdPath; the trace file name, if an earlier
+                ' trace fixed it, is made again in the moved DebugPath.
                 LorveTorProdPath = ProdPath
+                TheDebugFFN = ""
                 AntiPirFilePath = ProdPath ''just hope this is the actual NAS path
                 'Don't allow a  save in a different directory.
             End If

@@ -76,6 +76,8 @@ PopErr:
             bolDontAskAgain = (chkDontAskAgain.CheckState = CheckState.Checked)
         End If
         If chkHide.CheckState = CheckState.Checked Then
+            ' Ends a modal box as Hide does on Windows; Mono's Hide leaves the other forms disabled.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Else
             Me.Close()

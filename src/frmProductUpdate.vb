@@ -318,8 +318,9 @@ ExitLoop:
                 MyDuration = TimeEnd - TimeSt
                 lblMsg.Text = "Nav Loop - Timer=" & MyDuration & " " & TimeEnd & ", Status = " & WB.ReadyState
                 ' This gives up after 120 seconds of VB.Timer time, measured from TimeSt. Without
-                ' this limit the loop could wait forever.
-                If MyDuration > 120 Then
+                ' this limit the loop could wait forever. A browser with no engine (Mono's) never
+                ' leaves Uninitialized after Navigate, so that gives up at once.
+                If MyDuration > 120 OrElse WB.ReadyState = WebBrowserReadyState.Uninitialized Then
                     Msg = "Time out attempting to get version info "
                     pOutReason = Msg
                     fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")

@@ -1,23 +1,26 @@
 ' The FTP and SFTP jobs through the FTP settings form's own code, called as frmMain calls it, against
 ' the local servers that .ci/servers starts: FTP 127.0.0.1:21021, SFTP 127.0.0.1:22022, user ti4ftp
 ' password ti4ftp-pw, served folders /tmp/ti4-servers/ftp and /tmp/ti4-servers/sftp (in/, done/).
+' The program is the one ProgramFixture started; each test runs on its thread.
+<Collection("Program")>
 Public Class FtpTests
+    Private ReadOnly P As ProgramFixture
     Private Const SrvDir As String = "/tmp/ti4-servers/"
     Private Const FtpUrl As String = "127.0.0.1:21021"
     Private Const SftpUrl As String = "sftp:127.0.0.1:22022"
     Private ReadOnly InFolder As String = Path.Combine(Path.GetTempPath, "ti4-ftp-input")
     Private ReadOnly InDir As String = InFolder & "\"
 
-    Public Sub New()
-        ' The main form's Load runs Main and hands the forms to FormMain / FormFTPSettings.
-        If aTransImporterM.FormMain Is Nothing Then Global.TransImporter4.My.MyProject.Forms.frmMain.Show()
-        With aTransImporterM.FormMain
-            .optStopOnNone.Checked = True
-            ' The input folder, set as cmdBrowse sets it.
-            Directory.CreateDirectory(InFolder)
-            .filInput.Path = InDir : OSCommon.DataPath = InDir
-            .lblPath.Text = InDir
-        End With
+    Public Sub New(pProgram As ProgramFixture)
+        P = pProgram
+        ' The input folder, set as cmdBrowse sets it.
+        Directory.CreateDirectory(InFolder)
+        P.OnUi(Sub()
+                       With aTransImporterM.FormMain
+                           .filInput.Path = InDir : OSCommon.DataPath = InDir
+                           .lblPath.Text = InDir
+                       End With
+               End Sub)
     End Sub
 
     ''' <summary>
@@ -40,59 +43,67 @@ Public Class FtpTests
 
     <Fact>
     Public Sub FtpDownloadListsDownloadsAndRenamesOnServer()
-        Dim Name As String = Nothing, Reason As String = Nothing
-        Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
-        F.optFTPDispAfterDownloadEach.Checked = True
-        F.optFTPDispRenameFileDone.Checked = True
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
+                   F.optFTPDispAfterDownloadEach.Checked = True
+                   F.optFTPDispRenameFileDone.Checked = True
 
-        Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
+                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
 
-        Assert.Contains(Name, F.lstFTPFileIn.Items.Cast(Of String))
-        Assert.Equal(File.ReadAllText(SrvDir & "ftp/in/" & Name & ".DONE"), File.ReadAllText(Path.Combine(InFolder, Name)))
-        Assert.False(File.Exists(SrvDir & "ftp/in/" & Name))
+                   Assert.Contains(Name, F.lstFTPFileIn.Items.Cast(Of String))
+                   Assert.Equal(File.ReadAllText(SrvDir & "ftp/in/" & Name & ".DONE"), File.ReadAllText(Path.Combine(InFolder, Name)))
+                   Assert.False(File.Exists(SrvDir & "ftp/in/" & Name))
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub SftpDownloadListsDownloadsAndMovesOnServerAfterImport()
-        Dim Name As String = Nothing, Reason As String = Nothing
-        Dim F = SettingsFor(SftpUrl, SrvDir & "sftp/in", SrvDir & "sftp/in/", Name)
-        F.optFTPDispAfterImportEach.Checked = True
-        F.optFTPDispMoveToFolder.Checked = True
-        F.txtDispMoveFileFolder.Text = SrvDir & "sftp/done"
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(SftpUrl, SrvDir & "sftp/in", SrvDir & "sftp/in/", Name)
+                   F.optFTPDispAfterImportEach.Checked = True
+                   F.optFTPDispMoveToFolder.Checked = True
+                   F.txtDispMoveFileFolder.Text = SrvDir & "sftp/done"
 
-        Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
-        Assert.Contains(Name, F.lstFTPFileIn.Items.Cast(Of String))
-        Assert.True(File.Exists(Path.Combine(InFolder, Name)))
-        Assert.True(File.Exists(SrvDir & "sftp/in/" & Name))
+                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
+                   Assert.Contains(Name, F.lstFTPFileIn.Items.Cast(Of String))
+                   Assert.True(File.Exists(Path.Combine(InFolder, Name)))
+                   Assert.True(File.Exists(SrvDir & "sftp/in/" & Name))
 
-        ' As the import's file disposition (frmMain) hands the imported file on.
-        Assert.True(F.DoSFTPFileDispostion({Name}, Nothing, Reason), Reason)
-        Assert.True(File.Exists(SrvDir & "sftp/done/" & Name))
-        Assert.False(File.Exists(SrvDir & "sftp/in/" & Name))
+                   ' As the import's file disposition (frmMain) hands the imported file on.
+                   Assert.True(F.DoSFTPFileDispostion({Name}, Nothing, Reason), Reason)
+                   Assert.True(File.Exists(SrvDir & "sftp/done/" & Name))
+                   Assert.False(File.Exists(SrvDir & "sftp/in/" & Name))
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub FtpWrongPasswordIsReportedAndNothingDownloaded()
-        Dim Name As String = Nothing, Reason As String = Nothing
-        Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
-        F.txtFTPPw.Text = "wrong"
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
+                   F.txtFTPPw.Text = "wrong"
 
-        F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason)
+                   F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason)
 
-        Assert.StartsWith("No Files to download No directory", F.lblMsg.Text)
-        Assert.Contains("530", F.lblMsg.Text)
-        Assert.False(File.Exists(Path.Combine(InFolder, Name)))
+                   Assert.StartsWith("No Files to download No directory", F.lblMsg.Text)
+                   Assert.Contains("530", F.lblMsg.Text)
+                   Assert.False(File.Exists(Path.Combine(InFolder, Name)))
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub SftpWrongPasswordIsReportedAndNothingDownloaded()
-        Dim Name As String = Nothing, Reason As String = Nothing
-        Dim F = SettingsFor(SftpUrl, SrvDir & "sftp/in", SrvDir & "sftp/in/", Name)
-        F.txtFTPPw.Text = "wrong"
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(SftpUrl, SrvDir & "sftp/in", SrvDir & "sftp/in/", Name)
+                   F.txtFTPPw.Text = "wrong"
 
-        F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason)
+                   F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason)
 
-        Assert.StartsWith("No Files to download FTP folder not found", F.lblMsg.Text)
-        Assert.False(File.Exists(Path.Combine(InFolder, Name)))
+                   Assert.StartsWith("No Files to download FTP folder not found", F.lblMsg.Text)
+                   Assert.False(File.Exists(Path.Combine(InFolder, Name)))
+               End Sub)
     End Sub
 End Class

@@ -2,8 +2,8 @@
 ' an XML file holding one element per list record or transaction, each in the shape the SDK
 ' hands back (<CustomerRet>, <InvoiceRet> ...), so a ret object is read straight from it.
 ' A company file that does not exist yet is created with the few records a new company starts
-' with: the receivables, payables and undeposited funds accounts, the Tax and Non sales tax
-' codes, the company record (named after the file) and the preferences.
+' with: the receivables, payables and undeposited funds accounts, the usual payment methods, the
+' Tax and Non sales tax codes, the company record (named after the file) and the preferences.
 Imports System.Globalization
 Imports System.Xml.Linq
 
@@ -37,6 +37,10 @@ Namespace Interop.QBFC16
                                        New String() {"Undeposited Funds", "OtherCurrentAsset"}}
                 Insert(NewList("Account", New XElement("Name", a(0)), New XElement("FullName", a(0)), New XElement("IsActive", "true"),
                                New XElement("Sublevel", 0), New XElement("AccountType", a(1))))
+            Next
+            For Each m As String() In {New String() {"Cash", "Cash"}, New String() {"Check", "Check"}, New String() {"Visa", "Visa"},
+                                       New String() {"MasterCard", "MasterCard"}, New String() {"American Express", "AmericanExpress"}}
+                Insert(NewList("PaymentMethod", New XElement("Name", m(0)), New XElement("IsActive", "true"), New XElement("PaymentMethodType", m(1))))
             Next
             Dim tax As XElement = NewList("SalesTaxCode", New XElement("Name", "Tax"), New XElement("IsActive", "true"), New XElement("IsTaxable", "true"))
             Dim non As XElement = NewList("SalesTaxCode", New XElement("Name", "Non"), New XElement("IsActive", "true"), New XElement("IsTaxable", "false"))

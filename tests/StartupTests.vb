@@ -1,0 +1,40 @@
+' The program's start-up as its users start it (see ProgramFixture): settings folder, licence
+' check ending in the trial, the connection to the package, its lists in the main window.
+<Collection("Program")>
+Public Class StartupTests
+    Private ReadOnly P As ProgramFixture
+
+    Public Sub New(pProgram As ProgramFixture)
+        P = pProgram
+    End Sub
+
+    <Fact>
+    Public Sub StartEndsInTheTrialWithTheCompanysListsLoaded()
+        P.OnUi(Sub()
+                   Assert.True(CommonM.FormMainComplete)
+                   Dim ProdPath As String = Path.Combine(P.Root, "Public", "Documents", "LorveTor", "TransImporter4") & "\"
+                   Assert.Equal(ProdPath.Replace("/", "\"), OSCommon.ProdPath.Replace("/", "\"))
+                   With aTransImporterM.FormMain
+                       ' The licence check ends in the trial it starts by itself, asking only its question.
+                       Assert.True(CommonM.pvTrial)
+                       Assert.Equal({"No:"}, P.Boxes.Select(Function(B) B.Substring(0, 3)))
+                       Assert.Contains("Trial Profile=" & ProgramFixture.Profile & " for " & ProgramFixture.CompanyName, .Text)
+                       ' The program folder copied into the working folder on the first start.
+                       Assert.EndsWith("below folder instead of Program Files or ProgramData (Vista/2008)" & vbCrLf & vbCrLf & OSCommon.ProdPath, .lblMsg.Text)
+                       Assert.Contains("SampleInvoice.csv", .filInput.Items.Cast(Of String))
+                       ' The lists read from the package (customers, vendors and items are bypassed
+                       ' at start by default).
+                       Assert.Equal({"", "Accounts Receivable"}, .cboAccntReceivables.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+                       Assert.Contains(.cboAccnt(0).Items.Cast(Of Object), Function(I) CStr(I).StartsWith("Sales ") AndAlso CStr(I).EndsWith("~Income"))
+                       Assert.Contains(.cboDepositAutoPaymentPM.Items.Cast(Of Object), Function(I) CStr(I).StartsWith("Check ") AndAlso CStr(I).EndsWith("~Check"))
+                   End With
+                   ' The error log (closed as the program closes it after a run) holds the licence
+                   ' check's report and no exception.
+                   CommonM.CloseErrLog()
+                   Dim ErrLog As String = File.ReadAllText(Directory.GetFiles(OSCommon.LogsPath, "Err_*.Log").Single)
+                   CommonM.OpenErrLog("APPEND", True, True, "")
+                   Assert.Contains("CRITICAL" & vbTab & "TransImporter4 is not licensed for " & ProgramFixture.CompanyName, ErrLog)
+                   Assert.DoesNotContain(" Err=", ErrLog)
+               End Sub)
+    End Sub
+End Class
