@@ -673,7 +673,6 @@ L10:
                                     End If
                                     ' Values that are not dates leave the picker unchanged.
                                     If KeyVal <> "" AndAlso IsDate(KeyVal) Then
-                                        Dtm.Text = CDate(KeyVal)
                                         Dtm.Value = CDate(KeyVal)
                                         GoTo L20
                                     Else

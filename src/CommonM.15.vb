@@ -72,7 +72,6 @@ Err_:
                 End If
             Next
             If FNx < 0 Then
-                cnt = UBound(FormsAR)
                 ' A new slot must begin with a form, because GetARCollNdxFromFormName matches on
                 ' item 1 of each collection.
                 If Not TypeOf pCtl Is Form Then CloseWmsg("First ctl is not a form, Ctl=" & pCtl.Name)
@@ -200,11 +199,11 @@ Err_:
         On Error GoTo Err_
         dlmd = InStr(pS, t)
         csvd = InStr(pS, ",")
-        If Trim(FormSettingsBase.cboDLM.Text) <> "" Then
+        If Trim(FormSettings.cboDLM.Text) <> "" Then
             ' A delimiter chosen in settings overrides detection. "[TAB]" matches in any case
             ' because the text is uppercased first. VB Trim strips spaces only, so the tab it
             ' produces survives.
-            I = Trim(Replace(UCase(FormSettingsBase.cboDLM.Text), "[TAB]", t))
+            I = Trim(Replace(UCase(FormSettings.cboDLM.Text), "[TAB]", t))
         Else
             If dlmd > 0 Then I = t
             ' If a line holds both a tab and a comma, the comma wins. If it holds neither, an

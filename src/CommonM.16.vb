@@ -513,6 +513,7 @@ L8:
 
         Fn = pForm.name
 
+        pForm.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         pForm.Hide()
 
         frmMain.BringToFront()
@@ -547,6 +548,7 @@ L6:
         SaveSettings(Nothing)
 
         SetCtls(True)
+        pForm.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         pForm.Hide()
 L0:
         Exit Sub

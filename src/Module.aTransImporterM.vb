@@ -30,10 +30,10 @@ Partial Module aTransImporterM
 
         fnDebug("Do Command Args Entry  args=" & MyCommand, pLevel:=5)
         ' With no "/" in the command line, the whole command is taken as the file path and ArgAR
-        ' is not parsed at all.
+        ' is not parsed at all; the Import= and FTPIMPORT commands are left to Logical_Form_Load.
         T = InStr(1, MyCommand, "/")
         If T = 0 Then
-            FileToImport = MyCommand
+            If UCase(Left(MyCommand, Len(CommandImport))) <> UCase(CommandImport) AndAlso Not UCase(MyCommand).Contains(CommandFTPImport) Then FileToImport = MyCommand
         Else
             For i = 0 To ArgCnt
                 ' Arguments containing "=" are key/value pairs. The keyword is matched

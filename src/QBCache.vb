@@ -213,7 +213,7 @@ Module QBCache
                     If IsDate(TmpIn) Then
                         If IsDate(sTypeStr) Then
                             frmSettingsBase.dtpCacheLastQDate.Value = CDate(TmpIn)
-                            frmSettingsBase.dtpCacheLastQTime.Value = CDate(sTypeStr)
+                            frmSettingsBase.dtpCacheLastQTime.Value = CDate(TmpIn & " " & sTypeStr)
                         End If
                     End If
                 Else
@@ -228,7 +228,7 @@ Module QBCache
                     If IsDate(TmpIn) Then
                         If IsDate(sTypeStr) Then
                             frmSettingsBase.dtpCacheLastQDate.Value = CDate(TmpIn)
-                            frmSettingsBase.dtpCacheLastQTime.Value = CDate(sTypeStr)
+                            frmSettingsBase.dtpCacheLastQTime.Value = CDate(TmpIn & " " & sTypeStr)
                         End If
                     End If
                 End If

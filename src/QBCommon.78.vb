@@ -432,7 +432,7 @@ GoodBye:
     End Function
 
     ''' <summary>
-    ''' Builds the transfer request in RequestMsgSetI without sending it, and returns True once it
+    ''' Builds the transfer request in RequestMsgSetIA without sending it, and returns True once it
     ''' is built; the caller must run DoRequests.
     ''' </summary>
     Public Function TransferInventoryAddSub(ByVal pFrom As String, ByVal pTo As String, Optional ByVal pDate As String = "", Optional ByVal pRefNo As String = "", Optional ByVal pClass As String = "", Optional ByRef pOutReason As String = "") As Boolean
@@ -445,8 +445,8 @@ GoodBye:
 
         Doing = "L"
         ' Clearing first leaves this transfer as the only request in the set.
-        RequestMsgSetI.ClearRequests()
-        TransferInventoryAdd = RequestMsgSetI.AppendTransferInventoryAddRq
+        RequestMsgSetIA.ClearRequests()
+        TransferInventoryAdd = RequestMsgSetIA.AppendTransferInventoryAddRq
         ' Both sites are referenced by full name, so the names must match existing inventory sites
         ' exactly.
         TransferInventoryAdd.FromInventorySiteRef.FullName.SetValue(pFrom)

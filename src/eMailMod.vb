@@ -85,9 +85,6 @@ L1:
                 smtpClient.EnableSsl = pSSLEnabled
                 nc.UserName = pUserID
                 nc.Password = pPW
-                ' This has to come before Credentials is set, because setting it afterwards would
-                ' replace the login with the default Windows credentials.
-                smtpClient.UseDefaultCredentials = True
                 smtpClient.Credentials = nc
                 smtpClient.Send(eMail)
                 eMail.Dispose()
@@ -102,6 +99,9 @@ L1:
                 pOutReason = pOutReason & " " & Ex.InnerException.Message
             End If
             If MyTesting = True Then Stop
+            ' Alerts go off first, as in DoSendEmailFromSettings: the report below would otherwise
+            ' send an alert of its own and fail the same way again.
+            FormMain.chkAlertEmailActive.Checked = False
             DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & InCntWorkingOn & vbTab & TheName & vbTab & pOutReason, "YES to continue, NO to terminate", vbYesNo, 7, False, False, True, False, Nothing)
         End Try
 ' The early checks jump here, skipping the send.

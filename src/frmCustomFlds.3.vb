@@ -145,6 +145,7 @@ cerr:
 		' iniChanged is set before each save from this screen.
 		iniChanged = True
 		Call SaveSettings(Nothing, False, "", "", True, True, 5, "")
+		Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Me.Hide()
 		Exit Sub
 
@@ -158,6 +159,7 @@ cerr:
 
 	Private Sub cmdReturn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReturn.Click
 
+		Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Me.Hide()
 		Exit Sub
 

@@ -318,6 +318,7 @@ Err_Handler:
                 If WriteCtlCollectionSub(Hh) = False Then
                     fnDebug("Do Cmd Download All Write Ctls failed" & Hh, 5, False, True, True, False, False, False, 2000000, 0, "")
                 End If
+                Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
                 Me.Hide()
             End If
             ' This is also reached when the listing fails (the branch just above), so False comes

@@ -57,6 +57,7 @@ Friend Class frmInternal
     Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click
         iniChanged = True
         SaveSettings(Nothing, False, "", "", True, True, 5, "")
+        Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         Me.Hide()
     End Sub
 
@@ -66,6 +67,7 @@ Friend Class frmInternal
 
     Private Sub cmdReturn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReturn.Click
         ' Only hides, so edits stay on the form but nothing is saved.
+        Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         Me.Hide()
     End Sub
 

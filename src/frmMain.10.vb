@@ -479,6 +479,7 @@ ErrorHandler:
             Exit Sub
         End If
         lblMsg.Text = "File Selected " & filInput.Path & "\" & filInput.Items(i)
+        frmMapping.Show()
     End Sub
     Private Sub lstOptSettingsPremier_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstOptSettingsPremier.SelectedIndexChanged
         Dim i As Short

@@ -74,6 +74,9 @@ derr:
 		Call SetCtls(False, "")
 		lblMsg.Text = "Getting customers from QuickBooks"
 		ef = ""
+		' Emptied first as the start's list load does, so a second load does not list each twice.
+		cboCustomer(0).Items.Clear() : cboCustomer(0).Items.Add("") : cboCustomer(1).Items.Clear() : cboCustomer(1).Items.Add("")
+		CheckCustomerBounds(True, 100, 100, -9)
 		If Not GetCustomersPopulateCBOs(ef) Then
 			L = L
 		End If
@@ -328,14 +331,14 @@ FYI:
 			mods = Replace(mods, ProfOld, ProfNew)
 			If retB = 7 Then Exit Try 'No
 			' An existing profile is never overwritten.
-			If My.Computer.FileSystem.FileExists(profPath & ProfNew & ".apf") Then
+			If My.Computer.FileSystem.FileExists(profPath & ProfNew & ".Apf") Then
 				MsgBox("Profile already exists for " & ProfNew) : Exit Try
 			End If
 
 			' The old entry leaves the combo before the new file is written. The new name is
 			' appended at the end of the list, not put back in the old position.
 			cboProfiles.Items.RemoveAt(cboProfiles.SelectedIndex)
-			My.Computer.FileSystem.WriteAllText(profPath & ProfNew & ".apf", mods, False)
+			My.Computer.FileSystem.WriteAllText(profPath & ProfNew & ".Apf", mods, False)
 			ProfileName = ProfNew
 			cboProfiles.Items.Add(ProfNew)
 

@@ -288,13 +288,13 @@ Partial Friend Class frmMain
             ", warnings=" & Format(TheCountsAR(1), "0") & ", File=" & aTransImporterM.InputFFn
 
             ' Retries the file disposition until it finishes or retB becomes 2. A True result from
-            ' DoFileDisp goes to DidErr. Error 70 shows a prompt and then loops to try again.
+            ' DoFileDisp goes to DispDone. Error 70 shows a prompt and then loops to try again.
             ' Error 53 never retries.
             Do
                 If FileDispDone Then
                     GoTo DispDone
                 ElseIf DoFileDisp(Env, Brief, pOutReason) Then
-                    GoTo DidErr
+                    GoTo DispDone
                 ElseIf retB = 2 OrElse bStop OrElse DoingMonitorRun Then
                     GoTo DispDone
                 Else

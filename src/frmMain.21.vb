@@ -743,7 +743,7 @@ Partial Friend Class frmMain
                         If invItemSiteFld <> invItemSiteFldNxt OrElse transItemSiteFld <> transItemSiteFldNxt OrElse TheDate <> strOrgTranDateFldNxt OrElse TheRefNo <> strOrgRefNoFldNxt Then
                             bLastItemSame = True
                         End If
-                        If Not TransferInventoryLineAddSub(Item, ValDecSymFun(TrnsLineQty, ""), invItemSiteFld, transItemSiteFld, TheDate, TheRefNo, False, "") Then
+                        If Not TransferInventoryLineAddSub(Item, ValDecSymFun(TrnsLineQty, ""), invItemSiteFld, transItemSiteFld, TheDate, TheRefNo, bLastItemSame, "") Then
                             GoTo Do_InventoryStuffExit
                         Else
                             GoTo NextLine

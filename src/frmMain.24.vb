@@ -130,7 +130,7 @@ Partial Friend Class frmMain
                                     CommonM.HdrFlds(ColPos) = Trim(ExcelStuffM.War(1, ColPos))
                                 Next ColPos
                                 CommonM.WhereAT = "After Excel Open Where"
-                                aTransImporterM.HdrRowFlds = CommonM.VB6CopyArray(CommonM.HdrFlds)
+                                CommonHeadingsM.DoSetHdrFlds(CommonM.HdrFlds)
                             End If
                         End If
                     End If

@@ -203,7 +203,7 @@ Partial Friend Class frmMain
                         End If
 
 
-                        ParseCSV(C, nxtFlds, TheDlm)
+                        ParseCSV(C, nxtFlds, TheDlm, True, 90, True, 1)
 
                         InCnt += 1
                         Row = InCnt
@@ -359,7 +359,7 @@ Partial Friend Class frmMain
                                 End If
                             End If
 
-                            ParseCSV(C, nxtFlds, TheDlm)
+                            ParseCSV(C, nxtFlds, TheDlm, True, 90, True, 1)
 
 
                         End If

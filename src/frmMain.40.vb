@@ -49,6 +49,7 @@ Partial Friend Class frmMain
         X = False
         CommonM.retB = 0
         pOutReason = ""
+        qbCommon.ThisItemNdx = -999
 
         Try
             CommonM.fnDebug("Do Purchase Trans entry ", 5, False, True, True, False, False, False, 2000000, 0, "")

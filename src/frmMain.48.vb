@@ -315,7 +315,9 @@ SkipReQuery:
                 ElseIf TrnsBalAmtAR(BillIndex) < Convert.ToDouble(RemainingDollarAmt) Then
                     s = "DBPGBbNFV - PayAmt (" & RemainingDollarAmt & ") < Bill OpenBal (" & TrnsBalAmtAR(BillIndex) & ") pay just Open Amt  Name=" & TheName & " Ref=" & pRefNo
                     fnDebug(s, 5, False, True, True, False, False, False, 2000000, 0, "")
-                ElseIf TrnsBalAmtAR(BillIndex) < Convert.ToDouble(RemainingDollarAmt) Then
+                    FndOpenAmt = TrnsBalAmtAR(BillIndex)
+                    FndAmtStr = FndOpenAmt.ToString(qbCommon.FormatAmtC)
+                ElseIf TrnsBalAmtAR(BillIndex) >= Convert.ToDouble(RemainingDollarAmt) Then
                     FndOpenAmt = RemainingDollarAmt
                     FndAmtStr = FndOpenAmt.ToString(qbCommon.FormatAmtC)
                 End If

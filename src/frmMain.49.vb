@@ -170,10 +170,13 @@ L0:
             fnDebug(Msg)
             If MainComplete = False Then pOutReason = "Main not complete" : GoTo l0
 
-            chkFolderMonitoringActive.Checked = True
+            ' Set through CheckState so that its CheckStateChanged handler (which starts the watcher
+            ' or the timer) runs under Mono too.
+            chkFolderMonitoringActive.CheckState = CheckState.Checked
             If chkFolderMonitoringActive.Checked = False Then GoTo l0 'disabled
             If FSW.EnableRaisingEvents = True OrElse Timer1.Enabled = True Then
                 lblMsg.Text = "Folder Monitoring has been set to " & txtFolderMonitoringSecs.Text & " secs "
+                monitorInterval = Timer1.Enabled
 
             Else
                 If chkFolderMonitoringActive.Checked = False Then

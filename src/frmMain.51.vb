@@ -321,9 +321,10 @@ SkipIt:
             ' when no option matches.
             FormInternal.optTempSalesNone.Checked = True ' as default.
             FormInternal.optTempPurchaseNeither.Checked = True ' as default.
-            chkTempAR(5) = 0            '0=NO, 1=yes, 2 = blank
-            chkTempAR(15) = 0 '2015 addition to fold estimate
+            chkTempAR(5) = 0 : FormInternal.Chks(5).Checked = False : Chks(5).Checked = False '0=NO, 1=yes, 2 = blank
+            chkTempAR(15) = 0 : FormInternal.Chks(15).Checked = False '2015 addition to fold estimate
             FormInternal.optTempOtherNone.Checked = True ' as default.
+            FormInternal.optTempCreditCardNone.Checked = True ' as default.
             DoingTrns = ""
             DoingTrnsNdx = -10
             If optInvoice.Checked Then

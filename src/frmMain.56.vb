@@ -144,7 +144,7 @@ Partial Friend Class frmMain
             ' vendor.
             qbCommon.VendorRet = qbCommon.Response.Detail
             'put the written stuff into the existing Log.
-            DoWriteLog(qbCommon.VendorName, , , , "Vendor", qbCommon.ListID, , "Added")
+            DoWriteLog(sName, , , , "Vendor", qbCommon.ListID, , "Added")
             ' A custom-field failure aborts only on a cancel (retB = 2). Otherwise the vendor
             ' still counts as added.
             If DoCustomFldsLists(qbCommon.VendorRet, pOutReason) = False Then

@@ -23,6 +23,8 @@ Partial Friend Class frmMain
         Dim cItemType As String
         Dim cErr As String = ""
         Dim cStAns As String = ""
+        ' The row's own description, put back at the end: the one built below is the new item's.
+        Dim DescRow As String = Desc
         Try
 
             Tmp = "Pre Add The Item/Type/pTaxCode/Taxable " & pItem & "/" & pItemType & "/" & pTaxCode & "/" & pTaxable & " AI" & pAI & " AE=" & pAE & " AC=" & pAC & " AA=" & pAA
@@ -354,6 +356,7 @@ Partial Friend Class frmMain
         End Try
 ' Every path, including cancel and skip, ends here and logs the result.
 RoutExit:
+        Desc = DescRow
         Tmp = "Add the Item Exit " & bRetB & " " & pOutReason & " item=" & pItem
         CommonM.fnDebug(Tmp, 5, False, True, True, False, False, False, 2000000, 0, "")
         Return bRetB

@@ -319,9 +319,9 @@ ErrHandler:
                 LabelUpdate(lblMsgCurr, "FTP Download and Import complete (Folder Monitor) " & Now.ToString("yyyy-MM-dd HH:mm:ss"), True, False, 5)
             Else
                 ' A blank pFFn selects every listed file; otherwise only the first whose full path
-                ' matches, ignoring case.
+                ' matches, ignoring case and the kind of slash (the watcher's paths use "/" under Mono).
                 For iNdx = 0 To filInput.Items.Count - 1
-                    If pFFn = "" OrElse UCase(pFFn) = UCase(filInput.Path & "\" & filInput.Items(iNdx)) Then
+                    If pFFn = "" OrElse UCase(Replace(pFFn, "/", "\")) = UCase(Replace(filInput.Path & "\" & filInput.Items(iNdx), "/", "\")) Then
                         filInput.SetSelected(iNdx, True)
                         If pFFn <> "" Then Exit For
                     End If

@@ -213,7 +213,7 @@ ErrorHandler:
                     WhereAT = "After Excel Open Where"
 
                     'make another copy incase csv opened by Excel
-                    HdrRowFlds = VB6CopyArray(HdrFlds)
+                    DoSetHdrFlds(HdrFlds)
                 End If
 
                 ' When the sort fails, any answer except Cancel (2) continues with the unsorted

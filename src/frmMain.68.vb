@@ -251,13 +251,13 @@ Partial Friend Class frmMain
     End If
 
     II = II
-    ' For plain FTP the file list is replaced by the downloaded names, all selected; for an SFTP
-    ' URL the current list and selection are kept.
+    ' For plain FTP the file list is replaced by the downloaded (checked) names, all selected; for
+    ' an SFTP URL the current list and selection are kept.
     If Not FormFTPSettings.txtFTPURL.Text.ToLower.StartsWith("sftp.") AndAlso Not FormFTPSettings.txtFTPURL.Text.ToLower.StartsWith("sftp:") Then
 
       Me.filInput.Items.Clear()
-      For II = 0 To FormFTPSettings.lstFTPFileIn.Items.Count - 1
-        Me.filInput.Items.Add(FormFTPSettings.lstFTPFileIn.Items(II).ToString)
+      For II = 0 To FormFTPSettings.lstFTPFileIn.CheckedItems.Count - 1
+        Me.filInput.Items.Add(FormFTPSettings.lstFTPFileIn.CheckedItems(II).ToString)
         Me.filInput.SetSelected(II, True)
       Next
     End If

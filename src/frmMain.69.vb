@@ -429,15 +429,15 @@ ExitPoint:
     End Sub
 
     Private Sub cmdGoToCustomFldLooks_Click(sender As Object, e As EventArgs) Handles cmdGoToCustomFldLooks.Click
-        FormCustomFlds.ssTab1.SelectedTab = FormCustomFlds._SSTab1_TabPage1
+        FormCustomFlds.StartTabNo = 1
         V = FormCustomFlds._SSTab1_TabPage1
         If FormCustomFlds.Visible Then
-            FormSettings.BringToFront()
+            FormCustomFlds.BringToFront()
         Else
-            With FormSettings
+            With FormCustomFlds
                 Dim SettingsStr As String = ""
-                If .Logical_Form_Load(Nothing, SettingsStr) Then
-                    FormSettings.ShowDialog()
+                If .Logical_Form_Load(SettingsStr) Then
+                    FormCustomFlds.ShowDialog()
                 End If
             End With
         End If
@@ -502,6 +502,9 @@ ExitPoint:
             End If
             If DoCloseThenOpenQB(OutReason, lblMsg.Text) Then
                 lblMsg.Text = "QuickBooks opened company=" & QBCompanyName & " file=" & QBCompanyFileNameCurr
+                ' The tabs and controls the close disabled are enabled again.
+                SSTab1.Enabled = True
+                SetCtls(True, "")
             End If
         End If
     End Sub

@@ -167,7 +167,7 @@ Partial Friend Class frmMain
                         ' pass of the row loop moves it into Flds. The header is always taken from
                         ' the first line here, whatever txtRowHeader says.
                         S = InputTextStream.ReadLine
-                        Call ParseCSV(S, nxtFlds, TheDlm, , , True, , OutKnt, , )
+                        Call ParseCSV(S, nxtFlds, TheDlm, , , True, 1, OutKnt, , )
                         If I = 1 Then ' get hdr if necessary
                             HdrFlds = nxtFlds.Clone
                             hdrUCFlds = HdrFlds.Clone
@@ -330,7 +330,7 @@ Partial Friend Class frmMain
                                 End If
                             End If
 
-                            Call ParseCSV(S, nxtFlds, TheDlm, True, , True, , , , )
+                            Call ParseCSV(S, nxtFlds, TheDlm, True, , True, 1, , , )
                             InCnt = InCnt + 1
                             ' Row is set to the number of lines read, which also moves the For
                             ' counter. InCntWorkingOn is one less because Flds holds the line read

@@ -445,6 +445,7 @@ L1:
                         InFile = LineInput(FileNo)
                     Next i
                     ParseCSV(InFile, Flds, sep, True, 90, True, 1, ColumnCount, True, "")
+                    iFlds = ColumnCount
                     If FileNo > 0 Then
                         FileClose(FileNo)
                     End If

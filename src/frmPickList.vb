@@ -50,6 +50,7 @@ Public Class frmPickList
         End If
 
         ' Hiding rather than closing keeps this instance alive for reuse.
+        Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         Me.Hide()
 
     End Sub
@@ -72,6 +73,7 @@ Public Class frmPickList
         '1.	Adding a button to the pick fm that has a meaning of “OK, let me just enter this tran
         '2.	 on this fm with no value in the cbo field.”     In this case, it should close the pick fm
         ' as usual, but no automated value should go into cbo.
+        Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         Me.Hide()
     End Sub
     Private Sub cmdRefreshFromQB_Click(sender As Object, e As EventArgs) Handles cmdRefreshFromQB.Click

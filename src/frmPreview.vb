@@ -293,6 +293,7 @@ ErrorHandler:
                         ' row 5 the address is "A1:" + ColNames(5) + "5".
                         MyWSLoc = ("A") + FormMain.txtRowHeader.Text + (":") + ColNames(iCols) + CStr(MyRowStart)
                         War = MyWS.Range(MyWSLoc).Value
+                        If TrnsFlds Is Nothing Then ReDim TrnsFlds(War.GetLength(1))
                         For j = 1 To War.GetLength(1) 'get Hdrs
                             TrnsFlds(j) = War(1, j)
                         Next

@@ -99,6 +99,7 @@ Partial Friend Class frmSettings
 		
 		' Hide rather than Close, so the form instance and its control values remain for the next
 		' Show.
+		Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Me.Hide()
 		
 	End Sub

@@ -9,6 +9,7 @@ Partial Friend Class frmSettings
 	Private Sub cmdItemJunpToCustomFlds_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdItemJunpToCustomFlds.Click
 		' Hidden first, so only the custom fields dialog is on screen. This handler does not show
 		' this form again.
+		DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Hide()
 		Dim ri As Boolean = frmCustomFlds.Logical_Form_Load("")
 		' The dialog opens only when its load reports success.
@@ -200,6 +201,7 @@ derr:
     End Sub
 	
 	Private Sub cmdReturn_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdReturn.Click
+		DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Hide()
 	End Sub
 	

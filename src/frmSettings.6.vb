@@ -114,6 +114,7 @@ Partial Friend Class frmSettings
         FormMain.SSTab1.SelectTab(FormMain.TabSettings)
         ' The outer settings tab is selected first, then the inner control tab inside it.
         FormMain.TabControlSettings.SelectTab(FormMain.tabPControl)
+        Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         Me.Hide()
     End Sub
 

@@ -21,10 +21,12 @@ Partial Friend Class frmSettingsBase
 		iniChanged = True
 		SaveSettings(Nothing, False, "", "", True, True, 5, "")
 		' Hide keeps the form and its control values for the next Show.
+		Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Me.Hide()
 	End Sub
 
 	Private Sub cmdReturn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReturn.Click
+		Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Me.Hide()
 	End Sub
 	
@@ -145,6 +147,7 @@ Partial Friend Class frmSettingsBase
 			' BringToFront branch does not wait.
 			FormSettings.ShowDialog()
 		End If
+		Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
 		Me.Hide()
 	End Sub
 End Class

@@ -48,7 +48,6 @@ PopulateListOfsErr:
 	End Sub
     Private Sub DesignerExtensions()
         PopulateListOFs()
-        AddDLMCtls()
 
     End Sub
     Private Sub cmdCacheTransRptWrite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCacheTransRptWrite.Click

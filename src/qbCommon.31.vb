@@ -125,10 +125,11 @@ ErrHand:
                 retB = 2
                 GoTo OutTrans
             End If
-            ' An empty auto-apply value defaults to TRUE. Any other value must match TRUE, False
-            ' or BYTXNID exactly, including case, or the row is rejected and the function returns
-            ' False.
+            ' An empty auto-apply value defaults to TRUE. Any other value must match TRUE (in any
+            ' case, as a Boolean True passed here reads "True"), False or BYTXNID, or the row is
+            ' rejected and the function returns False.
             If Not pAutoApply = "" Then
+                If UCase(pAutoApply) = AutoApplyTrue Then pAutoApply = AutoApplyTrue
                 If Not ((pAutoApply = AutoApplyTrue) OrElse (pAutoApply = AutoApplyByTxnId) OrElse (pAutoApply = AutoApplyFalse)) Then
                     pOutReason = "Invalid Auto Apply Value " & pAutoApply
                     GoTo OutTrans

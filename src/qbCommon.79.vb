@@ -31,9 +31,9 @@ Partial Module qbCommon
             GoTo GetOut_
         End If
 
-        ' The transfer goes through the I-suffixed message sets, so requests queued in the shared
+        ' The transfer goes through the IA-suffixed message sets, so requests queued in the shared
         ' RequestMsgSet are left alone.
-        TransferInventoryLineAddSub = qbDoRequest("Inventory Transfer " & pItem, , RequestMsgSetI, ResponseMsgSetI)
+        TransferInventoryLineAddSub = qbDoRequest("Inventory Transfer " & pItem, , RequestMsgSetIA, ResponseMsgSetIA)
         If TransferInventoryLineAddSub = True Then
             ' TheCountsAR(4) is increased once per transfer request sent, not once per line.
             TheCountsAR(4) += 1

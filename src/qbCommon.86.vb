@@ -499,7 +499,7 @@ PROC_EXIT:
 
             ' The ListID is read from the last response in the list; there is only one request in
             ' this set.
-            AccountRetD = Response.Detail
+            AccountRetD = Response.Detail : AccountRet = AccountRetD
             If AccountRetD Is Nothing Then
                 DebugStr = "Account Add Sub - My Accnt Ret is nothing  "
                 fnDebug(DebugStr)

@@ -295,13 +295,11 @@ Partial Module qbCommon
             ' The index array maps fixed slots to column positions: 0 name, 1 num, 2 date, 3
             ' amount, 4 open balance, 5 trans #, 6 due date, 7 original amount, 8 account. Slot 9
             ' holds the last title index.
-            ReDim pRepTitleNdxAR(RepTitleAR.Length - 1)
-            ' Slot 9 needs at least ten entries in the title array. With fewer, this line throws
-            ' and the catch reports the failure.
-            pRepTitleNdxAR(9) = RepTitleAR.Length - 1
+            ReDim pRepTitleNdxAR(9)
+            pRepTitleNdxAR(9) = pRepTitleAR.Length - 1
             Dim iRepSeq As Integer = -1
             Dim lRepTitle As String
-            For Each lRepTitle In RepTitleAR
+            For Each lRepTitle In pRepTitleAR
                 iRepSeq = iRepSeq + 1
                 If lRepTitle IsNot Nothing Then
                     ' Trimming and upper-casing let "Name", " name " and "NAME" all match. If two

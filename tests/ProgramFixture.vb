@@ -20,6 +20,8 @@ Public Class ProgramFixture
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath, "ti4-test-" & Guid.NewGuid.ToString("N").Substring(0, 8))
     ''' <summary>Each message box the start showed, with the answer given: "No:" or "Yes:" and its text.</summary>
     Public ReadOnly Boxes As New List(Of String)
+    ''' <summary>The boxes, the status line and the error log as the start left them.</summary>
+    Public StartBoxes As String(), StartMessage As String, StartErrLog As String
     Private UiThread As Thread
     Private Ui As Control
 
@@ -38,17 +40,8 @@ Public Class ProgramFixture
         SetEnv("MONO_REGISTRY_PATH", "registry")
         Microsoft.Win32.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows NT\CurrentVersion", "ProductName", "Windows 10 Pro")
         Microsoft.Win32.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows NT\CurrentVersion", "CurrentVersion", "6.3")
-        ' The company the stand-in has open, with an income account of its own.
+        ' The company the stand-in has open (a new one, named after its file).
         SetEnv("QBFC16_COMPANY_FILE", CompanyName & ".xml")
-        Dim Session As New Interop.QBFC16.QBSessionManager
-        Session.BeginSession("", Interop.QBFC16.ENOpenMode.omDontCare)
-        Dim Rs = Session.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-            "<AccountAddRq><AccountAdd><Name>Sales</Name><AccountType>Income</AccountType></AccountAdd></AccountAddRq>" &
-            "</QBXMLMsgsRq></QBXML>")
-        Session.EndSession()
-        For I As Integer = 0 To Rs.ResponseList.Count - 1
-            If Rs.ResponseList.GetAt(I).StatusCode <> 0 Then Throw New InvalidOperationException("Company not set up: " & Rs.ToXMLString)
-        Next
 
         Dim Ready As New ManualResetEventSlim
         UiThread = New Thread(Sub()
@@ -112,7 +105,89 @@ Public Class ProgramFixture
             Application.DoEvents()
             Thread.Sleep(20)
         Loop
+        StartBoxes = Boxes.ToArray
+        StartMessage = aTransImporterM.FormMain.lblMsg.Text
+        StartErrLog = ReadErrLog()
     End Sub
+
+    ''' <summary>The error log, read closed as the program closes it after a run; on the program's thread.</summary>
+    Private Shared Function ReadErrLog() As String
+        CommonM.CloseErrLog()
+        ReadErrLog = File.ReadAllText(Directory.GetFiles(OSCommon.LogsPath, "Err_*.Log").Single)
+        CommonM.OpenErrLog("APPEND", True, True, "")
+    End Function
+
+    Public Function ErrLog() As String
+        Dim Text As String = Nothing
+        OnUi(Sub() Text = ReadErrLog())
+        Return Text
+    End Function
+
+    ''' <summary>
+    ''' Loads the settings of the sample pSample (its button's caption) from Load Samples, writes
+    ''' pLines to pFolder\pName and picks it as Browse does, applies pSet (and later pReset) to the
+    ''' settings, and runs Go Import. Items the import adds need the income account of the settings
+    ''' form. The trial counts the files a run of the program imports: each import here counts as
+    ''' the first of a fresh start and leaves the count of the shared program as it was. The file
+    ''' list and these settings are put back as they were.
+    ''' </summary>
+    Public Function Import(pFolder As String, pName As String, pSample As String, pLines As String(), Optional pSet As Action = Nothing, Optional pReset As Action = Nothing) As Boolean
+        Directory.CreateDirectory(pFolder)
+        File.WriteAllLines(Path.Combine(pFolder, pName), pLines)
+        Dim Done As Boolean
+        OnUi(Sub()
+                 Dim F = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples
+                 F.Show()
+                 F.OptsTrans.Single(Function(O) O.Text = pSample).Checked = True
+                 F.cmdLoadAndReturn.PerformClick()
+                 With aTransImporterM.FormMain
+                     Dim WasPath As String = .filInput.Path, WasPattern As String = .filInput.Pattern, WasDataPath As String = OSCommon.DataPath
+                     Dim WasIncome As String = aTransImporterM.FormSettings.cboAccntIncome.Text
+                     Dim WasNotConsolidated As Boolean = .chkConsolidatedInputNO.Checked
+                     Dim WasTrialCnt As Short = CommonM.pvTrialCnt
+                     .filInput.Path = pFolder & "\" : OSCommon.DataPath = pFolder & "\"
+                     .filInput.Pattern = "*.csv"
+                     .filInput.SetSelected(.filInput.Items.IndexOf(pName), True)
+                     aTransImporterM.FormSettings.cboAccntIncome.Text = "Sales"
+                     CommonM.pvTrialCnt = 0
+                     Try
+                         If pSet IsNot Nothing Then pSet()
+                         Done = .DoCmdGo()
+                     Finally
+                         If pReset IsNot Nothing Then pReset()
+                         CommonM.pvTrialCnt = WasTrialCnt
+                         aTransImporterM.FormSettings.cboAccntIncome.Text = WasIncome
+                         .chkConsolidatedInputNO.Checked = WasNotConsolidated
+                         .filInput.Path = WasPath : .filInput.Pattern = WasPattern : OSCommon.DataPath = WasDataPath
+                     End Try
+                 End With
+             End Sub)
+        Return Done
+    End Function
+
+    ''' <summary>The records of this kind in the stand-in's company file (InvoiceRet, BillRet, CustomerRet ...).</summary>
+    Public Function Records(pKind As String) As IEnumerable(Of Xml.Linq.XElement)
+        Dim CompanyFile As String = Nothing
+        OnUi(Sub()
+                 qbCommon.QBOpen()
+                 CompanyFile = qbCommon.QBCompanyFileNameCurr
+             End Sub)
+        Return Xml.Linq.XDocument.Load(CompanyFile).Root.Elements(pKind & "Ret")
+    End Function
+
+    Public Function Txn(pKind As String, pRefNo As String) As Xml.Linq.XElement
+        Return Records(pKind).Single(Function(T) CStr(T.Element("RefNumber")) = pRefNo)
+    End Function
+
+    ''' <summary>The lines of one tab of the import results window.</summary>
+    Public Function Results(pTab As String) As String()
+        Dim Items As String() = Nothing
+        OnUi(Sub()
+                 Dim Tab = aTransImporterM.FormImportResults.SSTab1.TabPages.Cast(Of TabPage).Single(Function(T) T.Text = pTab)
+                 Items = CType(Tab.Controls(0), ListBox).Items.Cast(Of Object).Select(Function(I) CStr(I)).ToArray
+             End Sub)
+        Return Items
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Try

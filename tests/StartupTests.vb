@@ -17,10 +17,10 @@ Public Class StartupTests
                    With aTransImporterM.FormMain
                        ' The licence check ends in the trial it starts by itself, asking only its question.
                        Assert.True(CommonM.pvTrial)
-                       Assert.Equal({"No:"}, P.Boxes.Select(Function(B) B.Substring(0, 3)))
+                       Assert.Equal({"No:"}, P.StartBoxes.Select(Function(B) B.Substring(0, 3)))
                        Assert.Contains("Trial Profile=" & ProgramFixture.Profile & " for " & ProgramFixture.CompanyName, .Text)
                        ' The program folder copied into the working folder on the first start.
-                       Assert.EndsWith("below folder instead of Program Files or ProgramData (Vista/2008)" & vbCrLf & vbCrLf & OSCommon.ProdPath, .lblMsg.Text)
+                       Assert.EndsWith("below folder instead of Program Files or ProgramData (Vista/2008)" & vbCrLf & vbCrLf & OSCommon.ProdPath, P.StartMessage)
                        Assert.Contains("SampleInvoice.csv", .filInput.Items.Cast(Of String))
                        ' The lists read from the package (customers, vendors and items are bypassed
                        ' at start by default).
@@ -28,13 +28,9 @@ Public Class StartupTests
                        Assert.Contains(.cboAccnt(0).Items.Cast(Of Object), Function(I) CStr(I).StartsWith("Sales ") AndAlso CStr(I).EndsWith("~Income"))
                        Assert.Contains(.cboDepositAutoPaymentPM.Items.Cast(Of Object), Function(I) CStr(I).StartsWith("Check ") AndAlso CStr(I).EndsWith("~Check"))
                    End With
-                   ' The error log (closed as the program closes it after a run) holds the licence
-                   ' check's report and no exception.
-                   CommonM.CloseErrLog()
-                   Dim ErrLog As String = File.ReadAllText(Directory.GetFiles(OSCommon.LogsPath, "Err_*.Log").Single)
-                   CommonM.OpenErrLog("APPEND", True, True, "")
-                   Assert.Contains("CRITICAL" & vbTab & "TransImporter4 is not licensed for " & ProgramFixture.CompanyName, ErrLog)
-                   Assert.DoesNotContain(" Err=", ErrLog)
+                   ' The error log holds the licence check's report and no exception.
+                   Assert.Contains("CRITICAL" & vbTab & "TransImporter4 is not licensed for " & ProgramFixture.CompanyName, P.StartErrLog)
+                   Assert.DoesNotContain(" Err=", P.StartErrLog)
                End Sub)
     End Sub
 End Class

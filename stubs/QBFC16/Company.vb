@@ -2,8 +2,8 @@
 ' an XML file holding one element per list record or transaction, each in the shape the SDK
 ' hands back (<CustomerRet>, <InvoiceRet> ...), so a ret object is read straight from it.
 ' A company file that does not exist yet is created with the few records a new company starts
-' with: the receivables, payables and undeposited funds accounts, the usual payment methods, the
-' Tax and Non sales tax codes, the company record (named after the file) and the preferences.
+' with: the receivables, payables, undeposited funds and sales income accounts, the usual payment
+' methods, the Tax and Non sales tax codes, the company record (named after the file) and the preferences.
 Imports System.Globalization
 Imports System.Xml.Linq
 
@@ -34,7 +34,7 @@ Namespace Interop.QBFC16
 
         Private Sub Seed(ByVal pName As String)
             For Each a As String() In {New String() {"Accounts Receivable", "AccountsReceivable"}, New String() {"Accounts Payable", "AccountsPayable"},
-                                       New String() {"Undeposited Funds", "OtherCurrentAsset"}}
+                                       New String() {"Undeposited Funds", "OtherCurrentAsset"}, New String() {"Sales", "Income"}}
                 Insert(NewList("Account", New XElement("Name", a(0)), New XElement("FullName", a(0)), New XElement("IsActive", "true"),
                                New XElement("Sublevel", 0), New XElement("AccountType", a(1))))
             Next

@@ -253,15 +253,15 @@ Namespace Interop.QBFC16
         rtItemSalesTaxGroupQueryRs = 10
         rtItemSitesQueryRs = 11
         rtPaymentMethodQueryRs = 12
-        rtPreferencesQueryRs = 13
         rtSalesRepQueryRs = 14
         rtTemplateQueryRs = 15
-        ' responses the program tells apart by these numbers (qbCommon.13, qbCommon.38, qbCommonV14)
+        ' responses the program tells apart by these numbers (qbCommon.13, qbCommon.38, qbCommon.5, qbCommonV14)
         rtShipMethodQueryRs = 1036
         rtSalesReceiptAddRs = 1043
         rtCreditMemoAddRs = 1072
         rtInvoiceAddRs = 1088
         rtEstimateAddRs = 1104
+        rtPreferencesQueryRs = 1106
         rtSalesOrderAddRs = 1155
     End Enum
 

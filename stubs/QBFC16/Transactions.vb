@@ -1,10 +1,11 @@
 ' Stand-in for the accounting package (the host program behind the SDK): what it works out for
 ' transactions. Lines get their TxnLineID and their amount (quantity times rate, the rate taken
-' from the item when the line has none); a group line gets the items of its group. Totals,
-' sales tax from the tax item's rate, balances and paid flags follow from the lines and from the
-' transactions linked to them: a payment applied to an invoice or bill, a credit applied to an
-' invoice, an invoice made from a sales order. Every link is kept on both transactions, so a
-' balance is worked out again whenever a transaction on either side is added, changed or deleted.
+' from the item when the line has none, plus an estimate line's markup); a group line gets the
+' items of its group. Totals, sales tax from the tax item's rate, balances and paid flags follow
+' from the lines and from the transactions linked to them: a payment applied to an invoice or
+' bill, a credit applied to an invoice, an invoice made from a sales order (which gets the
+' order's open lines). Every link is kept on both transactions, so a balance is worked out again
+' whenever a transaction on either side is added, changed or deleted.
 Imports System.Globalization
 Imports System.Xml.Linq
 
@@ -36,10 +37,28 @@ Namespace Interop.QBFC16
                 Dim last As Double = c.RecordsOf({pKind}).Where(Function(r) r IsNot pRet).Select(Function(r) Val(Text(r, "RefNumber"))).DefaultIfEmpty(0).Max()
                 pRet.Add(New XElement("RefNumber", CLng(last) + 1))
             End If
+            LinesFromLinked(c, pKind, pRet)
             Lines(c, pKind, pRet)
             Link(c, pKind, pRet)
             Totals(c, pKind, pRet)
             Stock(c, pKind, pRet)
+        End Sub
+
+        ''' <summary>
+        ''' A sales transaction made from the whole of another (an invoice from a sales order or
+        ''' estimate named in LinkToTxnID) gets that one's lines, with the quantities not yet invoiced.
+        ''' </summary>
+        Private Sub LinesFromLinked(ByVal c As Company, ByVal pKind As String, ByVal pRet As XElement)
+            If Not SalesKinds.Contains(pKind) Then Return
+            For Each id As XElement In pRet.Elements("LinkToTxnID")
+                Dim source As XElement = FindTxn(c, Requests.TxnKinds, id.Value)
+                For Each line As XElement In source.Elements().Where(Function(e) IsLine(e) AndAlso e.Element("ItemRef") IsNot Nothing).ToList()
+                    Dim open As Double = Num(line, "Quantity") - Num(line, "Invoiced")
+                    If line.Element("Quantity") IsNot Nothing AndAlso open <= 0 Then Continue For
+                    pRet.Add(New XElement(pKind & "LineRet", line.Elements().Where(Function(e) {"ItemRef", "Desc", "Rate", "ClassRef", "SalesTaxCodeRef"}.Contains(e.Name.LocalName)).Select(Function(e) New XElement(e)),
+                                          If(line.Element("Quantity") Is Nothing, Nothing, New XElement("Quantity", open.ToString("0.#####", CultureInfo.InvariantCulture)))))
+                Next
+            Next
         End Sub
 
         ''' <summary>
@@ -144,13 +163,18 @@ Namespace Interop.QBFC16
             Dim rateName As String = If(pLine.Element("Cost") IsNot Nothing, "Cost", "Rate")
             Dim hasQty As Boolean = pLine.Element("Quantity") IsNot Nothing
             Dim qty As Double = If(hasQty, Num(pLine, "Quantity"), 1)
+            ' an estimate line with a markup is priced from its cost (the item's, when the line has
+            ' no rate) plus the markup
+            Dim hasMarkup As Boolean = pLine.Element("MarkupRate") IsNot Nothing OrElse pLine.Element("MarkupRatePercent") IsNot Nothing
             If pLine.Element("Amount") Is Nothing Then
                 If pLine.Element(rateName) Is Nothing AndAlso pLine.Element("RatePercent") Is Nothing Then
-                    Dim price As String = ItemPrice(c, pLine.Element("ItemRef"), PurchaseKinds.Contains(pKind))
-                    If price = "" Then Return
-                    pLine.Add(New XElement(rateName, price))
+                    Dim price As String = ItemPrice(c, pLine.Element("ItemRef"), PurchaseKinds.Contains(pKind) OrElse hasMarkup)
+                    If price = "" AndAlso Not hasMarkup Then Return
+                    pLine.Add(New XElement(rateName, If(price = "", "0", price)))
                 End If
-                If pLine.Element(rateName) IsNot Nothing Then pLine.Add(New XElement("Amount", Money(qty * Num(pLine, rateName))))
+                If pLine.Element(rateName) IsNot Nothing Then
+                    pLine.Add(New XElement("Amount", Money((qty * Num(pLine, rateName) + Num(pLine, "MarkupRate")) * (1 + Num(pLine, "MarkupRatePercent") / 100))))
+                End If
             ElseIf hasQty AndAlso qty <> 0 AndAlso pLine.Element(rateName) Is Nothing AndAlso pLine.Element("RatePercent") Is Nothing Then
                 pLine.Add(New XElement(rateName, (Num(pLine, "Amount") / qty).ToString("0.#####", CultureInfo.InvariantCulture)))
             End If

@@ -1222,6 +1222,7 @@ Namespace Interop.QBFC16
         Public Property ClassRef As New IQBBaseRef
         Public Property DataExtList As New IDataExtList
         Public Property Desc As New IQBStringType
+        Public Property InventorySiteRef As New IQBBaseRef
         Public Property IsTaxable As New IQBBoolType
         Public Property ItemRef As New IQBBaseRef
         Public Property ORMarkupRatePriceLevel As New IORMarkupRatePriceLevel
@@ -1469,6 +1470,7 @@ Namespace Interop.QBFC16
         Public Property ClassRef As New IQBBaseRef
         Public Property DataExtList As New IDataExtList
         Public Property Desc As New IQBStringType
+        Public Property InventorySiteRef As New IQBBaseRef
         Public Property IsTaxable As New IQBBoolType
         Public Property ItemRef As New IQBBaseRef
         Public Property LinkToTxn As New ILinkToTxn
@@ -1477,6 +1479,7 @@ Namespace Interop.QBFC16
         Public Property Other As New IQBStringType
         Public Property Other1 As New IQBStringType
         Public Property Other2 As New IQBStringType
+        Public Property OverrideItemAccountRef As New IQBBaseRef
         Public Property Quantity As New IQBQuanType
         Public Property SalesTaxCodeRef As New IQBBaseRef
         Public Property ServiceDate As New IQBDateType
@@ -3568,6 +3571,7 @@ Namespace Interop.QBFC16
         Public Property DataExtList As New IDataExtList
         Public Property Desc As New IQBStringType
         Public Property InventorySiteLocationRef As New IQBBaseRef
+        Public Property InventorySiteRef As New IQBBaseRef
         Public Property IsTaxable As New IQBBoolType
         Public Property ItemRef As New IQBBaseRef
         Public Property ORRatePriceLevel As New IORRatePriceLevel
@@ -3688,7 +3692,10 @@ Namespace Interop.QBFC16
         Public Property Other As New IQBStringType
         Public Property Other1 As New IQBStringType
         Public Property Other2 As New IQBStringType
+        Public Property OverrideItemAccountRef As New IQBBaseRef
+        Public Property Quantity As New IQBQuanType
         Public Property ServiceDate As New IQBDateType
+        Public Property UnitOfMeasure As New IQBStringType
     End Class
 
     Public Class ISalesReceiptLineGroupAdd

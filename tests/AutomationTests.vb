@@ -1,0 +1,235 @@
+' The unattended jobs and the File menu: starts from the command line (Import=, FTPIMPORT, the
+' restart command the program writes), folder monitoring, the list loads and their cache, closing
+' and opening the package, adding a company (refused in the Gold trial). A command-line start runs
+' the program's own Logical_Form_Load again with the command as Main reads it, after the settings
+' the run uses were saved as a user saves them (Load Samples "Invoice", the income account set).
+' The program is the one ProgramFixture started; each test runs on its thread.
+<Collection("Program")>
+Public Class AutomationTests
+    Private ReadOnly P As ProgramFixture
+    Private ReadOnly Id As String = Guid.NewGuid.ToString("N").Substring(0, 6)
+    Private ReadOnly InFolder As String = Path.Combine(Path.GetTempPath, "ti4-auto-" & Guid.NewGuid.ToString("N").Substring(0, 6))
+
+    Public Sub New(pProgram As ProgramFixture)
+        P = pProgram
+        Directory.CreateDirectory(InFolder)
+    End Sub
+
+    ''' <summary>An invoice file of one line whose reference number is pRef.</summary>
+    Private Sub WriteInvoice(pFFn As String, pRef As String)
+        File.WriteAllLines(pFFn, {"Name,Accnt No,,Item Name,Desc,Quantity,Price,Date,Ref #",
+                                  "Cust" & Id & ",,,Item" & Id & ",Line,3,10.00,2024-03-01," & pRef})
+    End Sub
+
+    ''' <summary>The invoice settings of Load Samples, with the income account new items need, and the input folder and pattern.</summary>
+    Private Sub InvoiceSettings(pPattern As String)
+        Dim F = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples
+        F.Show()
+        F._OptsTrans_0.Checked = True
+        F.cmdLoadAndReturn.PerformClick()
+        aTransImporterM.FormSettings.cboAccntIncome.Text = "Sales"
+        With aTransImporterM.FormMain
+            .filInput.Path = InFolder & "\" : OSCommon.DataPath = InFolder & "\" : .lblPath.Text = InFolder & "\"
+            .txtPattern.Text = pPattern : .filInput.Pattern = pPattern
+            .optDispRenameFileDone.Checked = True
+        End With
+    End Sub
+
+    ''' <summary>The program's start run again with pCommand as its command line; the fixture's own command is put back.</summary>
+    Private Sub StartWith(pCommand As String)
+        Dim Boxes As Integer = P.Boxes.Count
+        ' The fixture's profile as the program's Profile Add leaves one, so that it is found
+        ' whatever other profiles the working folder holds.
+        Dim Apf As String = OSCommon.ProdPath & ProgramFixture.Profile & ".Apf"
+        Dim OwnApf As Boolean = Not File.Exists(Apf)
+        If OwnApf Then File.WriteAllText(Apf, "INI=" & ProgramFixture.Profile & vbCrLf)
+        aTransImporterM.FormMain.filProfiles.Refresh()
+        CommonM.iniChanged = True
+        CommonM.SaveSettings()
+        ' As Main reads a command line.
+        CommonM.MyCommand = Replace(pCommand, "restarting", "")
+        CommonM.ArgAR = Split(CommonM.MyCommand, "/").Select(Function(A) Trim(A)).ToArray
+        CommonM.ArgCnt = UBound(CommonM.ArgAR)
+        CommonM.MainComplete = False
+        Try
+            GetType(frmMain).GetMethod("Logical_Form_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormMain, {""})
+        Finally
+            CommonM.MyCommand = "/PROFILE=" & ProgramFixture.Profile
+            CommonM.ArgAR = Split(CommonM.MyCommand, "/")
+            CommonM.ArgCnt = UBound(CommonM.ArgAR)
+            ' The boxes of this start (the trial's question, the import's confirmation) are not the first start's.
+            P.Boxes.RemoveRange(Boxes, P.Boxes.Count - Boxes)
+            If OwnApf Then File.Delete(Apf)
+            aTransImporterM.FormMain.filProfiles.Refresh()
+        End Try
+    End Sub
+
+    Private Function Posted(pRef As String) As Boolean
+        Return File.ReadAllText(qbCommon.QBCompanyFileNameCurr).Contains("<RefNumber>" & pRef & "</RefNumber>")
+    End Function
+
+    <Fact>
+    Public Sub ImportCommandImportsTheFileNamed()
+        Dim Fn As String = "imp" & Id & ".csv"
+        WriteInvoice(Path.Combine(InFolder, Fn), "I" & Id)
+        P.OnUi(Sub()
+                   InvoiceSettings("*.csv")
+
+                   StartWith("Import=" & InFolder.Replace("/", "\") & "\" & Fn)
+
+                   Assert.True(Posted("I" & Id))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FtpImportCommandDownloadsAndImports()
+        Dim Fn As String = "ftp" & Id & ".csv"
+        WriteInvoice("/tmp/ti4-servers/ftp/in/" & Fn, "F" & Id)
+        P.OnUi(Sub()
+                   InvoiceSettings(Fn)
+                   With aTransImporterM.FormFTPSettings
+                       .txtFTPURL.Text = "127.0.0.1:21021" : .txtFTPUser.Text = "ti4ftp" : .txtFTPPw.Text = "ti4ftp-pw"
+                       .txtFTPRemotePath.Text = "/in" : .chkFTPOverwrite.Checked = True
+                       .optFTPSourceSelectionFromNeither.Checked = True
+                       .optFTPDispAfterDownloadEach.Checked = True : .optFTPDispRenameFileDone.Checked = True
+                   End With
+
+                   StartWith(CommonM.CommandFTPImport)
+
+                   Assert.True(Posted("F" & Id))
+                   Assert.True(File.Exists("/tmp/ti4-servers/ftp/in/" & Fn & ".DONE"))
+               End Sub)
+    End Sub
+
+    ''' <summary>Starts monitoring from the File menu, writes a file into the folder and waits for its invoice.</summary>
+    Private Function Monitored(pSecs As String, pRef As String) As Boolean
+        Dim Seen As Boolean = False
+        P.OnUi(Sub()
+                   InvoiceSettings("mon*.csv")
+                   With aTransImporterM.FormMain
+                       .txtFolderMonitoringSecs.Text = pSecs
+                       .mnuFolderMonitorStart_Click(Nothing, Nothing)
+                   End With
+               End Sub)
+        Try
+            WriteInvoice(Path.Combine(InFolder, "mon" & pRef & ".csv"), pRef)
+            Dim Until As Date = Now.AddSeconds(30)
+            Do Until Seen OrElse Now > Until
+                Threading.Thread.Sleep(250)
+                P.OnUi(Sub() Seen = Posted(pRef))
+            Loop
+        Finally
+            P.OnUi(Sub() aTransImporterM.FormMain.mnuFolderMonitorStop_Click(Nothing, Nothing))
+        End Try
+        Return Seen
+    End Function
+
+    <Fact>
+    Public Sub FolderMonitoringOnATimerImportsAFileThatAppears()
+        Assert.True(Monitored("10", "T" & Id))
+        Assert.True(File.Exists(Path.Combine(InFolder, "monT" & Id & ".DONE")))
+    End Sub
+
+    <Fact>
+    Public Sub InstantFolderMonitoringImportsAFileThatAppears()
+        Assert.True(Monitored("0", "W" & Id))
+    End Sub
+
+    ''' <summary>Customers, items and vendors added in the package since the start.</summary>
+    Private Sub AddToPackage()
+        Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+            "<CustomerAddRq><CustomerAdd><Name>LCust" & Id & "</Name></CustomerAdd></CustomerAddRq>" &
+            "<VendorAddRq><VendorAdd><Name>LVend" & Id & "</Name></VendorAdd></VendorAddRq>" &
+            "<ItemServiceAddRq><ItemServiceAdd><Name>LItem" & Id & "</Name><SalesOrPurchase><Price>5.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+            "</QBXMLMsgsRq></QBXML>")
+        Assert.Equal(0, Rs.ResponseList.GetAt(2).StatusCode)
+    End Sub
+
+    <Fact>
+    Public Sub LoadMenusListThePackagesNewRecords()
+        P.OnUi(Sub()
+                   AddToPackage()
+                   With aTransImporterM.FormMain
+                       .mnuLoadQBCustomers_Click(Nothing, Nothing)
+                       .mnuLoadQBItems_Click(Nothing, Nothing)
+                       .mnuLoadQBVendors_Click(Nothing, Nothing)
+
+                       Assert.Contains("LCust" & Id, .cboCustomer(0).Items.Cast(Of String))
+                       Assert.Contains("LItem" & Id, .cboItem.Items.Cast(Of String))
+                       Assert.Contains("LVend" & Id, .cboVendors(0).Items.Cast(Of String))
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoadingCustomersAgainListsEachOnce()
+        P.OnUi(Sub()
+                   AddToPackage()
+                   With aTransImporterM.FormMain
+                       .mnuLoadQBCustomers_Click(Nothing, Nothing)
+                       .mnuLoadQBCustomers_Click(Nothing, Nothing)
+
+                       Assert.Single(.cboCustomer(0).Items.Cast(Of String), "LCust" & Id)
+                       Assert.Single(qbCommon.CustomerFNAR, "LCust" & Id)
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CacheSavedWithTheSettingsGivesTheBypassedCustomersAtTheNextStart()
+        P.OnUi(Sub()
+                   AddToPackage()
+                   Dim Bypass As Boolean = aTransImporterM.FormSettingsBase.chkBypassCustomerQuery.Checked
+                   Try
+                       aTransImporterM.FormMain.mnuLoadQBCustomers_Click(Nothing, Nothing)
+                       With aTransImporterM.FormSettingsBase
+                           .chkCacheEnabled.Checked = True : .chkCacheCustomers.Checked = True
+                           .chkBypassCustomerQuery.Checked = True
+                       End With
+
+                       ' The restart command the program writes when the profile changes (frmMain.9.vb).
+                       StartWith(" /PROFILE=" & ProgramFixture.Profile & " restarting/PROFILE=" & ProgramFixture.Profile)
+
+                       Assert.Equal(ProgramFixture.Profile, CommonM.ProfileName)
+                       Assert.Contains("LCust" & Id, qbCommon.CustomerFNAR)
+                   Finally
+                       aTransImporterM.FormSettingsBase.chkCacheEnabled.Checked = False
+                       aTransImporterM.FormSettingsBase.chkBypassCustomerQuery.Checked = Bypass
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAndOpeningThePackageFromTheMenuLeavesTheProgramUsable()
+        P.OnUi(Sub()
+                   Dim Toggle = GetType(frmMain).GetMethod("mnuCloseOpenQB_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   With aTransImporterM.FormMain
+                       Toggle.Invoke(aTransImporterM.FormMain, {Nothing, Nothing})
+                       Assert.False(qbCommon.QBOpened)
+                       Assert.Equal("Open QuickBooks", .mnuCloseOpenQB.Text)
+
+                       Toggle.Invoke(aTransImporterM.FormMain, {Nothing, Nothing})
+                       Assert.True(qbCommon.QBOpened)
+                       Assert.Equal("Close QuickBooks", .mnuCloseOpenQB.Text)
+                       Assert.True(.SSTab1.Enabled)
+                       Assert.True(.cmdGo.Enabled)
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddingACompanyStaysRefusedInTheGoldTrial()
+        P.OnUi(Sub()
+                   Dim Boxes As Integer = P.Boxes.Count
+                   Dim Companies As Integer = MultiCompanies.RepQBCompanyNdx
+                   With aTransImporterM.FormMain
+                       .mnuAddQBCompany_Click(Nothing, Nothing)
+
+                       Assert.Equal({"Yes:Diamond Edition Or better Is required For multiple companies"}, P.Boxes.Skip(Boxes))
+                       Assert.Equal(Companies, MultiCompanies.RepQBCompanyNdx)
+                       Assert.False(.cmdDeleteCompany.Enabled)
+                   End With
+                   P.Boxes.RemoveRange(Boxes, P.Boxes.Count - Boxes)
+               End Sub)
+    End Sub
+End Class

@@ -1,0 +1,219 @@
+' The sales-side imports as a user runs them: Load Samples sets the transaction type and the
+' column mapping of a sample, the input file is picked as Browse picks one, and Go Import
+' (DoCmdGo: PreDoIt, ProcessInput, the per-type add code) posts through the program's own code
+' to the package stand-in. What was posted is read back from the stand-in's company file, what
+' the run reported from the import results window and the error log.
+Imports System.Xml.Linq
+
+<Collection("Program")>
+Public Class SalesImportTests
+    Implements IDisposable
+    Private ReadOnly P As ProgramFixture
+    Private ReadOnly InFolder As String = Path.Combine(Path.GetTempPath, "ti4-sales-input")
+    ''' <summary>Makes the names, reference numbers and files of one test its own.</summary>
+    Private ReadOnly Id As String = Guid.NewGuid.ToString("N").Substring(0, 6)
+    Private Const InvoiceHeader As String = "Name,Accnt No,,Item Name,Desc,Quantity,Price,Date,Ref #,Addr1,Addr2,Addr3,City,State,Post Code"
+
+    ''' <summary>What the program showed before the test, put back after it.</summary>
+    Private ReadOnly BoxesBefore As Integer
+    Private MsgBefore As String
+
+    Public Sub New(pProgram As ProgramFixture)
+        P = pProgram
+        Directory.CreateDirectory(InFolder)
+        BoxesBefore = P.Boxes.Count
+        P.OnUi(Sub() MsgBefore = aTransImporterM.FormMain.lblMsg.Text)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        P.Boxes.RemoveRange(BoxesBefore, P.Boxes.Count - BoxesBefore)
+        P.OnUi(Sub() aTransImporterM.FormMain.lblMsg.Text = MsgBefore)
+    End Sub
+
+    Private Function Import(pSample As String, pLines As String(), Optional pSet As Action = Nothing, Optional pReset As Action = Nothing) As Boolean
+        Return P.Import(InFolder, pSample.Replace(" ", "") & Id & ".csv", pSample, pLines, pSet, pReset)
+    End Function
+
+    Private Shared Function Lines(pTxn As XElement) As String()
+        Return pTxn.Elements().Where(Function(E) E.Name.LocalName.EndsWith("LineRet")).
+            Select(Function(L) L.Element("ItemRef").Element("FullName").Value & " " & CStr(L.Element("Quantity")) & " x " & CStr(L.Element("Rate")) & " = " & CStr(L.Element("Amount")) & " " & CStr(L.Element("Desc"))).ToArray
+    End Function
+
+    <Fact>
+    Public Sub InvoicesGroupRowsByCustomerRefAndDateAddingTheCustomerAndItems()
+        Assert.True(Import("Invoice", {InvoiceHeader,
+                                       "Smith" & Id & ",A" & Id & ",,Widget" & Id & ",Blue widget,10,4.50,2024-01-15,I" & Id & ",Smith Hardware,12 Main Street,,Springfield,IL,62701",
+                                       "Smith" & Id & ",A" & Id & ",,Setup" & Id & ",Setup work,2,75.00,2024-01-15,I" & Id & ",Smith Hardware,12 Main Street,,Springfield,IL,62701",
+                                       "Jones" & Id & ",,,Widget" & Id & ",Blue widget,4,4.50,2024-01-16,J" & Id,
+                                       "Jones" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-17,J" & Id}))
+
+        Dim Inv = P.Txn("Invoice", "I" & Id)
+        Assert.Equal("Smith" & Id, Inv.Element("CustomerRef").Element("FullName").Value)
+        Assert.Equal("2024-01-15", Inv.Element("TxnDate").Value)
+        ' The lines keep their row's description, also for the items added on the way.
+        Assert.Equal({"Widget" & Id & " 10 x 4.50 = 45.00 Blue widget", "Setup" & Id & " 2 x 75.00 = 150.00 Setup work"}, Lines(Inv))
+        Assert.Equal("195.00", Inv.Element("BalanceRemaining").Value)
+        ' A new date starts a new invoice, also under the same reference number.
+        Assert.Equal({"2024-01-16 Widget" & Id & " 4 x 4.50 = 18.00 Blue widget", "2024-01-17 Widget" & Id & " 1 x 4.50 = 4.50 Blue widget"},
+                     P.Records("Invoice").Where(Function(I) CStr(I.Element("RefNumber")) = "J" & Id).Select(Function(I) I.Element("TxnDate").Value & " " & Lines(I).Single))
+        Dim Cust = P.Records("Customer").Single(Function(C) C.Element("Name").Value = "Smith" & Id)
+        Assert.Equal("A" & Id, Cust.Element("AccountNumber").Value)
+        Assert.Equal("Springfield", Cust.Element("BillAddress").Element("City").Value)
+
+        ' What the run did, in the import results window and in the error log.
+        Assert.Contains(P.Results("Transactions"), Function(L) L.StartsWith("INFO" & vbTab & "Smith" & Id & vbTab & "I" & Id & vbTab & "195.00" & vbTab & "2024-01-15" & vbTab & "(Invoice)"))
+        Assert.Contains(P.Results("Customers"), Function(L) L.StartsWith("INFO" & vbTab & "Jones" & Id & vbTab))
+        Assert.Contains(P.Results("Items"), Function(L) L.StartsWith("INFO" & vbTab & "Setup" & Id & vbTab))
+        Assert.Contains("TRNS (Invoice)  Added  RefNo=J" & Id & ", Name=Jones" & Id & " Amt=18.00", P.ErrLog())
+    End Sub
+
+    <Fact>
+    Public Sub SalesReceiptTakesItsPaymentMethod()
+        Assert.True(Import("Sales Receipt", {InvoiceHeader & ",S1,S2,S3,S City,S State,S Post Code,Ref # 2,Payment Method",
+                                             "Smith" & Id & ",,,Widget" & Id & ",Blue widget,3,4.50,2024-01-17,R" & Id & ",,,,,,,,,,,,,,Check",
+                                             "Smith" & Id & ",,,Gadget" & Id & ",Red gadget,1,6.00,2024-01-17,R" & Id & ",,,,,,,,,,,,,,Check"}))
+
+        Dim Receipt = P.Txn("SalesReceipt", "R" & Id)
+        Assert.Equal({"Widget" & Id & " 3 x 4.50 = 13.50 Blue widget", "Gadget" & Id & " 1 x 6.00 = 6.00 Red gadget"}, Lines(Receipt))
+        Assert.Equal("19.50", Receipt.Element("TotalAmount").Value)
+        Assert.Equal("Check", Receipt.Element("PaymentMethodRef").Element("FullName").Value)
+    End Sub
+
+    <Fact>
+    Public Sub SalesOrderStaysOpenAsTheTrialCreatesNoInvoicesFromOpenOrders()
+        Assert.True(Import("Sales Order", {InvoiceHeader,
+                                           "Smith" & Id & ",,,Widget" & Id & ",Blue widget,20,4.50,2024-01-10,O" & Id}))
+        Dim Order = P.Txn("SalesOrder", "O" & Id)
+        Assert.Equal({"Widget" & Id & " 20 x 4.50 = 90.00 Blue widget"}, Lines(Order))
+        Assert.Equal("false", Order.Element("IsFullyInvoiced").Value)
+
+        ' The menu's run is for editions above the trial's: it asks nothing and makes nothing.
+        Dim BoxesBefore As Integer = P.Boxes.Count
+        P.OnUi(Sub() aTransImporterM.FormMain.mnuCreateInvoicesFromSOs.PerformClick())
+        Assert.Equal(BoxesBefore, P.Boxes.Count)
+        Assert.Equal("false", P.Txn("SalesOrder", "O" & Id).Element("IsFullyInvoiced").Value)
+        Assert.DoesNotContain(P.Records("Invoice"), Function(I) CStr(I.Element("RefNumber")) = "O" & Id)
+    End Sub
+
+    <Fact>
+    Public Sub EstimateIsPricedByItsMarkup()
+        Assert.True(Import("Estimate", {InvoiceHeader,
+                                        "Smith" & Id & ",,,Layout" & Id & ",Store layout review,6,75.00,2024-01-05,E" & Id}))
+
+        Dim Est = P.Txn("Estimate", "E" & Id)
+        Assert.Equal("450.00", Est.Element("TotalAmount").Value)
+        Assert.Equal("Store layout review", Est.Element("EstimateLineRet").Element("Desc").Value)
+    End Sub
+
+    <Fact>
+    Public Sub CreditMemoLeavesItsCreditOpen()
+        Assert.True(Import("Credit Memo", {InvoiceHeader,
+                                           "Smith" & Id & ",,,Widget" & Id & ",Returned blue widget,2,4.50,2024-01-21,M" & Id}))
+
+        Dim Memo = P.Txn("CreditMemo", "M" & Id)
+        Assert.Equal({"Widget" & Id & " 2 x 4.50 = 9.00 Returned blue widget"}, Lines(Memo))
+        Assert.Equal("9.00", Memo.Element("CreditRemaining").Value)
+    End Sub
+
+    <Fact>
+    Public Sub StatementChargeIsChargedToTheCustomer()
+        Assert.True(Import("Statement Charges", {"Name,Date,Item Name,Desc,Quantity,Price,Line Amt,Class,Service Date,Due Date",
+                                                 "Smith" & Id & ",2024-01-31,Support" & Id & ",Monthly support,1,50.00,50.00,,2024-01-31,2024-02-29"}))
+
+        Dim Charge = P.Records("Charge").Single(Function(C) C.Element("CustomerRef").Element("FullName").Value = "Smith" & Id)
+        Assert.Equal("Support" & Id, Charge.Element("ItemRef").Element("FullName").Value)
+        Assert.Equal("50.00", Charge.Element("BalanceRemaining").Value)
+        Assert.Equal("2024-01-31", Charge.Element("TxnDate").Value)
+    End Sub
+
+    <Fact>
+    Public Sub ReceivePaymentByTransRefPaysTheInvoiceItNames()
+        Assert.True(Import("Invoice", {InvoiceHeader,
+                                       "Smith" & Id & ",,,Widget" & Id & ",First,1,10.00,2024-03-01,A" & Id,
+                                       "Smith" & Id & ",,,Widget" & Id & ",Second,2,10.00,2024-03-02,B" & Id}))
+        Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo",
+                                               "Smith" & Id & ",2024-03-05,P" & Id & ",20.00,B" & Id & ",for B"},
+                           Sub() aTransImporterM.FormMain.optRPApplyByTrans.Checked = True,
+                           Sub() aTransImporterM.FormMain.optRPApplyAuto.Checked = True))
+
+        Dim Payment = P.Txn("ReceivePayment", "P" & Id)
+        Assert.Equal("20.00", Payment.Element("TotalAmount").Value)
+        Assert.Equal("B" & Id, Payment.Element("AppliedToTxnRet").Element("RefNumber").Value)
+        Assert.Equal("true", P.Txn("Invoice", "B" & Id).Element("IsPaid").Value)
+        ' Paying by amount in date order would have taken the older invoice.
+        Assert.Equal("10.00", P.Txn("Invoice", "A" & Id).Element("BalanceRemaining").Value)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerAddedIsFoundByTheQueryAlsoInTheNextSession()
+        P.OnUi(Sub()
+                   Dim ListID As String = Nothing, Found As Interop.QBFC16.ICustomerRet = Nothing
+                   Assert.True(qbCommon.CustomerAddSub("Added" & Id, pAccntNo:="N" & Id, pOutListID:=ListID))
+                   Assert.True(qbCommon.CustomerQuerySub(Found, "Added" & Id))
+                   Assert.Equal(ListID, Found.ListID.GetValue)
+
+                   Assert.True(qbCommon.QBClose())
+                   Assert.True(qbCommon.QBOpen())
+                   Found = Nothing
+                   Assert.True(qbCommon.CustomerQuerySub(Found, "Added" & Id))
+                   Assert.Equal(ListID, Found.ListID.GetValue)
+                   Assert.Equal("N" & Id, Found.AccountNumber.GetValue)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ItemTheCompanyLacksIsAddedWhenTheInvoiceNamesItThenTheInvoicePosts()
+        ' Not checking the item first, the add goes to the package naming an item it lacks; its
+        ' "invalid reference" answer makes the program add the item and send the invoice again.
+        Assert.True(Import("Invoice", {InvoiceHeader,
+                                       "Smith" & Id & ",,,New" & Id & ",Brand new,1,5.00,2024-03-01,N" & Id},
+                           Sub() aTransImporterM.FormMain.lstOptSettings.SetItemChecked(39, True),
+                           Sub() aTransImporterM.FormMain.lstOptSettings.SetItemChecked(39, False)))
+
+        Assert.Equal({"New" & Id & " 1 x 5.00 = 5.00 Brand new"}, Lines(P.Txn("Invoice", "N" & Id)))
+        Assert.Contains(P.Records("ItemNonInventory"), Function(I) I.Element("Name").Value = "New" & Id)
+        Assert.Contains(P.Results("Items"), Function(L) L.StartsWith("INFO" & vbTab & "New" & Id & vbTab))
+    End Sub
+
+    <Fact>
+    Public Sub AddingItemsWithoutAnIncomeAccountIsRefusedBeforeAnythingPosts()
+        Dim Income As String = Nothing
+        Assert.False(Import("Invoice", {InvoiceHeader,
+                                        "Smith" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,X" & Id},
+                            Sub()
+                                Income = aTransImporterM.FormSettings.cboAccntIncome.Text
+                                aTransImporterM.FormSettings.cboAccntIncome.Text = ""
+                            End Sub,
+                            Sub() aTransImporterM.FormSettings.cboAccntIncome.Text = Income))
+
+        Assert.Equal("Yes:Add item selected on Settings but Income account is blank", P.Boxes.Last)
+        Assert.DoesNotContain(P.Records("Invoice"), Function(I) CStr(I.Element("RefNumber")) = "X" & Id)
+        Assert.DoesNotContain(P.Records("Customer"), Function(C) C.Element("Name").Value = "Smith" & Id)
+    End Sub
+
+    <Fact>
+    Public Sub UnknownCustomerIsNotAddedWhenTheSettingSaysNot()
+        Assert.True(Import("Invoice", {InvoiceHeader,
+                                       "Nobody" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,Q" & Id},
+                           Sub() aTransImporterM.FormMain.lstOptSettings.SetItemChecked(25, True),
+                           Sub() aTransImporterM.FormMain.lstOptSettings.SetItemChecked(25, False)))
+
+        Assert.DoesNotContain(P.Records("Customer"), Function(C) C.Element("Name").Value = "Nobody" & Id)
+        Assert.DoesNotContain(P.Records("Invoice"), Function(I) CStr(I.Element("RefNumber")) = "Q" & Id)
+        Assert.Contains(vbTab & "ERROR" & vbTab & "2" & vbTab & vbTab & "Name (Nobody" & Id & ") in  transaction (Q" & Id & ")  not defined in ", P.ErrLog())
+    End Sub
+
+    <Fact>
+    Public Sub PaymentOfACustomerWithoutInvoicesIsKeptAsCredit()
+        ' With no invoice to take it, the payment goes in auto-applied, which leaves it as credit.
+        P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id)))
+        Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo",
+                                               "Smith" & Id & ",2024-03-05,P" & Id & ",10.00,Z" & Id & ",for Z"},
+                           Sub() aTransImporterM.FormMain.optRPApplyByTrans.Checked = True,
+                           Sub() aTransImporterM.FormMain.optRPApplyAuto.Checked = True))
+
+        Dim Payment = P.Txn("ReceivePayment", "P" & Id)
+        Assert.Equal("Smith" & Id, Payment.Element("CustomerRef").Element("FullName").Value)
+        Assert.Equal("10.00", Payment.Element("UnusedPayment").Value)
+    End Sub
+End Class
