@@ -962,12 +962,11 @@ ErrorHandler:
                     pTo = lMapVal : bHdrFld = True : bRet = True : Exit Try
                 End If
                 If lMapVal.StartsWith("\") OrElse lMapVal.StartsWith("{") Then pTo = lMapVal : bHdrFld = True : bRet = True : Exit Try
-                ' AndAlso binds tighter than OrElse, so this test reads: a "<" prefix, or (option
-                ' 41 unchecked and longer than two characters and not numeric), or (first
-                ' character not a digit and last character a digit). A spec such as B2 matches the
-                ' last part whatever option 41 says, so it is looked up as a heading first, and
-                ' when no heading is named B2 the call ends here instead of trying a cell.
-                If lMapVal.StartsWith("<") OrElse (Not FormMain.lstOptSettings.GetItemChecked(41) AndAlso Len(lMapVal) > 2 AndAlso Not IsNumeric(lMapVal) OrElse (Not IsNumeric(Left(lMapVal, 1)) AndAlso IsNumeric(Right(lMapVal, 1)))) Then
+                ' A "<" prefix is always a heading; with option 41 (named cells) unchecked, so is
+                ' a name of more than two characters that is not numeric, or one that starts with a
+                ' non-digit and ends with a digit. With option 41 checked, such a spec (B2, a
+                ' named cell) is read as a cell below.
+                If lMapVal.StartsWith("<") OrElse (Not FormMain.lstOptSettings.GetItemChecked(41) AndAlso (Len(lMapVal) > 2 AndAlso Not IsNumeric(lMapVal) OrElse (Not IsNumeric(Left(lMapVal, 1)) AndAlso IsNumeric(Right(lMapVal, 1))))) Then
                     If hdrUCFlds Is Nothing Then pOutReason = "No Trns Hdr" : Exit Try
                     lMapVal = UCase(lMapVal)
                     If lMapVal.StartsWith("<") Then

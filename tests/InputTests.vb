@@ -151,6 +151,29 @@ Public Class InputTests
     End Sub
 
     <Fact>
+    Public Sub WithNamedCellsADropDownNamingACellReadsThatCell()
+        ' Option 41 (Using Named Cells in Column Dropdowns): B2 is the cell of the sheet read,
+        ' not a heading.
+        Dim Fn As String = NewWorkbook("j3-cell.xlsx")
+        P.OnUi(Sub()
+                   PlainSettings()
+                   With aTransImporterM.FormMain
+                       .lstOptSettings.SetItemChecked(41, True)
+                       .cboCol(3).Text = "B2"
+                       Try
+                           Dim Reason As String = "", Value As String = ""
+                           Assert.True(ExcelStuffM.openSS(Fn, ExcelStuffM.WB, ExcelStuffM.WS, "Orders", False, "I", Nothing, True, Reason), Reason)
+                           Assert.True(CommonHeadingsM.GetIfThereEither(Value, 3, False, Nothing, {Nothing, "Acme"}, False, False, "", 0, True, -4, "", Reason), Reason)
+                           Assert.Equal("Widget", Value)
+                       Finally
+                           ExcelStuffM.closeSS()
+                           .lstOptSettings.SetItemChecked(41, False)
+                       End Try
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DelimiterComesFromTheFirstLineOrFromTheSettings()
         Dim Tabbed As String = NewFile("j3-tabbed.txt")
         File.WriteAllText(Tabbed, "Name" & vbTab & "Memo" & vbCrLf & "Acme" & vbTab & "a, b" & vbCrLf)
