@@ -4,6 +4,166 @@
 
 Namespace Interop.QBFC16
 
+    ''' <summary>The parts of the fixed asset and payment item rets alike.</summary>
+    Public MustInherit Class AccountItemRetBase
+        Inherits QBObject
+        Public Property AssetAccountRef As New IQBBaseRef
+        Public Property COGSAccountRef As New IQBBaseRef
+        Public Property DataExtRetList As New IDataExtRetList
+        Public Property EditSequence As New IQBIDType
+        Public Property FullName As New IQBStringType
+        Public Property IncomeAccountRef As New IQBBaseRef
+        Public Property ItemDesc As New IQBStringType
+        Public Property ItemInventoryAssemblyLineList As New IItemInventoryAssemblyLineList
+        Public Property ListID As New IQBIDType
+        Public Property ManufacturerPartNumber As New IQBStringType
+        Public Property Name As New IQBStringType
+        Public Property ORSalesPurchase As New IORSalesPurchase
+        Public Property PrefVendorRef As New IQBBaseRef
+        Public Property PurchaseCost As New IQBAmountType
+        Public Property PurchaseDesc As New IQBStringType
+        Public Property QuantityOnHand As New IQBQuanType
+        Public Property SalesDesc As New IQBStringType
+        Public Property SalesPrice As New IQBAmountType
+        Public Property SalesTaxCodeRef As New IQBBaseRef
+        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+    End Class
+
+    ''' <summary>The parts of the credit card credit and bill payment by card rets alike.</summary>
+    Public MustInherit Class CardTxnRetBase
+        Inherits QBObject
+        Public Property Amount As New IQBAmountType
+        Public Property CustomerRef As New IQBBaseRef
+        Public Property EditSequence As New IQBIDType
+        Public Property FullName As New IQBStringType
+        Public Property Other As New IQBStringType
+        Public Property Other1 As New IQBStringType
+        Public Property Other2 As New IQBStringType
+        Public Property RefNumber As New IQBStringType
+        Public Property TxnDate As New IQBDateType
+        Public Property TxnID As New IQBIDType
+    End Class
+
+    ''' <summary>The parts of the inventory and assembly item rets alike.</summary>
+    Public MustInherit Class InventoryItemRetBase
+        Inherits QBObject
+        Public Property DataExtRetList As New IDataExtRetList
+        Public Property EditSequence As New IQBIDType
+        Public Property FullName As New IQBStringType
+        Public Property ItemDesc As New IQBStringType
+        Public Property ListID As New IQBIDType
+        Public Property ManufacturerPartNumber As New IQBStringType
+        Public Property Name As New IQBStringType
+        Public Property ORSalesPurchase As New IORSalesPurchase
+        Public Property PrefVendorRef As New IQBBaseRef
+        Public Property PurchaseCost As New IQBAmountType
+        Public Property PurchaseDesc As New IQBStringType
+        Public Property QuantityOnHand As New IQBQuanType
+        Public Property SalesDesc As New IQBStringType
+        Public Property SalesPrice As New IQBAmountType
+        Public Property SalesTaxCodeRef As New IQBBaseRef
+        Public Property TimeCreated As New IQBDateTimeType
+    End Class
+
+    ''' <summary>The parts of the item mods alike.</summary>
+    Public MustInherit Class ItemModBase
+        Inherits QBObject
+        Public Property BarCode As New IBarCode
+        Public Property EditSequence As New IQBIDType
+        Public Property IsActive As New IQBBoolType
+        Public Property IsTaxIncluded As New IQBBoolType
+        Public Property ListID As New IQBIDType
+        Public Property ManufacturerPartNumber As New IQBStringType
+        Public Property Max As New IQBQuanType
+        Public Property ORSalesPurchaseMod As New IORSalesPurchaseMod
+        Public Property PrefVendorRef As New IQBBaseRef
+        Public Property PurchaseCost As New IQBAmountType
+        Public Property PurchaseDesc As New IQBStringType
+        Public Property QuantityOnHand As New IQBQuanType
+        Public Property ReorderPoint As New IQBQuanType
+        Public Property SalesDesc As New IQBStringType
+        Public Property SalesPrice As New IQBAmountType
+        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+    End Class
+
+    ''' <summary>The parts of the journal debit and credit lines alike.</summary>
+    Public MustInherit Class JournalLineBase
+        Inherits QBObject
+        Public Property AccountRef As New IQBBaseRef
+        Public Property Amount As New IQBAmountType
+        Public Property BillableStatus As New IQBENBillableStatusType
+        Public Property ClassRef As New IQBBaseRef
+        Public Property EntityRef As New IQBBaseRef
+        Public Property ItemSalesTaxRef As New IQBBaseRef
+        Public Property Memo As New IQBStringType
+        Public Property TaxAmount As New IQBAmountType
+    End Class
+
+    ''' <summary>The parts of the discount and subtotal item rets alike.</summary>
+    Public MustInherit Class PlainItemRetBase
+        Inherits QBObject
+        Public Property DataExtRetList As New IDataExtRetList
+        Public Property EditSequence As New IQBIDType
+        Public Property FullName As New IQBStringType
+        Public Property ItemDesc As New IQBStringType
+        Public Property ListID As New IQBIDType
+        Public Property ManufacturerPartNumber As New IQBStringType
+        Public Property Name As New IQBStringType
+        Public Property ORSalesPurchase As New IORSalesPurchase
+        Public Property PrefVendorRef As New IQBBaseRef
+        Public Property PurchaseCost As New IQBAmountType
+        Public Property PurchaseDesc As New IQBStringType
+        Public Property SalesDesc As New IQBStringType
+        Public Property SalesPrice As New IQBAmountType
+        Public Property SalesTaxCodeRef As New IQBBaseRef
+    End Class
+
+    ''' <summary>The parts of the non-inventory, other charge and service item rets alike.</summary>
+    Public MustInherit Class SalesOrPurchaseItemRetBase
+        Inherits QBObject
+        Public Property DataExtRetList As New IDataExtRetList
+        Public Property EditSequence As New IQBIDType
+        Public Property FullName As New IQBStringType
+        Public Property ItemDesc As New IQBStringType
+        Public Property ListID As New IQBIDType
+        Public Property ManufacturerPartNumber As New IQBStringType
+        Public Property Name As New IQBStringType
+        Public Property ORSalesPurchase As New IORSalesPurchase
+        Public Property PrefVendorRef As New IQBBaseRef
+        Public Property PurchaseCost As New IQBAmountType
+        Public Property PurchaseDesc As New IQBStringType
+        Public Property SalesDesc As New IQBStringType
+        Public Property SalesPrice As New IQBAmountType
+        Public Property SalesTaxCodeRef As New IQBBaseRef
+        Public Property TimeCreated As New IQBDateTimeType
+    End Class
+
+    ''' <summary>The parts of the item receipt and vendor credit adds alike.</summary>
+    Public MustInherit Class VendorTxnAddBase
+        Inherits QBObject
+        Public Property Amount As New IQBAmountType
+        Public Property APAccountRef As New IQBBaseRef
+        Public Property BillAddress As New IAddress
+        Public Property CustomerRef As New IQBBaseRef
+        Public Property CustomerSalesTaxCodeRef As New IQBBaseRef
+        Public Property EditSequence As New IQBIDType
+        Public Property ExpenseLineAddList As New IExpenseLineAddList
+        Public Property FullName As New IQBStringType
+        Public Property IsTaxIncluded As New IQBBoolType
+        Public Property ItemSalesTaxRef As New IQBBaseRef
+        Public Property Memo As New IQBStringType
+        Public Property ORItemLineAddList As New IORItemLineAddList
+        Public Property Other As New IQBStringType
+        Public Property Other1 As New IQBStringType
+        Public Property Other2 As New IQBStringType
+        Public Property RefNumber As New IQBStringType
+        Public Property ShipAddress As New IAddress
+        Public Property TemplateRef As New IQBBaseRef
+        Public Property TxnDate As New IQBDateType
+        Public Property TxnID As New IQBIDType
+        Public Property VendorRef As New IQBBaseRef
+    End Class
+
     Public Class IAccountAdd
         Inherits QBObject
         Public Property AccountNumber As New IQBStringType
@@ -263,17 +423,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IBillPaymentCreditCardRet
-        Inherits QBObject
-        Public Property Amount As New IQBAmountType
-        Public Property CustomerRef As New IQBBaseRef
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property Other As New IQBStringType
-        Public Property Other1 As New IQBStringType
-        Public Property Other2 As New IQBStringType
-        Public Property RefNumber As New IQBStringType
-        Public Property TxnDate As New IQBDateType
-        Public Property TxnID As New IQBIDType
+        Inherits CardTxnRetBase
     End Class
 
     Public Class IBillQuery
@@ -597,17 +747,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class ICreditCardCreditRet
-        Inherits QBObject
-        Public Property Amount As New IQBAmountType
-        Public Property CustomerRef As New IQBBaseRef
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property Other As New IQBStringType
-        Public Property Other1 As New IQBStringType
-        Public Property Other2 As New IQBStringType
-        Public Property RefNumber As New IQBStringType
-        Public Property TxnDate As New IQBDateType
-        Public Property TxnID As New IQBIDType
+        Inherits CardTxnRetBase
     End Class
 
     Public Class ICreditCardCreditRetList
@@ -1599,21 +1739,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemDiscountRet
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
+        Inherits PlainItemRetBase
     End Class
 
     Public Class IItemDiscountRetList
@@ -1626,27 +1752,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemFixedAssetRet
-        Inherits QBObject
-        Public Property AssetAccountRef As New IQBBaseRef
-        Public Property COGSAccountRef As New IQBBaseRef
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property IncomeAccountRef As New IQBBaseRef
-        Public Property ItemDesc As New IQBStringType
-        Public Property ItemInventoryAssemblyLineList As New IItemInventoryAssemblyLineList
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
-        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+        Inherits AccountItemRetBase
     End Class
 
     Public Class IItemGroupAdd
@@ -1769,23 +1875,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemInventoryAssemblyMod
-        Inherits QBObject
-        Public Property BarCode As New IBarCode
-        Public Property EditSequence As New IQBIDType
-        Public Property IsActive As New IQBBoolType
-        Public Property IsTaxIncluded As New IQBBoolType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Max As New IQBQuanType
-        Public Property ORSalesPurchaseMod As New IORSalesPurchaseMod
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property ReorderPoint As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+        Inherits ItemModBase
     End Class
 
     Public Class IItemInventoryAssemblyQuery
@@ -1797,23 +1887,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemInventoryAssemblyRet
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
-        Public Property TimeCreated As New IQBDateTimeType
+        Inherits InventoryItemRetBase
     End Class
 
     Public Class IItemInventoryAssemblyRetList
@@ -1821,43 +1895,11 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemInventoryMod
-        Inherits QBObject
-        Public Property BarCode As New IBarCode
-        Public Property EditSequence As New IQBIDType
-        Public Property IsActive As New IQBBoolType
-        Public Property IsTaxIncluded As New IQBBoolType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Max As New IQBQuanType
-        Public Property ORSalesPurchaseMod As New IORSalesPurchaseMod
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property ReorderPoint As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+        Inherits ItemModBase
     End Class
 
     Public Class IItemInventoryRet
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
-        Public Property TimeCreated As New IQBDateTimeType
+        Inherits InventoryItemRetBase
     End Class
 
     Public Class IItemLineAdd
@@ -1904,42 +1946,11 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemNonInventoryMod
-        Inherits QBObject
-        Public Property BarCode As New IBarCode
-        Public Property EditSequence As New IQBIDType
-        Public Property IsActive As New IQBBoolType
-        Public Property IsTaxIncluded As New IQBBoolType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Max As New IQBQuanType
-        Public Property ORSalesPurchaseMod As New IORSalesPurchaseMod
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property ReorderPoint As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+        Inherits ItemModBase
     End Class
 
     Public Class IItemNonInventoryRet
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
-        Public Property TimeCreated As New IQBDateTimeType
+        Inherits SalesOrPurchaseItemRetBase
     End Class
 
     Public Class IItemOtherChargeAdd
@@ -1954,23 +1965,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemOtherChargeMod
-        Inherits QBObject
-        Public Property BarCode As New IBarCode
-        Public Property EditSequence As New IQBIDType
-        Public Property IsActive As New IQBBoolType
-        Public Property IsTaxIncluded As New IQBBoolType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Max As New IQBQuanType
-        Public Property ORSalesPurchaseMod As New IORSalesPurchaseMod
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property ReorderPoint As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+        Inherits ItemModBase
     End Class
 
     Public Class IItemOtherChargeQuery
@@ -1981,22 +1976,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemOtherChargeRet
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
-        Public Property TimeCreated As New IQBDateTimeType
+        Inherits SalesOrPurchaseItemRetBase
     End Class
 
     Public Class IItemOtherChargeRetList
@@ -2012,27 +1992,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemPaymentRet
-        Inherits QBObject
-        Public Property AssetAccountRef As New IQBBaseRef
-        Public Property COGSAccountRef As New IQBBaseRef
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property IncomeAccountRef As New IQBBaseRef
-        Public Property ItemDesc As New IQBStringType
-        Public Property ItemInventoryAssemblyLineList As New IItemInventoryAssemblyLineList
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
-        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+        Inherits AccountItemRetBase
     End Class
 
     Public Class IItemQuery
@@ -2044,28 +2004,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemReceiptAdd
-        Inherits QBObject
-        Public Property Amount As New IQBAmountType
-        Public Property APAccountRef As New IQBBaseRef
-        Public Property BillAddress As New IAddress
-        Public Property CustomerRef As New IQBBaseRef
-        Public Property CustomerSalesTaxCodeRef As New IQBBaseRef
-        Public Property EditSequence As New IQBIDType
-        Public Property ExpenseLineAddList As New IExpenseLineAddList
-        Public Property FullName As New IQBStringType
-        Public Property IsTaxIncluded As New IQBBoolType
-        Public Property ItemSalesTaxRef As New IQBBaseRef
-        Public Property Memo As New IQBStringType
-        Public Property ORItemLineAddList As New IORItemLineAddList
-        Public Property Other As New IQBStringType
-        Public Property Other1 As New IQBStringType
-        Public Property Other2 As New IQBStringType
-        Public Property RefNumber As New IQBStringType
-        Public Property ShipAddress As New IAddress
-        Public Property TemplateRef As New IQBBaseRef
-        Public Property TxnDate As New IQBDateType
-        Public Property TxnID As New IQBIDType
-        Public Property VendorRef As New IQBBaseRef
+        Inherits VendorTxnAddBase
     End Class
 
     Public Class IItemReceiptMod
@@ -2181,42 +2120,11 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemServiceMod
-        Inherits QBObject
-        Public Property BarCode As New IBarCode
-        Public Property EditSequence As New IQBIDType
-        Public Property IsActive As New IQBBoolType
-        Public Property IsTaxIncluded As New IQBBoolType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Max As New IQBQuanType
-        Public Property ORSalesPurchaseMod As New IORSalesPurchaseMod
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property QuantityOnHand As New IQBQuanType
-        Public Property ReorderPoint As New IQBQuanType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property UnitOfMeasureSetRef As New IQBBaseRef
+        Inherits ItemModBase
     End Class
 
     Public Class IItemServiceRet
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
-        Public Property TimeCreated As New IQBDateTimeType
+        Inherits SalesOrPurchaseItemRetBase
     End Class
 
     Public Class IItemSiteFilter
@@ -2269,21 +2177,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IItemSubtotalRet
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
+        Inherits PlainItemRetBase
     End Class
 
     Public Class IItemSubtotalRetList
@@ -2296,27 +2190,11 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IJournalCreditLine
-        Inherits QBObject
-        Public Property AccountRef As New IQBBaseRef
-        Public Property Amount As New IQBAmountType
-        Public Property BillableStatus As New IQBENBillableStatusType
-        Public Property ClassRef As New IQBBaseRef
-        Public Property EntityRef As New IQBBaseRef
-        Public Property ItemSalesTaxRef As New IQBBaseRef
-        Public Property Memo As New IQBStringType
-        Public Property TaxAmount As New IQBAmountType
+        Inherits JournalLineBase
     End Class
 
     Public Class IJournalDebitLine
-        Inherits QBObject
-        Public Property AccountRef As New IQBBaseRef
-        Public Property Amount As New IQBAmountType
-        Public Property BillableStatus As New IQBENBillableStatusType
-        Public Property ClassRef As New IQBBaseRef
-        Public Property EntityRef As New IQBBaseRef
-        Public Property ItemSalesTaxRef As New IQBBaseRef
-        Public Property Memo As New IQBStringType
-        Public Property TaxAmount As New IQBAmountType
+        Inherits JournalLineBase
     End Class
 
     Public Class IJournalEntryAdd
@@ -4227,28 +4105,7 @@ Namespace Interop.QBFC16
     End Class
 
     Public Class IVendorCreditAdd
-        Inherits QBObject
-        Public Property Amount As New IQBAmountType
-        Public Property APAccountRef As New IQBBaseRef
-        Public Property BillAddress As New IAddress
-        Public Property CustomerRef As New IQBBaseRef
-        Public Property CustomerSalesTaxCodeRef As New IQBBaseRef
-        Public Property EditSequence As New IQBIDType
-        Public Property ExpenseLineAddList As New IExpenseLineAddList
-        Public Property FullName As New IQBStringType
-        Public Property IsTaxIncluded As New IQBBoolType
-        Public Property ItemSalesTaxRef As New IQBBaseRef
-        Public Property Memo As New IQBStringType
-        Public Property ORItemLineAddList As New IORItemLineAddList
-        Public Property Other As New IQBStringType
-        Public Property Other1 As New IQBStringType
-        Public Property Other2 As New IQBStringType
-        Public Property RefNumber As New IQBStringType
-        Public Property ShipAddress As New IAddress
-        Public Property TemplateRef As New IQBBaseRef
-        Public Property TxnDate As New IQBDateType
-        Public Property TxnID As New IQBIDType
-        Public Property VendorRef As New IQBBaseRef
+        Inherits VendorTxnAddBase
     End Class
 
     Public Class IVendorCreditFilter
