@@ -336,8 +336,11 @@ FYI:
 			End If
 
 			' The old entry leaves the combo before the new file is written. The new name is
-			' appended at the end of the list, not put back in the old position.
+			' appended at the end of the list, not put back in the old position. MainComplete is
+			' cleared meanwhile, as Profile Add does, so the selection change offers no profile switch.
+			MainComplete = False
 			cboProfiles.Items.RemoveAt(cboProfiles.SelectedIndex)
+			MainComplete = True
 			My.Computer.FileSystem.WriteAllText(profPath & ProfNew & ".Apf", mods, False)
 			ProfileName = ProfNew
 			cboProfiles.Items.Add(ProfNew)

@@ -64,7 +64,11 @@ Partial Friend Class frmMain
                 lblMsg.Text = "Could not delete profile " & myProfileFN & " " & Ern & " " & Erd
                 MsgBox(lblMsg.Text)
             Else
+                ' MainComplete is cleared meanwhile, as Profile Add does, so the selection change
+                ' offers no profile switch.
+                MainComplete = False
                 cboProfiles.Items.RemoveAt(cboProfiles.SelectedIndex)
+                MainComplete = True
                 filProfiles.Refresh() : cboProfiles.Refresh()
 
                 If ei >= 0 Then

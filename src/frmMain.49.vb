@@ -386,10 +386,11 @@ l0:
 
                 Msg = "cmdCD_Click showopen returned OK " & lFileName
                 fnDebug(Msg)
-                ' Scans back to the last backslash; for "C:\Data\in.csv" Start ends at 8. With no
-                ' backslash it ends at 0 and the folder is left as it was.
+                ' Scans back to the last backslash (or slash, as Mono's dialog gives the path); for
+                ' "C:\Data\in.csv" Start ends at 8. With neither it ends at 0 and the folder is left
+                ' as it was.
                 For Start = Len(lFileName) To 1 Step -1
-                    If Mid(lFileName, Start, 1) = "\" Then
+                    If Mid(lFileName, Start, 1) = "\" Or Mid(lFileName, Start, 1) = "/" Then
                         Exit For
                     End If
                 Next

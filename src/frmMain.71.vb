@@ -89,20 +89,19 @@ Partial Friend Class frmMain
             lblMsg.Refresh()
 
             fnDebug("main drag drop doing file=" & fileNamesAR(0), 5, False, True, True, False, False, False, 2000000, 0, "")
-            filInput.Items.Clear()
-            ' The folder comes from the first dropped file. For example, "C:\in\a.txt" splits into
-            ' "C:", "in", "a.txt"; blanking the last part and joining gives "C:\in\". Every
-            ' dropped file is listed by leaf name under that one folder.
+            ' The folder comes from the first dropped file: up to its last backslash (or slash, as
+            ' Mono hands the path over), so "C:\in\a.txt" gives "C:\in\". Every dropped file is
+            ' listed by leaf name under that one folder; the list is cleared once the folder has
+            ' been set, as setting it lists the folder's files.
             MyString = fileNamesAR(0)
-            sAR = MyString.Split("\")
-            sAR(sAR.Length - 1) = ""
-            Pth = Join(sAR, "\")
+            Pth = Microsoft.VisualBasic.Left(MyString, InStrRev(MyString.Replace("/", "\"), "\"))
             filInput.Path = Pth
+            filInput.Items.Clear()
             cnt = 0
             For Each MyString In fileNamesAR
                 ' The list was cleared above, so cnt is always the index of the item just added
                 ' and each dropped file ends up selected for PreDoIt.
-                filInput.Items.Add(MyString.Split("\").Last)
+                filInput.Items.Add(MyString.Split("\"c, "/"c).Last)
                 filInput.SetSelected(cnt, True)
                 cnt += 1
             Next

@@ -454,9 +454,12 @@ exitinterations:
                     End If
                 ElseIf (CBO.Text <> ("")) Then 'destcol not blank
                     NotBlankCnt = NotBlankCnt + 1
-                    ' Mapping text that starts with "|", a double quote or "<" is not a column
-                    ' letter. Its values come from GetIfThereEither instead of the file.
-                    If Not CBO.Text.StartsWith("|") AndAlso
+                    ' In a workbook, mapping text that starts with "|", a double quote or "<" is
+                    ' not a column letter. Its values, and in a text file every mapping's (a
+                    ' heading name, a column past the row's end), come from GetIfThereEither as
+                    ' the import reads them.
+                    If DoingXLS AndAlso
+                        Not CBO.Text.StartsWith("|") AndAlso
                         Not CBO.Text.StartsWith("""") AndAlso
                         Not CBO.Text.StartsWith("<") Then
                         ' Reads two cells of the mapped column, the header row and the row after
@@ -468,15 +471,7 @@ exitinterations:
                         ' spreadsheet-formula hint only while the tag is still set.
                         WhereAT = ExcelXX
                         MyColNo = Col2Int(CBO.Text, Nothing, "")
-                        If DoingXLS Then
-                            War = myWS.Range(sFirstLine).Value
-                        Else
-                            ' In text mode, War was sized (2, iCols) in the file branch. Only
-                            ' cells (1,1) and (2,1) are reused here, so the display below is the
-                            ' same for both modes.
-                            war(1, 1) = PrevFlds(MyColNo)
-                            war(2, 1) = Flds(MyColNo)
-                        End If
+                        War = myWS.Range(sFirstLine).Value
                     Else
                         K = GetCTLIndex(CBO)
                         ' Called twice with the same control index. The first call, with no field

@@ -297,6 +297,29 @@ Public Class InputTests
                End Sub)
     End Sub
 
+    ''' <summary>Picks pFn in the file list and shows it in Preview Selected File and Fields: each
+    ''' mapped row as "header|first value|mapping". The file list is put back.</summary>
+    Private Shared Function Preview(pFn As String) As String()
+        With aTransImporterM.FormMain
+            Dim Pattern As String = .filInput.Pattern
+            .filInput.Path = Path.GetDirectoryName(pFn)
+            .filInput.Pattern = "*" & Path.GetExtension(pFn)
+            .filInput.ClearSelected()
+            .filInput.SetSelected(.filInput.FindStringExact(Path.GetFileName(pFn)), True)
+            .SSTab1.SelectedIndex = 2
+            .cmdPreview.PerformClick()
+            Dim F = Global.TransImporter4.My.MyProject.Forms.frmPreview
+            Try
+                Return F.grdPreview2.Rows.Cast(Of Windows.Forms.DataGridViewRow).Where(Function(R) CStr(R.Cells(3).Value) <> "").
+                    Select(Function(R) String.Join("|", CStr(R.Cells(1).Value), CStr(R.Cells(2).Value), CStr(R.Cells(3).Value))).ToArray
+            Finally
+                F.cmdReturn.PerformClick()
+                .filInput.Path = OSCommon.ProdPath
+                .filInput.Pattern = Pattern
+            End Try
+        End With
+    End Function
+
     <Fact>
     Public Sub PreviewOfAWorkbookShowsItsCells()
         Dim Fn As String = NewWorkbook("j3-preview.xlsx")
@@ -306,22 +329,9 @@ Public Class InputTests
                        .cboSheet.Text = "Orders"
                        .cboCol(1).Text = "B"
                        .cboCol(3).Text = "D"
-                       Dim Pattern As String = .filInput.Pattern
-                       .filInput.Path = Path.GetDirectoryName(Fn)
-                       .filInput.Pattern = "*.xlsx"
-                       .filInput.ClearSelected()
-                       .filInput.SetSelected(.filInput.FindStringExact("j3-preview.xlsx"), True)
-                       .SSTab1.SelectedIndex = 2
-                       .cmdPreview.PerformClick()
-                       Dim F = Global.TransImporter4.My.MyProject.Forms.frmPreview
                        Try
-                           Dim Shown = F.grdPreview2.Rows.Cast(Of Windows.Forms.DataGridViewRow).Where(Function(R) CStr(R.Cells(3).Value) <> "").
-                               Select(Function(R) String.Join("|", CStr(R.Cells(1).Value), CStr(R.Cells(2).Value), CStr(R.Cells(3).Value)))
-                           Assert.Equal({"Item|Widget|B", "Price|4.5|D"}, Shown)
+                           Assert.Equal({"Item|Widget|B", "Price|4.5|D"}, Preview(Fn))
                        Finally
-                           F.cmdReturn.PerformClick()
-                           .filInput.Path = OSCommon.ProdPath
-                           .filInput.Pattern = Pattern
                            .cboSheet.Text = ""
                        End Try
                    End With
@@ -361,6 +371,66 @@ Public Class InputTests
                    aTransImporterM.FormMain.mnuClearColDropDownsAll_Click(Nothing, EventArgs.Empty)
                    Assert.All(aTransImporterM.FormMain.cboCol, Sub(C) Assert.Equal("", C.Text))
                    Assert.All(aTransImporterM.FormMain.cboTrnsTypeCol, Sub(C) Assert.Equal("", C.Text))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseAndDropWithSlashPathsSelectTheFileInItsFolder()
+        ' Paths as Mono gives them, with '/', in a folder holding another file the list shows.
+        Dim Folder As String = Path.Combine(P.Root, "j19-in")
+        Directory.CreateDirectory(Folder)
+        File.WriteAllText(Path.Combine(Folder, "a.csv"), "Name,Item,Qty" & vbCrLf)
+        Dim Fn As String = Path.Combine(Folder, "own.csv")
+        File.WriteAllText(Fn, "Name,Item,Qty" & vbCrLf)
+        P.OnUi(Sub()
+                   With aTransImporterM.FormMain
+                       Dim Was = New With {aTransImporterM.FormMain.filInput.Pattern, CommonM.Pth, OSCommon.DataPath}
+                       ' Browse: the file named in the open dialog's name box, then Open.
+                       Dim Dlg = Function(pField As String) GetType(Windows.Forms.FileDialog).GetField(pField, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(.CDOpen)
+                       Dim T As New Windows.Forms.Timer With {.Interval = 50}
+                       AddHandler T.Tick, Sub()
+                                              If Not CType(Dlg("form"), Windows.Forms.Form).Visible Then Return
+                                              T.Stop()
+                                              CType(Dlg("fileNameComboBox"), Windows.Forms.ComboBox).Text = Fn
+                                              CType(Dlg("openSaveButton"), Windows.Forms.Button).PerformClick()
+                                          End Sub
+                       Try
+                           .filInput.Path = OSCommon.ProdPath
+                           .SSTab1.SelectedIndex = 0
+                           T.Start()
+                           .cmdBrowse.PerformClick()
+                           Assert.Equal(Folder, .filInput.Path)
+                           Assert.Equal({"own.csv"}, .filInput.SelectedItems.Cast(Of Object).Select(Function(I) CStr(I)))
+                           ' A drop on the window while the list shows the working folder.
+                           .filInput.Path = OSCommon.ProdPath
+                           Dim Drop As New Windows.Forms.DragEventArgs(New Windows.Forms.DataObject(Windows.Forms.DataFormats.FileDrop, {Fn}), 0, 0, 0, Windows.Forms.DragDropEffects.Copy, Windows.Forms.DragDropEffects.None)
+                           GetType(Windows.Forms.Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(aTransImporterM.FormMain, {Drop})
+                           Assert.Equal(Folder, .filInput.Path)
+                           Assert.Equal({"own.csv"}, .filInput.SelectedItems.Cast(Of Object).Select(Function(I) CStr(I)))
+                       Finally
+                           .filInput.Path = OSCommon.ProdPath : .filInput.Pattern = Was.Pattern
+                           CommonM.Pth = Was.Pth : OSCommon.DataPath = Was.DataPath
+                       End Try
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewFindsColumnsMappedByHeadingAndLeavesColumnsPastTheFileBlank()
+        Dim Fn As String = NewFile("j19-preview.csv")
+        File.WriteAllLines(Fn, {"Name,When,Item", "Smith,01/15/2024,Widget"})
+        P.OnUi(Sub()
+                   PlainSettings()
+                   CommonM.DoingXLS = False ' as after reading a text file
+                   With aTransImporterM.FormMain
+                       .cboCol(1).Text = "Item"
+                       .cboCol(3).Text = "When"
+                       .cboCol(4).Text = "J"
+                       Dim Boxes As Integer = P.Boxes.Count
+                       Assert.Equal({"Item|Widget|Item", "When|01/15/2024|When", "||J"}, Preview(Fn))
+                       Assert.Equal(Boxes, P.Boxes.Count)
+                       .ClearCBOCols()
+                   End With
                End Sub)
     End Sub
 End Class

@@ -51,6 +51,7 @@ Public Class ProfileTests
             Main.cboProfiles.Text = pProfile
             pDo()
         Finally
+            CommonM.MainComplete = False
             CommonM.ProfileName = Was.ProfileName
             CommonM.iniFn = Was.iniFn
             CommonM.iniFFn = Was.iniFFn
@@ -114,6 +115,21 @@ Public Class ProfileTests
         File.WriteAllText(OSCommon.ProdPath & "J3Old.ini", ";Ver=1" & vbCrLf & "[frmMain]" & vbCrLf)
         P.OnUi(Sub()
                    AsProfile("J3Old", Sub()
+                                          ' The buttons are used once the start is complete. A profile change
+                                          ' (which restarts the program) asked meanwhile is noted and refused.
+                                          Dim Asked As New List(Of String)
+                                          Dim T As New Timer With {.Interval = 1}
+                                          AddHandler T.Tick, Sub()
+                                                                 For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                                                     If F.GetType.Name <> "MessageBoxForm" Then Continue For
+                                                                     Dim Text As String = CStr(F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))
+                                                                     If Not (Text.StartsWith("Change profile to") OrElse Text.Contains("must be restarted")) Then Continue For
+                                                                     Asked.Add(Text)
+                                                                     F.DialogResult = DialogResult.No
+                                                                 Next
+                                                             End Sub
+                                          T.Start()
+                                          CommonM.MainComplete = True
                                           Main.SSTab1.SelectedIndex = 0
                                           AnswerInputBox("J3New")
                                           Main.cmdProfileRename.PerformClick()
@@ -126,6 +142,8 @@ Public Class ProfileTests
 
                                           Main.cboProfiles.Text = "J3New"
                                           Main.cmdProfileDelete.PerformClick()
+                                          T.Stop()
+                                          Assert.Empty(Asked)
                                           Assert.False(File.Exists(OSCommon.ProdPath & "J3New.Apf"), OSCommon.ProdPath & "J3New.Apf")
                                           Assert.False(File.Exists(OSCommon.ProdPath & "J3New.ini"), OSCommon.ProdPath & "J3New.ini")
                                           Assert.DoesNotContain("J3New", Listed)
