@@ -286,7 +286,6 @@ Partial Module qbCommon
                   With pColLines
                     .Add(OrSalesOrderLineRet)
                   End With
-                  QtyStr = ""
                 End If
               End If
               LineLoopCount = LineLoopCount + 1

@@ -394,4 +394,22 @@ Public Class PurchaseImportTests
         Dim Line = Credit.Element("ExpenseLineRet")
         Assert.Equal({"Supplies" & Id, "12.50"}, {Ref(Line, "AccountRef"), Line.Element("Amount").Value})
     End Sub
+
+    <Fact>
+    Public Sub BillNamingAPurchaseOrderIsLinkedToItsLines()
+        Assert.True(Import("Purchase Order", {BillHeader,
+                                              "Parts" & Id & ",,,Bolt" & Id & ",Steel bolt,50,0.25,2024-05-01,P" & Id,
+                                              "Parts" & Id & ",,,Nut" & Id & ",Steel nut,80,0.10,2024-05-01,P" & Id}))
+        ' "PO#" mapped to column V on the Transaction Header tab; each row is linked to its item's order line.
+        Assert.True(Import("Bill", {BillHeader & ",,,PO#",
+                                    "Parts" & Id & ",,,Bolt" & Id & ",Steel bolt,50,0.25,2024-05-10,B" & Id & ",,,,,,,,,,,,,P" & Id,
+                                    "Parts" & Id & ",,,Nut" & Id & ",Steel nut,30,0.10,2024-05-10,B" & Id & ",,,,,,,,,,,,,P" & Id},
+                           Sub() aTransImporterM.FormMain.cboCol(43).Text = "V"))
+
+        Dim Bill = P.Txn("Bill", "B" & Id), Order = P.Txn("PurchaseOrder", "P" & Id)
+        Assert.Equal("P" & Id, Bill.Element("LinkedTxn").Element("RefNumber").Value)
+        Assert.Equal({"Bolt" & Id & " 50 x 0.25 = 12.50", "Nut" & Id & " 30 x 0.10 = 3.00"}, Lines(Bill))
+        Assert.Equal({"50", "30"}, Order.Elements("PurchaseOrderLineRet").Select(Function(L) L.Element("ReceivedQuantity").Value))
+        Assert.Equal("false", Order.Element("IsFullyReceived").Value)
+    End Sub
 End Class

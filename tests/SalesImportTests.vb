@@ -216,4 +216,26 @@ Public Class SalesImportTests
         Assert.Equal("Smith" & Id, Payment.Element("CustomerRef").Element("FullName").Value)
         Assert.Equal("10.00", Payment.Element("UnusedPayment").Value)
     End Sub
+
+    <Fact>
+    Public Sub InvoiceNamingASalesOrderIsLinkedToItAndTheOrderEndsFullyInvoiced()
+        Assert.True(Import("Sales Order", {InvoiceHeader,
+                                           "Smith" & Id & ",,,Widget" & Id & ",Blue widget,20,4.50,2024-02-01,O" & Id,
+                                           "Smith" & Id & ",,,Setup" & Id & ",Setup work,1,95.00,2024-02-01,O" & Id}))
+        ' "Sales Order#" mapped to column V and "Use Entire Sales Order" on the Advanced tab.
+        Assert.True(Import("Invoice", {InvoiceHeader & ",,,,,,,Sales Order#",
+                                       "Smith" & Id & ",,,Widget" & Id & ",Blue widget,8,4.50,2024-02-05,I" & Id & ",,,,,,,,,,,,,O" & Id},
+                           Sub()
+                               aTransImporterM.FormMain.cboCol(133).Text = "V"
+                               aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = True
+                           End Sub,
+                           Sub() aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = False))
+
+        Dim Inv = P.Txn("Invoice", "I" & Id), Order = P.Txn("SalesOrder", "O" & Id)
+        Assert.Equal("O" & Id, Inv.Element("LinkedTxn").Element("RefNumber").Value)
+        Assert.Equal({"20", "1"}, Order.Elements("SalesOrderLineRet").Select(Function(L) L.Element("Invoiced").Value))
+        Assert.Equal("true", Order.Element("IsFullyInvoiced").Value)
+        ' Looking the order up leaves the row's own quantity on its line.
+        Assert.Contains("Widget" & Id & " 8 x 4.50 = 36.00 Blue widget", Lines(Inv))
+    End Sub
 End Class

@@ -45,10 +45,15 @@ Namespace Interop.QBFC16
         End Sub
 
         ''' <summary>
-        ''' A sales transaction made from the whole of another (an invoice from a sales order or
-        ''' estimate named in LinkToTxnID) gets that one's lines, with the quantities not yet invoiced.
+        ''' A line made from an order's line (its LinkToTxn) is of that line's item. A sales
+        ''' transaction made from the whole of another (an invoice from a sales order or estimate
+        ''' named in LinkToTxnID) gets that one's lines, with the quantities not yet invoiced.
         ''' </summary>
         Private Sub LinesFromLinked(ByVal c As Company, ByVal pKind As String, ByVal pRet As XElement)
+            For Each link As XElement In pRet.Elements().Where(Function(e) IsLine(e) AndAlso e.Element("ItemRef") Is Nothing).Select(Function(e) e.Element("LinkToTxn")).Where(Function(l) l IsNot Nothing).ToList()
+                Dim ordered As XElement = FindTxn(c, Requests.TxnKinds, Text(link, "TxnID")).Elements().FirstOrDefault(Function(e) IsLine(e) AndAlso Text(e, "TxnLineID") = Text(link, "TxnLineID"))
+                If ordered?.Element("ItemRef") IsNot Nothing Then link.Parent.Add(New XElement(ordered.Element("ItemRef")))
+            Next
             If Not SalesKinds.Contains(pKind) Then Return
             For Each id As XElement In pRet.Elements("LinkToTxnID")
                 Dim source As XElement = FindTxn(c, Requests.TxnKinds, id.Value)
@@ -355,6 +360,7 @@ Namespace Interop.QBFC16
                 Dim lineID As String = Text(line, "TxnLineID")
                 Dim used As Double = If(whole, Num(line, "Quantity"), users.Where(Function(l) Text(l, "TxnLineID") = lineID).Sum(Function(l) If(l.Parent.Element("Quantity") Is Nothing, Num(line, "Quantity"), Num(l.Parent, "Quantity"))))
                 line.SetElementValue(pUsedName, used.ToString("0.#####", CultureInfo.InvariantCulture))
+                If line.Element("IsManuallyClosed") Is Nothing Then line.Add(New XElement("IsManuallyClosed", "false"))
                 If used < Num(line, "Quantity") AndAlso Text(line, "IsManuallyClosed") <> "true" Then allDone = False
             Next
             pOrder.SetElementValue(pDoneName, If(whole OrElse allDone, "true", "false"))
