@@ -161,11 +161,14 @@ ErrorHandler:
             Exit Sub
         Else
             retB = MsgBox("Delete Company from list?" & vbCrLf & cboCompanyCurr.Text, MsgBoxStyle.YesNo)
-            ' 7 is the No answer. Yes removes the company from this list only.
+            ' 7 is the No answer. Yes removes the company from this list only, with MainComplete
+            ' cleared so that the selection change it makes offers no company switch.
             If retB = 7 Then
                 Exit Sub
             Else
+                MainComplete = False
                 cboCompanyCurr.Items.RemoveAt(cboCompanyCurr.SelectedIndex)
+                MainComplete = True
             End If
         End If
     End Sub

@@ -691,6 +691,8 @@ StartRdAgain:
                             If FormSettings.lstOptLookupRep.GetItemChecked(33) Then
                                 TheQBCompany = MakeReplace(TheQBCompanyRaw, RepQBCompanyFndAR, RepQBCompanyAR, RepQBCompanyNdx, Nothing, "", False, Nothing, False, "", -4, False, "")
                                 nxtQBCompany = MakeReplace(nxtQBCompanyRaw, RepQBCompanyFndAR, RepQBCompanyAR, RepQBCompanyNdx, Nothing, "", False, Nothing, False, "", -4, False, "")
+                                ' The row goes into its own company file: it is opened when another one is open.
+                                If thisPV >= 9 AndAlso TheQBCompany <> "" AndAlso UCase(TheQBCompany) <> UCase(QBCompFile) Then DoCloseThenOpenQB(TheQBCompany)
                             End If
 
                             Call GetIfThereEither(TheAmt, 52, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")

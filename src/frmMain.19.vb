@@ -107,10 +107,9 @@ Partial Friend Class frmMain
         End If
         objMsgSet = WhichRequestMsgSet
         If thisPV >= 9 Then
-            ' The company file is switched before the break test, and q forces a break so one
-            ' deposit never covers two company files.
+            ' A change of company in the next row forces a break (q), so one deposit never covers
+            ' two company files; the next row opens its company file.
             If UCase(TheQBCompanyRaw) <> UCase(nxtQBCompanyRaw) Then   'This section is for only when we are processing NEW multi company records
-                DoCloseThenOpenQB(nxtQBCompany)
                 q = True
             End If
         End If

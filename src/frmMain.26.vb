@@ -651,8 +651,7 @@ SkipHdr:
 		End If
 		If thisPV >= 9 Then
 			If UCase(MultiCompanies.TheQBCompanyRaw) <> UCase(MultiCompanies.nxtQBCompanyRaw) Then
-				'open new qb company file
-				DoCloseThenOpenQB(MultiCompanies.nxtQBCompany, "")
+				'break here; the next row opens its company file
 				SwitchedBetweenCompanies = True
 			End If
 		End If

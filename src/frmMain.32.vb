@@ -1685,9 +1685,8 @@ DoBreak:
                 ThisTrnsType = DoingTrns
             End If
 
-            ' A change of company in the next row reopens the connection and forces a break.
+            ' A change of company in the next row forces a break; the next row opens its company.
             If thisPV >= 9 AndAlso UCase(MultiCompanies.TheQBCompanyRaw) <> UCase(MultiCompanies.nxtQBCompanyRaw) Then
-                DoCloseThenOpenQB(MultiCompanies.nxtQBCompany, "")
                 bCompanyChanged = True
             End If
 

@@ -1209,10 +1209,9 @@ ExitTheSub:
                 GoTo ExitTheSub3
             End If
 
-            'If our multiCompanyStuff Code asked us to switch companies, then do so
+            'A change of company in the next row forces a break; the next row opens its company
             If CommonM.thisPV >= 9 Then
                 If UCase(MultiCompanies.TheQBCompanyRaw) <> UCase(MultiCompanies.nxtQBCompanyRaw) Then
-                    qbCommon.DoCloseThenOpenQB(MultiCompanies.nxtQBCompany, "")
                     doingOther = True
                 End If
             End If

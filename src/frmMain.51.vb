@@ -25,14 +25,15 @@ Partial Friend Class frmMain
         ' Item 33 of the lookup replacement list enables company lookups.
         If Not FormSettings.lstOptLookupRep.GetItemChecked(33) Then
             retB = MsgBox("Lookup Replacements For Companies Not Set. Set it now?", vbYesNoCancel)
-            ' Cancel skips this block and goes on to the file picker. No ends, and Yes loads the
-            ' replacement file and stops if that fails.
+            ' Cancel skips this block and goes on to the file picker. No ends, and Yes sets it.
             If retB <> vbCancel Then
                 If retB <> vbYes Then GoTo DoneIt
                 FormSettings.lstOptLookupRep.SetItemChecked(33, True)
-                If Not GetReplFile("QBCompany", RepQBCompanyFndAR, RepQBCompanyAR, RepQBCompanyNdx, 0) Then GoTo DoneIt
             End If
         End If
+        ' When set, the replacement file is loaded (as each import loads it again), naming the file
+        ' the company is kept in, and a failed load stops here.
+        If FormSettings.lstOptLookupRep.GetItemChecked(33) AndAlso Not GetReplFile("QBCompany", RepQBCompanyFndAR, RepQBCompanyAR, RepQBCompanyNdx, 0, Nothing, Nothing, RepQBCompanyFFn) Then GoTo DoneIt
 
         ' This is the same dialog object as CDOpen, so the filter set here stays on it.
         Dim TmpCDOpn = CDOpen
@@ -64,6 +65,14 @@ Partial Friend Class frmMain
                             RepQBCompanyFndAR(RepQBCompanyNdx) = LkValu
                             RepQBCompanyAR(RepQBCompanyNdx) = Fn
                             RepQBCompanyNdx += 1
+                            ' The pair is added to the replacement file, or to a new one under the
+                            ' name GetReplFile creates, and the company to the company list.
+                            If RepQBCompanyFFn = "" Then RepQBCompanyFFn = ProdPath & Replace(ProfileName, ".", "") & "QBCompany.rep"
+                            i = FreeFile()
+                            FileOpen(i, RepQBCompanyFFn, OpenMode.Append)
+                            PrintLine(i, LkValu & vbTab & Fn)
+                            FileClose(i)
+                            cboCompanyCurr.Items.Add(Fn)
                         End If
                     Else
                         i = i
