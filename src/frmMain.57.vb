@@ -66,7 +66,7 @@ Partial Friend Class frmMain
             Erd = Err.Description
             On Error GoTo Err_Renamed
             If FormSettingsBase.chkCacheTransReportEnabled.Checked And Ern = 0 Then
-                OrderQuerySub = CacheTransRefLookUP(pNo, "INVOICE", pOutAmt,
+                OrderQuerySub = CacheTransRefLookUP(pNo, "Invoice", pOutAmt,
                                                     y, False)
             Else
                 OrderQuerySub = InvoiceQuerySub("", pNo, True, "", "", True, "", "", "",

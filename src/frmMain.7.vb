@@ -118,12 +118,14 @@ Partial Friend Class frmMain
                 WhereAT = "Process - Dup order check " + sDocNum
                 If OrderQuerySub(sRefNo, Obj, TrnsID, DupOrdRefDate, sName, QBDocNum, TrnsCol, "") Then
 
-                    'Compute the new txn type
-                    TxnType = Obj.Type.GetAsString
-                    ' Drops the last three characters of the type string before mapping it to a
-                    ' delete type, so a value ending in "Ret" loses that suffix.
-                    TxnType = Strings.Left(TxnType, Len(TxnType) - 3)
-                    NewTxnType = GetENTxnDelTypeFromString(TxnType)
+                    'Compute the new txn type (a cache hit returns no record to take it from)
+                    If Obj IsNot Nothing Then
+                        TxnType = Obj.Type.GetAsString
+                        ' Drops the last three characters of the type string before mapping it to a
+                        ' delete type, so a value ending in "Ret" loses that suffix.
+                        TxnType = Strings.Left(TxnType, Len(TxnType) - 3)
+                        NewTxnType = GetENTxnDelTypeFromString(TxnType)
+                    End If
                     If chkDupOrdIgnoreIfSame(3).Checked AndAlso thisPV >= 7 Then
                         ' Delete it
                         ' Check if multiple of the same refnumber exist.

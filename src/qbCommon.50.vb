@@ -92,7 +92,7 @@ Partial Module qbCommon
                 Else
                     ' An array adds each element from index 0 to UBound.
                     For i = 0 To UBound(pTypeBefore)
-                        QBAddVal(CustomDetailReportQuery.ReportTxnTypeFilter.TxnTypeFilterList, pTypeBefore(i), False)
+                        QBAddVal(CustomDetailReportQuery.ReportTxnTypeFilter.TxnTypeFilterList, pTypeBefore(i), True)
                     Next
 
                 End If

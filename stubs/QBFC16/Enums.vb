@@ -348,6 +348,8 @@ Namespace Interop.QBFC16
         ttfInvoice = 0
         ttfJournalEntry = 7
         ttfReceivePayment = 8
+        ttfEstimate = 9
+        ttfSalesReceipt = 10
     End Enum
 
     Public Enum ENUnitOfMeasureType

@@ -1,7 +1,8 @@
 ' Stand-in for the accounting package (the host program behind the SDK): the reports the program
 ' asks for (general detail, custom detail, aging), worked out from the stored transactions. A
 ' report has one column per column asked for, in the package's fixed order with the TxnID column
-' last, and one data row per transaction, or per line unless only a summary is asked for.
+' last, and one data row per transaction, or per line unless only a summary is asked for, and
+' the package's closing TOTAL row (so an empty report still has its report data).
 '   unpaid bills detail       the bills with an open amount
 '   report type 18            the sales order lines not yet invoiced (the program's default type
 '                             in GeneralDetailReportQuerySub, used to make invoices from orders)
@@ -72,7 +73,7 @@ Namespace Interop.QBFC16
 
             Dim ret As New XElement("ReportRet", New XElement("ReportTitle", Requests.Words(If(reportType = OpenSalesOrdersReport, "OpenSalesOrders", If(reportType <> "" AndAlso Not IsNumeric(reportType), reportType, pName.Replace("Query", ""))))),
                                     New XElement("ReportSubtitle", ""), New XElement("ReportBasis", "Accrual"),
-                                    New XElement("NumRows", rows.Count), New XElement("NumColumns", cols.Count), New XElement("NumColTitleRows", 1))
+                                    New XElement("NumRows", rows.Count + 1), New XElement("NumColumns", cols.Count), New XElement("NumColTitleRows", 1))
             For n As Integer = 0 To cols.Count - 1
                 ret.Add(New XElement("ColDesc", New XElement("ColTitle", New XElement("titleRow", 1), New XElement("value", Columns(cols(n), 1))),
                                      New XElement("ColType", Columns(cols(n), 0)), New XElement("colID", n + 1), New XElement("dataType", "STRTYPE")))
@@ -86,6 +87,7 @@ Namespace Interop.QBFC16
                 row.Add(New XElement("rowNumber", r + 1))
                 data.Add(row)
             Next
+            data.Add(New XElement("TotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "TOTAL"), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", rows.Count + 1)))
             ret.Add(data)
             Return Requests.Answer(pName, ret, "Report")
         End Function
