@@ -1263,8 +1263,6 @@ CheckTempRcvPymt:
                                 If retB = 2 Then GoTo Done
 
                                 bSkipOrder = True
-                            Else
-                                bSkipOrder = False
 
                             End If
 

@@ -250,6 +250,7 @@ PROC_ERR:
         FormQBCompany = Me
         FormMain = Me
         FormSettings = frmSettings
+        AddHandler cmdUnattended.Click, AddressOf FormSettings.cmdUnattended_Click
         FormFTPSettings = frmFTPSettings
         FormCustomFlds = frmCustomFlds
         FormSettingsBase = frmSettingsBase

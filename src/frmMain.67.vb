@@ -185,6 +185,11 @@ ExitFunction:
 
 
     End Sub
+    ' Closing validates the active control only (Validate), as on Windows; Mono's close calls
+    ' ValidateChildren, which would run the Validating of every control, touched or not.
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate(True)
+    End Function
     Private Sub dtpInvFromSO_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles dtpInvFromSO.Validating
         Dim lTmpS As String = ""
         DoSetupInvFromSORun(lTmpS)

@@ -102,9 +102,11 @@ Partial Friend Class frmSettings
         ssTab1.SelectTab(tabItemExpansions)
     End Sub
 
-    Private Sub cmdUnattended_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Friend Sub cmdUnattended_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
-        FormSettingsBase.SSTab1.SelectTab(FormSettingsBase.tabPEnvironment)
+        ' The tab is picked once the dialog is up: its first Load picks the first tab, and under
+        ' Mono a tab picked while the dialog has no window leaves the page it had before showing.
+        FormMain.BeginInvoke(Sub() FormSettingsBase.SSTab1.SelectTab(FormSettingsBase.tabPEnvironment))
         ' ShowDialog blocks, so this form hides only after that dialog closes.
         If FormSettingsBase.Visible Then FormSettingsBase.BringToFront() Else FormSettingsBase.ShowDialog()
         Me.Hide()

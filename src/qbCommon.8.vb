@@ -410,14 +410,13 @@ Partial Module qbCommon
                     ' and the outputs.
                     If pName = "" Then
                         If DoAdd Then ' Caller wants us to add only the lised2 to sell items in the collection
-                            ItemCollection.Add(ORItemRet)
                             If Not ItemObj Is Nothing Then
                                 If pCol Is Nothing Then pCol = New Collection
 
-                                If Not pCol.Contains(pOutListID) Then
-                                    ItemCollection.Add(ORItemRet, pOutListID)
+                                If Not pCol.Contains(ItemObj.ListID.getValue) Then
+                                    ItemCollection.Add(ORItemRet, ItemObj.ListID.getValue)
                                 Else
-                                    fnDebug("Item Query Sub Item already in collection Name=" & pName & " listid=" & pOutListID, 5, False, True, True, False, False, False, 2000000, 0, "")
+                                    fnDebug("Item Query Sub Item already in collection Name=" & pName & " listid=" & ItemObj.ListID.getValue, 5, False, True, True, False, False, False, 2000000, 0, "")
                                 End If
                             Else
                                 fnDebug("Item Query Sub Item no object  Name=" & pName, 5, False, True, True, False, False, False, 2000000, 0, "")

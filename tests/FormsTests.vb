@@ -256,4 +256,21 @@ Public Class FormsTests
                    Assert.Equal(Boxes, P.Boxes.Count)
                End Sub, 300)
     End Sub
+
+    ''' <summary>File, Load QuickBooks Items lists each item of the package once: in the item
+    ''' drop-down and in the items the program keeps.</summary>
+    <Fact>
+    Public Sub LoadingItemsListsEachItemOnce()
+        Dim Name As String = "OnceItem" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        P.OnUi(Sub()
+                   Assert.True(qbCommon.ItemServiceAddSub(Name, "Once", "5.00", "Sales"))
+                   With aTransImporterM.FormMain
+                       .mnuLoadQBItems_Click(Nothing, Nothing)
+
+                       Assert.Contains(Name, .cboItem.Items.Cast(Of String))
+                       Assert.Equal(.cboItem.Items.Cast(Of String).Distinct.Count, .cboItem.Items.Count)
+                       Assert.Equal(qbCommon.ItemCollection.Cast(Of Object).Distinct.Count, qbCommon.ItemCollection.Count)
+                   End With
+               End Sub)
+    End Sub
 End Class

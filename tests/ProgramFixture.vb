@@ -20,6 +20,8 @@ Public Class ProgramFixture
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath, "ti4-test-" & Guid.NewGuid.ToString("N").Substring(0, 8))
     ''' <summary>Each message box the start showed, with the answer given: "No:" or "Yes:" and its text.</summary>
     Public ReadOnly Boxes As New List(Of String)
+    ''' <summary>A box whose text holds this (when set) is answered No, as a user declining it does.</summary>
+    Public AnswerNo As String = Nothing
     ''' <summary>The boxes, the status line and the error log as the start left them.</summary>
     Public StartBoxes As String(), StartMessage As String, StartErrLog As String
     Private UiThread As Thread
@@ -81,14 +83,14 @@ Public Class ProgramFixture
 
     Private Sub Start()
         ' The one question a trial start asks ("run as a different edition?") is answered No, as a
-        ' user keeping the trial does; any other box, now or in a later test, is noted and answered
-        ' Yes (continue).
+        ' user keeping the trial does, and so is a box holding AnswerNo; any other box, now or in a
+        ' later test, is noted and answered Yes (continue).
         Dim Answer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler Answer.Tick, Sub()
                                     For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray
                                         If F.GetType.Name <> "MessageBoxForm" Then Continue For
                                         Dim Text As String = CStr(F.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F))
-                                        Dim No As Boolean = Text.Contains("Do you want to run as a different edition?")
+                                        Dim No As Boolean = Text.Contains("Do you want to run as a different edition?") OrElse (AnswerNo IsNot Nothing AndAlso Text.Contains(AnswerNo))
                                         Boxes.Add(If(No, "No:", "Yes:") & Text)
                                         F.DialogResult = If(No, DialogResult.No, DialogResult.Yes)
                                     Next

@@ -216,4 +216,33 @@ Public Class SalesImportTests
         Assert.Equal("Smith" & Id, Payment.Element("CustomerRef").Element("FullName").Value)
         Assert.Equal("10.00", Payment.Element("UnusedPayment").Value)
     End Sub
+
+    <Fact>
+    Public Sub NoOnARowWithoutCustomerSkipsThatOrderAndGoesOnWithTheNext()
+        ' No customer in the row nor a default one: the program asks (a run without a command line
+        ' asks its questions, and closes its error log at the end: it is opened again), and No skips
+        ' the order.
+        Dim Command As String = CommonM.MyCommand
+        P.AnswerNo = "Customer job is missing"
+        Try
+            Assert.True(Import("Invoice", {InvoiceHeader,
+                                           ",,,Widget" & Id & ",Blue widget,3,4.50,2024-02-01,K" & Id,
+                                           "Jones" & Id & ",,,Widget" & Id & ",Blue widget,4,4.50,2024-02-02,L" & Id},
+                               Sub() CommonM.MyCommand = "",
+                               Sub()
+                                   CommonM.MyCommand = Command
+                                   CommonM.OpenErrLog("APPEND")
+                               End Sub))
+        Finally
+            P.AnswerNo = Nothing
+        End Try
+
+        Assert.Contains(P.Boxes, Function(B) B.StartsWith("No:Customer job is missing for invoice row#="))
+        Assert.Equal("Jones" & Id, P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
+        ' The skipped order posted nothing: one transaction added, the one error is the question's.
+        Dim Msg As String = Nothing
+        P.OnUi(Sub() Msg = aTransImporterM.FormMain.lblMsg.Text)
+        Assert.Contains("Complete Trans Added=1,", Msg)
+        Assert.Contains("Errs=1,", Msg)
+    End Sub
 End Class
