@@ -94,6 +94,7 @@ SomethingSelected:
 
                     'Force all Criteria to zero so we do not carry over any info
                     .TurnOffAllTransOpts()
+                    .chkConsolidatedInputNO.Checked = True
 
                     .txtRowStart.Text = "2"
 
@@ -261,6 +262,7 @@ SomethingSelected:
 
                     Case Is = "VENDORS"
                         frmMain.optVendors.Checked = True
+                        frmMain.chkConsolidatedInputNO.Checked = False
                         frmMain.cboCol(17).Text = "A"
 
                         frmMain.cboCol(83).Text = "A"

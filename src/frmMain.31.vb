@@ -121,6 +121,8 @@ Partial Friend Class frmMain
             GetIfThereEither(tIType, 11, False, FormSettings.cboCol, Nothing, False, False, "", 0, True, -4, "", "")
             ListID = "" 'for good measure clear it
             EditSequence = ""
+            ' FixAccnt below takes V2 as a text; it may still hold the item an inventory row read.
+            V2 = Nothing
             fnDebug("Add the Item Entered ", 5, False, True, True, False, False, False, 2000000, 0, "")
             GetIfThereEither(TName, 2, False, FormSettings.cboCol, Nothing, False, False, "", 0, True, -4, "", pOutReason)
             ' Empty mapped account columns fall back to the settings accounts: asset from column

@@ -139,11 +139,11 @@ Public Class ProgramFixture
                  Dim F = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples
                  F.Show()
                  F.OptsTrans.Single(Function(O) O.Text = pSample).Checked = True
+                 Dim WasNotConsolidated As Boolean = aTransImporterM.FormMain.chkConsolidatedInputNO.Checked
                  F.cmdLoadAndReturn.PerformClick()
                  With aTransImporterM.FormMain
                      Dim WasPath As String = .filInput.Path, WasPattern As String = .filInput.Pattern, WasDataPath As String = OSCommon.DataPath
                      Dim WasIncome As String = aTransImporterM.FormSettings.cboAccntIncome.Text
-                     Dim WasNotConsolidated As Boolean = .chkConsolidatedInputNO.Checked
                      Dim WasTrialCnt As Short = CommonM.pvTrialCnt
                      .filInput.Path = pFolder & "\" : OSCommon.DataPath = pFolder & "\"
                      .filInput.Pattern = "*.csv"

@@ -228,8 +228,7 @@ Public Class PurchaseImportTests
                                                   "Card" & Id & ",Prev" & Id & ",2024-01-18,,,Parts,,,,Parts,Supplies" & Id & ",5.00,,"}))
         Assert.True(Import("Vendors", {"Name,Addr2,Addr3,Addr4,City,State,Post Code,Mr./Ms./..,First Nm,Middle Nm,Last Nm,Contact,Contact Alt,Phone,Fax,Shipping Addr2,Shipping Addr3,Shipping Addr4,Shipping Addr City,Shipping Addr State,Shipping Addr PostCode,Accnt No,Terms,Credit Limit,Resale #,Vendor 1099,Type,eMail",
                                        "Parts" & Id & ",5 Mill Road,,,Springfield,IL,62702,Mr.,Sam,J,Carter,Sam Carter,Ann Carter,217-555-0101,217-555-0102,5 Mill Road,,,Springfield,IL,62702,V" & Id & ",,5000,,N,,orders@parts.example",
-                                       "Office" & Id & ",88 Elm Street,,,Springfield,IL,62703,Ms.,Dana,,Ruiz,Dana Ruiz,,217-555-0130,,88 Elm Street,,,Springfield,IL,62703,W" & Id & ",,1000,,Y,,sales@office.example"},
-                           Sub() aTransImporterM.FormMain.chkConsolidatedInputNO.Checked = False))
+                                       "Office" & Id & ",88 Elm Street,,,Springfield,IL,62703,Ms.,Dana,,Ruiz,Dana Ruiz,,217-555-0130,,88 Elm Street,,,Springfield,IL,62703,W" & Id & ",,1000,,Y,,sales@office.example"}))
 
         Dim Vendor = Named("Vendor", "Parts" & Id)
         Assert.Equal("V" & Id, Vendor.Element("AccountNumber").Value)
@@ -278,9 +277,10 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
-    Public Sub DepositGoesIntoTheBankAccountOfItsRow()
+    Public Sub DepositGoesIntoTheBankAccountOfItsRowsForTheirTotal()
         Assert.True(Import("Check", {"Name,Date,Ref #,Line Amt,,Memo,Trans Accnt,Accnt1",
-                                     "Cust" & Id & ",2024-01-22,D" & Id & ",42.50,,Refund received,Bank" & Id & ",Income" & Id},
+                                     "Cust" & Id & ",2024-01-22,D" & Id & ",42.50,,Refund received,Bank" & Id & ",Income" & Id,
+                                     "Cust" & Id & ",2024-01-22,D" & Id & ",30.00,,Deposit returned,Bank" & Id & ",Income" & Id},
                            Sub()
                                aTransImporterM.FormMain.optPurchaseNeither.Checked = True
                                aTransImporterM.FormMain.optDeposit.Checked = True
@@ -292,6 +292,7 @@ Public Class PurchaseImportTests
         Assert.Equal("2024-01-22", Deposit.Element("TxnDate").Value)
         Dim Line = Deposit.Element("DepositLineRet").Element("DepositInfo")
         Assert.Equal({"Income" & Id, "Cust" & Id, "42.50"}, {Ref(Line, "AccountRef"), Ref(Line, "EntityRef"), Line.Element("Amount").Value})
+        Assert.Equal("72.50", Deposit.Element("DepositTotal").Value)
     End Sub
 
     <Fact>
@@ -393,5 +394,19 @@ Public Class PurchaseImportTests
         Assert.Equal("Office" & Id, Ref(Credit, "PayeeEntityRef"))
         Dim Line = Credit.Element("ExpenseLineRet")
         Assert.Equal({"Supplies" & Id, "12.50"}, {Ref(Line, "AccountRef"), Line.Element("Amount").Value})
+    End Sub
+
+    <Fact>
+    Public Sub AddsThePackageRefusesAreErrorsOfTheRunAndPostNothing()
+        ' A bill whose row names no vendor, and a journal entry whose debits and credits differ.
+        Assert.True(Import("Bill", {BillHeader, ",,,,Parts,,100.00,2024-02-01,B" & Id & ",,,,,,,,,,Supplies" & Id}))
+        Assert.True(Import("Journal Entry", {"Date,Ref #,Accnt1,Line Amt,Memo",
+                                             "2024-01-31,J" & Id & ",Supplies" & Id & ",100.00,Moved", "2024-01-31,J" & Id & ",Petty" & Id & ",-90.00,Moved"}))
+
+        Dim Log As String = P.ErrLog()
+        Assert.Matches("Complete for file=Bill" & Id & ".csv Transactions added=0, .* Errs=1,", Log)
+        Assert.Matches("Complete for file=JournalEntry" & Id & ".csv Transactions added=0, .* Errs=1,", Log)
+        Assert.DoesNotContain(P.Records("Bill"), Function(T) CStr(T.Element("RefNumber")) = "B" & Id)
+        Assert.DoesNotContain(P.Records("JournalEntry"), Function(T) CStr(T.Element("RefNumber")) = "J" & Id)
     End Sub
 End Class

@@ -2,7 +2,8 @@
 ' Adds store a record with new ids, mods change it, deletes remove it, queries answer from the
 ' company file with the filters the request sets. Errors come back with the status codes and
 ' wording the program looks for: 1 no match, 3100 name in use, 3120 object not found,
-' 3140 invalid reference to a list record that is not there, 3200 out-of-date edit sequence.
+' 3140 invalid reference to a list record that is not there, 3150 a part the add must have is
+' missing, 3180 a transaction the package will not save, 3200 out-of-date edit sequence.
 Imports System.Globalization
 Imports System.Xml.Linq
 
@@ -59,6 +60,12 @@ Namespace Interop.QBFC16
             {"ToInventorySiteRef", Tuple.Create({"InventorySite"}, "Inventory Site")},
             {"UnitOfMeasureSetRef", Tuple.Create({"UnitOfMeasureSet"}, "Unit Of Measure Set")},
             {"CurrencyRef", Tuple.Create({"Currency"}, "Currency")}}
+
+        ''' <summary>The parts an add of this kind must name; the package refuses the add without them.</summary>
+        Private ReadOnly Required As New Dictionary(Of String, String()) From {
+            {"Invoice", {"CustomerRef"}}, {"CreditMemo", {"CustomerRef"}}, {"SalesOrder", {"CustomerRef"}}, {"Estimate", {"CustomerRef"}},
+            {"Charge", {"CustomerRef"}}, {"ReceivePayment", {"CustomerRef"}}, {"Bill", {"VendorRef"}}, {"VendorCredit", {"VendorRef"}},
+            {"BillPaymentCheck", {"PayeeEntityRef", "AppliedToTxnAdd"}}, {"BillPaymentCreditCard", {"PayeeEntityRef", "AppliedToTxnAdd"}}}
 
         Friend Function IsTxn(ByVal pKind As String) As Boolean
             Return TxnKinds.Contains(pKind)
@@ -139,6 +146,10 @@ Namespace Interop.QBFC16
         ' ------------------------------------------------------------------ add and mod
 
         Private Function Add(ByVal c As Company, ByVal pKind As String, ByVal pRq As XElement) As IResponse
+            Dim parts As String() = Nothing
+            Required.TryGetValue(pKind, parts)
+            Dim missing As String = If(parts, {}).FirstOrDefault(Function(n) String.Concat(pRq.Elements(n).Select(Function(e) e.Value)) = "")
+            If missing IsNot Nothing Then Throw New StatusException(3150, "There is a missing element: """ & missing & """ in the " & Words(pKind) & ".")
             Dim now As String = Date.Now.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture)
             Dim ret As New XElement(pKind & "Ret", New XElement(If(IsTxn(pKind), "TxnID", "ListID"), c.NewID()),
                                     New XElement("TimeCreated", now), New XElement("TimeModified", now), New XElement("EditSequence", c.NewEditSequence()))
@@ -252,6 +263,9 @@ Namespace Interop.QBFC16
                 ElseIf name.EndsWith("AccountRef") Then
                     ' the program guesses the type of a missing account from " AR Account" and " AP Account"
                     target = Tuple.Create({"Account"}, If(name = "ARAccountRef", "AR Account", If(name = "APAccountRef", "AP Account", "Account")))
+                ElseIf name = "CustomerRef" AndAlso pKind = "TimeTracking" Then
+                    ' a time record's customer is its Customer:Job, not the entity whose time it is
+                    target = Tuple.Create({"Customer"}, "Customer:Job")
                 ElseIf Not RefTargets.TryGetValue(name, target) Then
                     Continue For
                 End If

@@ -5,7 +5,8 @@
 ' from the lines and from the transactions linked to them: a payment applied to an invoice or
 ' bill, a credit applied to an invoice, an invoice made from a sales order (which gets the
 ' order's open lines). Every link is kept on both transactions, so a balance is worked out again
-' whenever a transaction on either side is added, changed or deleted.
+' whenever a transaction on either side is added, changed or deleted. A journal entry whose debits
+' and credits differ, and a check without lines, are refused.
 Imports System.Globalization
 Imports System.Xml.Linq
 
@@ -39,10 +40,19 @@ Namespace Interop.QBFC16
             End If
             LinesFromLinked(c, pKind, pRet)
             Lines(c, pKind, pRet)
+            If pKind = "JournalEntry" AndAlso Math.Round(pRet.Elements("JournalDebitLine").Sum(Function(l) Num(l, "Amount")) - pRet.Elements("JournalCreditLine").Sum(Function(l) Num(l, "Amount")), 2) <> 0 Then
+                Throw NotSaved(pKind, "Transaction not in balance.")
+            End If
+            If pKind = "Check" AndAlso Not pRet.Elements().Any(Function(e) IsLine(e)) Then Throw NotSaved(pKind, "Transaction is empty.")
             Link(c, pKind, pRet)
             Totals(c, pKind, pRet)
             Stock(c, pKind, pRet)
         End Sub
+
+        ''' <summary>A transaction the package will not save, with its reason.</summary>
+        Private Function NotSaved(ByVal pKind As String, ByVal pReason As String) As StatusException
+            Return New StatusException(3180, "There was an error when saving a " & Requests.Words(pKind) & ".  " & pReason)
+        End Function
 
         ''' <summary>
         ''' A sales transaction made from the whole of another (an invoice from a sales order or
@@ -336,7 +346,7 @@ Namespace Interop.QBFC16
                 Case "BillPaymentCheck", "BillPaymentCreditCard"
                     pRec.SetElementValue("Amount", Money(pRec.Elements("AppliedToTxnRet").Sum(Function(a) Num(a, "Amount"))))
                 Case "Deposit"
-                    pRec.SetElementValue("DepositTotal", Money(pRec.Elements("DepositLineRet").Sum(Function(l) Num(l, "Amount"))))
+                    pRec.SetElementValue("DepositTotal", Money(pRec.Elements("DepositLineRet").Sum(Function(l) Num(If(l.Element("DepositInfo"), l), "Amount"))))
             End Select
         End Sub
 

@@ -33,7 +33,6 @@ Namespace Interop.QBFC16
     Public MustInherit Class CardTxnRetBase
         Inherits QBObject
         Public Property Amount As New IQBAmountType
-        Public Property CustomerRef As New IQBBaseRef
         Public Property EditSequence As New IQBIDType
         Public Property FullName As New IQBStringType
         Public Property Other As New IQBStringType
@@ -2018,7 +2017,6 @@ Namespace Interop.QBFC16
     Public Class IItemReceiptRet
         Inherits QBObject
         Public Property Amount As New IQBAmountType
-        Public Property CustomerRef As New IQBBaseRef
         Public Property EditSequence As New IQBIDType
         Public Property FullName As New IQBStringType
         Public Property Other As New IQBStringType
