@@ -321,6 +321,8 @@ Partial Friend Class frmMain
                 cboCompanyCurr.SelectedIndex = 0
             End If
 
+            If FormSettingsBase.chkCacheTransReportAutoLoad.Checked Then QBCacheTrans.CacheTransRptFileLoad()
+
             chkBypassItemQueryLogical = FormSettingsBase.chkBypassItemQuery.Checked
             chkBypassCustomerQueryLogcal = FormSettingsBase.chkBypassCustomerQuery.Checked
             chkBypassVendorQueryLogical = FormSettingsBase.chkBypassVendorQuery.Checked
