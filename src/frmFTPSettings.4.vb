@@ -585,6 +585,7 @@ here:
         ' iniChanged is set before SaveSettings, as in cmdSaveSettings_Click.
         iniChanged = True
         SaveSettings(Nothing, False, "", "", True, True, 5, "")
+        Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         Me.Hide()
     End Sub
 

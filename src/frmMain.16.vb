@@ -128,6 +128,7 @@ Partial Friend Class frmMain
             'as well as the chance that it ISNT obvious like this file but is a pth\file.dat
             ' my test is diff for this
             WhereAT = "DFD i2i2i2 "
+            sAR = Split(Fn, ".") ' split again: the SFTP disposition above (DoSFTP) reuses the shared sAR
             ' For a.b.csv: fExt is .csv, the pieces join as "a.b." and the trailing period is
             ' dropped, giving a.b.
             If fCnt2 > -1 Then

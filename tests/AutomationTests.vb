@@ -81,58 +81,131 @@ Public Class AutomationTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub FtpImportCommandDownloadsAndImports()
-        Dim Fn As String = "ftp" & Id & ".csv"
-        WriteInvoice("/tmp/ti4-servers/ftp/in/" & Fn, "F" & Id)
-        P.OnUi(Sub()
-                   InvoiceSettings(Fn)
-                   With aTransImporterM.FormFTPSettings
-                       .txtFTPURL.Text = "127.0.0.1:21021" : .txtFTPUser.Text = "ti4ftp" : .txtFTPPw.Text = "ti4ftp-pw"
-                       .txtFTPRemotePath.Text = "/in" : .chkFTPOverwrite.Checked = True
-                       .optFTPSourceSelectionFromNeither.Checked = True
-                       .optFTPDispAfterDownloadEach.Checked = True : .optFTPDispRenameFileDone.Checked = True
-                   End With
+    ''' <summary>FTP Settings pointed at a local server (pUrl, pRemotePath), each file renamed .DONE there once downloaded.</summary>
+    Private Sub ServerSettings(pUrl As String, pRemotePath As String)
+        With aTransImporterM.FormFTPSettings
+            .txtFTPURL.Text = pUrl : .txtFTPUser.Text = "ti4ftp" : .txtFTPPw.Text = "ti4ftp-pw"
+            .txtFTPRemotePath.Text = pRemotePath : .chkFTPOverwrite.Checked = True
+            .optFTPSourceSelectionFromNeither.Checked = True
+            .optFTPDispAfterDownloadEach.Checked = True : .optFTPDispRenameFileDone.Checked = True
+        End With
+    End Sub
 
-                   StartWith(CommonM.CommandFTPImport)
+    ''' <summary>Runs pDo with consolidated input (the settings' "Do NOT use Consolidated Input" unticked), as the user ran it.</summary>
+    Private Sub Consolidated(pDo As Action)
+        With aTransImporterM.FormMain
+            Dim WasNotConsolidated As Boolean = .chkConsolidatedInputNO.Checked
+            .chkConsolidatedInputNO.Checked = False
+            Try
+                pDo()
+            Finally
+                .chkConsolidatedInputNO.Checked = WasNotConsolidated
+            End Try
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub FtpImportCommandImportsTheFileItDownloaded()
+        Dim Fn As String = "ftp" & Id & "5.csv"
+        WriteInvoice("/tmp/ti4-servers/ftp/in/" & Fn, "F" & Id)
+        ' The file an earlier run downloaded and imported, still in the input folder.
+        WriteInvoice(Path.Combine(InFolder, "ftp" & Id & "1.csv"), "O" & Id)
+        P.OnUi(Sub()
+                   InvoiceSettings("ftp" & Id & "*.csv")
+                   ServerSettings("127.0.0.1:21021", "/in")
+
+                   Consolidated(Sub() StartWith(CommonM.CommandFTPImport))
 
                    Assert.True(Posted("F" & Id))
+                   Assert.False(Posted("O" & Id))
                    Assert.True(File.Exists("/tmp/ti4-servers/ftp/in/" & Fn & ".DONE"))
                End Sub)
     End Sub
 
-    ''' <summary>Starts monitoring from the File menu, writes a file into the folder and waits for its invoice.</summary>
-    Private Function Monitored(pSecs As String, pRef As String) As Boolean
-        Dim Seen As Boolean = False
+    <Fact>
+    Public Sub FtpDownloadAndImportOfTwoFilesImportsBothWithoutABox()
+        WriteInvoice("/tmp/ti4-servers/ftp/in/two1" & Id & ".csv", "A" & Id)
+        WriteInvoice("/tmp/ti4-servers/ftp/in/two2" & Id & ".csv", "B" & Id)
+        P.OnUi(Sub()
+                   InvoiceSettings("two?" & Id & ".csv")
+                   ServerSettings("127.0.0.1:21021", "/in")
+                   Dim Boxes As Integer = P.Boxes.Count
+
+                   Consolidated(Sub() aTransImporterM.FormMain.FTPDownloadAndImportToolStripMenuItem.PerformClick())
+
+                   Assert.Empty(P.Boxes.Skip(Boxes))
+                   Assert.True(Posted("A" & Id) AndAlso Posted("B" & Id))
+                   Assert.True(File.Exists("/tmp/ti4-servers/ftp/in/two2" & Id & ".csv.DONE"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SftpImportMovesTheServerFileToDoneAndRenamesTheLocalOne()
+        Dim Srv As String = "/tmp/ti4-servers/sftp/", Fn As String = "sftp" & Id & ".csv"
+        WriteInvoice(Srv & "in/" & Fn, "S" & Id)
+        P.OnUi(Sub()
+                   InvoiceSettings(Fn)
+                   ServerSettings("sftp:127.0.0.1:22022", Srv & "in")
+                   With aTransImporterM.FormFTPSettings
+                       .optFTPDispAfterImportEach.Checked = True : .optFTPDispMoveToFolder.Checked = True
+                       .txtDispMoveFileFolder.Text = Srv & "done"
+                   End With
+                   Dim Boxes As Integer = P.Boxes.Count
+
+                   ' The settings dialog's own Download and Import.
+                   Consolidated(Sub() GetType(frmFTPSettings).GetMethod("cmdDownloadAll_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormFTPSettings, {Nothing, Nothing}))
+
+                   ' The one question asked, as for any single file imported by hand: import it?
+                   Assert.All(P.Boxes.Skip(Boxes), Sub(B) Assert.StartsWith("Yes:Import file", B))
+                   Assert.True(Posted("S" & Id))
+                   Assert.True(File.Exists(Srv & "done/" & Fn))
+                   Assert.True(File.Exists(Path.Combine(InFolder, "sftp" & Id & ".DONE")))
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Starts monitoring from the File menu with a file of each of pWaiting already in the folder,
+    ''' then writes the file of pNew (if any) into it, and waits for all their invoices.
+    ''' </summary>
+    Private Function Monitored(pSecs As String, pWaiting As String(), Optional pNew As String = Nothing) As Boolean
+        Dim Seen As Boolean = False, WasNotConsolidated As Boolean
+        For Each Ref As String In pWaiting
+            WriteInvoice(Path.Combine(InFolder, "mon" & Ref & ".csv"), Ref)
+        Next
         P.OnUi(Sub()
                    InvoiceSettings("mon*.csv")
                    With aTransImporterM.FormMain
                        .txtFolderMonitoringSecs.Text = pSecs
+                       WasNotConsolidated = .chkConsolidatedInputNO.Checked : .chkConsolidatedInputNO.Checked = False
                        .mnuFolderMonitorStart_Click(Nothing, Nothing)
                    End With
                End Sub)
         Try
-            WriteInvoice(Path.Combine(InFolder, "mon" & pRef & ".csv"), pRef)
+            If pNew IsNot Nothing Then WriteInvoice(Path.Combine(InFolder, "mon" & pNew & ".csv"), pNew)
             Dim Until As Date = Now.AddSeconds(30)
             Do Until Seen OrElse Now > Until
                 Threading.Thread.Sleep(250)
-                P.OnUi(Sub() Seen = Posted(pRef))
+                P.OnUi(Sub() Seen = pWaiting.Concat({pNew}).All(Function(R) R Is Nothing OrElse Posted(R)))
             Loop
         Finally
-            P.OnUi(Sub() aTransImporterM.FormMain.mnuFolderMonitorStop_Click(Nothing, Nothing))
+            P.OnUi(Sub()
+                       aTransImporterM.FormMain.mnuFolderMonitorStop_Click(Nothing, Nothing)
+                       aTransImporterM.FormMain.chkConsolidatedInputNO.Checked = WasNotConsolidated
+                   End Sub)
         End Try
         Return Seen
     End Function
 
     <Fact>
-    Public Sub FolderMonitoringOnATimerImportsAFileThatAppears()
-        Assert.True(Monitored("10", "T" & Id))
-        Assert.True(File.Exists(Path.Combine(InFolder, "monT" & Id & ".DONE")))
+    Public Sub FolderMonitoringOnATimerImportsEachFileWaiting()
+        Dim Refs As String() = {"T1" & Id, "T2" & Id, "T3" & Id}
+        Assert.True(Monitored("10", Refs))
+        Assert.All(Refs, Sub(R) Assert.True(File.Exists(Path.Combine(InFolder, "mon" & R & ".DONE"))))
     End Sub
 
     <Fact>
     Public Sub InstantFolderMonitoringImportsAFileThatAppears()
-        Assert.True(Monitored("0", "W" & Id))
+        Assert.True(Monitored("0", {}, "W" & Id))
     End Sub
 
     ''' <summary>Customers, items and vendors added in the package since the start.</summary>

@@ -16,7 +16,8 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Private mPattern As String = "*.*"
 
         ''' <summary>The folder listed, without a trailing separator except at a root. A folder that
-        ''' does not exist raises error 76 (Path not found).</summary>
+        ''' does not exist raises error 76 (Path not found). Like Pattern, set to the value it has
+        ''' (the same folder), it leaves the list as it is: only Refresh reads the folder again.</summary>
         Public Property Path As String
             Get
                 Return mPath
@@ -24,6 +25,7 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             Set(value As String)
                 value = FolderName(value)
                 If Not System.IO.Directory.Exists(value) Then Throw New System.IO.DirectoryNotFoundException("Path not found: " & value)
+                If String.Equals(value, mPath, StringComparison.OrdinalIgnoreCase) Then Return
                 mPath = value
                 FillList()
             End Set
@@ -34,6 +36,7 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
                 Return mPattern
             End Get
             Set(value As String)
+                If value = mPattern Then Return
                 mPattern = value
                 FillList()
             End Set
@@ -60,8 +63,9 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             End Set
         End Property
 
-        ''' <summary>Reads the folder again.</summary>
-        Public Overrides Sub Refresh()
+        ''' <summary>Reads the folder again when the program calls it; Mono's own calls of Control.Refresh
+        ''' (enabling the control, RefreshItems), which Windows Forms does not make, leave the list as it is.</summary>
+        Public Shadows Sub Refresh()
             FillList()
             MyBase.Refresh()
         End Sub
