@@ -23,10 +23,7 @@ Public Class AutomationTests
 
     ''' <summary>The invoice settings of Load Samples, with the income account new items need, and the input folder and pattern.</summary>
     Private Sub InvoiceSettings(pPattern As String)
-        Dim F = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples
-        F.Show()
-        F._OptsTrans_0.Checked = True
-        F.cmdLoadAndReturn.PerformClick()
+        ProgramFixture.LoadSample("Invoice")
         aTransImporterM.FormSettings.cboAccntIncome.Text = "Sales"
         With aTransImporterM.FormMain
             .filInput.Path = InFolder & "\" : OSCommon.DataPath = InFolder & "\" : .lblPath.Text = InFolder & "\"

@@ -231,14 +231,6 @@ Public Class InputTests
                End Sub)
     End Sub
 
-    ''' <summary>Picks pSample on the Load Samples menu's form and clicks Load and Return.</summary>
-    Private Shared Sub LoadSample(pSample As String)
-        Dim F = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples
-        F.Show()
-        F.OptsTrans.Single(Function(O) O.Text = pSample).Checked = True
-        F.cmdLoadAndReturn.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub EachLoadSamplesButtonLoadsItsSampleWithItsTypeAndMapping()
         Dim Main As frmMain = Nothing
@@ -258,7 +250,7 @@ Public Class InputTests
                    Dim Shown = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples.OptsTrans.Where(Function(O) O.Visible).Select(Function(O) O.Text).ToList
                    Assert.Equal(TypeOf_.Keys.OrderBy(Function(K) K), Shown.OrderBy(Function(K) K))
                    For Each Sample In Shown
-                       LoadSample(Sample)
+                       ProgramFixture.LoadSample(Sample)
                        Dim Fn As String = "Sample" & Sample.Replace(" ", "") & ".csv"
                        Assert.Equal(Fn, Main.filInput.FileName)
                        Assert.Equal("The Settings have been changed to the sample file " & Fn, Main.lblMsg.Text)
@@ -276,7 +268,7 @@ Public Class InputTests
     <Fact>
     Public Sub PreviewShowsEachMappedFieldWithItsHeadingAndFirstValue()
         P.OnUi(Sub()
-                   LoadSample("Invoice")
+                   ProgramFixture.LoadSample("Invoice")
                    CommonM.DoingXLS = False ' as after reading a text file
                    Dim Fn As String = Path.Combine(aTransImporterM.FormMain.filInput.Path, aTransImporterM.FormMain.filInput.FileName)
                    Dim Lines = File.ReadLines(Fn).Take(2).Select(Function(L) L.Split(","c)).ToArray
@@ -341,7 +333,7 @@ Public Class InputTests
     <Fact>
     Public Sub MappingWizardMapsAFileHeadingToTheFieldPicked()
         P.OnUi(Sub()
-                   LoadSample("Invoice")
+                   ProgramFixture.LoadSample("Invoice")
                    CommonM.DoingXLS = False ' as after reading a text file
                    With aTransImporterM.FormMain
                        .ClearCBOCols()
@@ -366,7 +358,7 @@ Public Class InputTests
     <Fact>
     Public Sub ClearColumnDropDownsAllEmptiesEveryMapping()
         P.OnUi(Sub()
-                   LoadSample("Bill")
+                   ProgramFixture.LoadSample("Bill")
                    Assert.Contains(aTransImporterM.FormMain.cboCol, Function(C) C.Text <> "")
                    aTransImporterM.FormMain.mnuClearColDropDownsAll_Click(Nothing, EventArgs.Empty)
                    Assert.All(aTransImporterM.FormMain.cboCol, Sub(C) Assert.Equal("", C.Text))

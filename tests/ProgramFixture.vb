@@ -138,11 +138,8 @@ Public Class ProgramFixture
         File.WriteAllLines(Path.Combine(pFolder, pName), pLines)
         Dim Done As Boolean
         OnUi(Sub()
-                 Dim F = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples
-                 F.Show()
-                 F.OptsTrans.Single(Function(O) O.Text = pSample).Checked = True
                  Dim WasNotConsolidated As Boolean = aTransImporterM.FormMain.chkConsolidatedInputNO.Checked
-                 F.cmdLoadAndReturn.PerformClick()
+                 LoadSample(pSample)
                  With aTransImporterM.FormMain
                      Dim WasPath As String = .filInput.Path, WasPattern As String = .filInput.Pattern, WasDataPath As String = OSCommon.DataPath
                      Dim WasIncome As String = aTransImporterM.FormSettings.cboAccntIncome.Text
@@ -166,6 +163,14 @@ Public Class ProgramFixture
              End Sub)
         Return Done
     End Function
+
+    ''' <summary>Picks pSample (its button's caption) on the Load Samples menu's form and clicks Load and Return; on the program's thread.</summary>
+    Public Shared Sub LoadSample(pSample As String)
+        Dim F = Global.TransImporter4.My.MyProject.Forms.frmLoadSamples
+        F.Show()
+        F.OptsTrans.Single(Function(O) O.Text = pSample).Checked = True
+        F.cmdLoadAndReturn.PerformClick()
+    End Sub
 
     ''' <summary>The records of this kind in the stand-in's company file (InvoiceRet, BillRet, CustomerRet ...).</summary>
     Public Function Records(pKind As String) As IEnumerable(Of Xml.Linq.XElement)

@@ -117,23 +117,9 @@ Namespace Interop.QBFC16
         Public Property SalesTaxCodeRef As New IQBBaseRef
     End Class
 
-    ''' <summary>The parts of the non-inventory, other charge and service item rets alike.</summary>
+    ''' <summary>The parts of the non-inventory, other charge and service item rets alike: those of the discount and subtotal item rets, and when they were made.</summary>
     Public MustInherit Class SalesOrPurchaseItemRetBase
-        Inherits QBObject
-        Public Property DataExtRetList As New IDataExtRetList
-        Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
-        Public Property ItemDesc As New IQBStringType
-        Public Property ListID As New IQBIDType
-        Public Property ManufacturerPartNumber As New IQBStringType
-        Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property PrefVendorRef As New IQBBaseRef
-        Public Property PurchaseCost As New IQBAmountType
-        Public Property PurchaseDesc As New IQBStringType
-        Public Property SalesDesc As New IQBStringType
-        Public Property SalesPrice As New IQBAmountType
-        Public Property SalesTaxCodeRef As New IQBBaseRef
+        Inherits PlainItemRetBase
         Public Property TimeCreated As New IQBDateTimeType
     End Class
 
