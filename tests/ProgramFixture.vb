@@ -45,18 +45,27 @@ Public Class ProgramFixture
         ' The company the stand-in has open (a new one, named after its file).
         SetEnv("QBFC16_COMPANY_FILE", CompanyName & ".xml")
 
+        ' What the thread throws before its window stands is handed to this side (the test host's
+        ' own exception policy would let the thread die unseen), and the wait is bounded.
         Dim Ready As New ManualResetEventSlim
+        Dim Failure As Exception = Nothing
         UiThread = New Thread(Sub()
-                                  Ui = New Control
-                                  Ui.CreateControl()
-                                  Dim H = Ui.Handle
-                                  Ready.Set()
-                                  Application.Run()
+                                  Try
+                                      Ui = New Control
+                                      Ui.CreateControl()
+                                      Dim H = Ui.Handle
+                                  Catch ex As Exception
+                                      Failure = ex
+                                  Finally
+                                      Ready.Set()
+                                  End Try
+                                  If Failure Is Nothing Then Application.Run()
                               End Sub)
         UiThread.IsBackground = True
         UiThread.SetApartmentState(ApartmentState.STA)
         UiThread.Start()
-        Ready.Wait()
+        If Not Ready.Wait(120 * 1000) Then Throw New TimeoutException("The program's thread made no window in 120 s")
+        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
         OnUi(AddressOf Start, 300)
     End Sub
 
