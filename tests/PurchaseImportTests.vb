@@ -427,4 +427,23 @@ Public Class PurchaseImportTests
         Assert.DoesNotContain(P.Records("Bill"), Function(T) CStr(T.Element("RefNumber")) = "B" & Id)
         Assert.DoesNotContain(P.Records("JournalEntry"), Function(T) CStr(T.Element("RefNumber")) = "J" & Id)
     End Sub
+
+    <Fact>
+    Public Sub InventoryAdjustmentsOfOneItemInARowLeaveTheQuantityTheSecondAskedFor()
+        Company("<ItemInventoryAddRq><ItemInventoryAdd><Name>Buoy" & Id & "</Name><QuantityOnHand>120</QuantityOnHand></ItemInventoryAdd></ItemInventoryAddRq>")
+        ' Set to 110 (NewQuantity), then 10 taken off (QuantityDifference) what is now on hand.
+        For Each Qty In {"110", "10"}
+            Assert.True(Import("Transfer Inventory", {"Item Name,Quantity,Accnt1,Accnt2,Date,Ref #", "Buoy" & Id & "," & Qty & ",Adjust" & Id & ",,2024-01-27,R" & Id},
+                               Sub()
+                                   aTransImporterM.FormMain.chkInventoryAdjustments.Checked = True
+                                   If Qty = "10" Then aTransImporterM.FormMain.optInvAdjSubtract.Checked = True
+                               End Sub,
+                               Sub()
+                                   aTransImporterM.FormMain.optInvAdjReplace.Checked = True
+                                   aTransImporterM.FormMain.chkInventoryAdjustments.Checked = False
+                               End Sub))
+        Next
+
+        Assert.Equal("100", Named("ItemInventory", "Buoy" & Id).Element("QuantityOnHand").Value)
+    End Sub
 End Class

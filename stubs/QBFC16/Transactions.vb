@@ -408,10 +408,11 @@ Namespace Interop.QBFC16
                 Dim item As XElement = ListRecord(c, {"ItemInventory", "ItemInventoryAssembly"}, line.Element("ItemRef"))
                 If item Is Nothing Then Continue For
                 Dim onHand As Double = Num(item, "QuantityOnHand")
-                If line.Element("NewQuantity") IsNot Nothing Then
-                    onHand = Num(line, "NewQuantity")
-                ElseIf line.Element("QuantityDifference") IsNot Nothing Then
-                    onHand += Num(line, "QuantityDifference")
+                Dim adj As XElement = If(line.Element("QuantityAdjustment"), If(line.Element("ValueAdjustment"), line))
+                If adj.Element("NewQuantity") IsNot Nothing Then
+                    onHand = Num(adj, "NewQuantity")
+                ElseIf adj.Element("QuantityDifference") IsNot Nothing Then
+                    onHand += Num(adj, "QuantityDifference")
                 ElseIf pKind <> "InventoryAdjustment" Then
                     onHand += sign * If(line.Element("Quantity") Is Nothing, 0, Num(line, "Quantity"))
                 End If
