@@ -593,6 +593,7 @@ here:
     ''' Return hides the form without saving, unlike Close.
     ''' </summary>
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReturn.Click
+        Me.DialogResult = DialogResult.Cancel ' ends ShowDialog with the other forms enabled again, also on Mono
         Me.Hide()
     End Sub
 

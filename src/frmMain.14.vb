@@ -107,6 +107,7 @@ Partial Friend Class frmMain
 				If Row = 1 Then
 					ss = LineInput(TheFF)
 					ParseCSV(ss, nxtFlds, Del, True, 90, True, 0, iFlds, True, "")
+					PrevFlds = VB6CopyArray(nxtFlds)
 					GoTo L0
 				Else
 					Flds = VB6CopyArray(nxtFlds)

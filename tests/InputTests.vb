@@ -425,4 +425,24 @@ Public Class InputTests
                    End With
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub SpecialConvertOfATextFileWritesItsFirstRowAsTheFirstLine()
+        ' A row with an empty first field adds its tenth field to the record before it.
+        Dim Fn As String = NewFile("j23-special.csv")
+        Dim Lines As String() = {"Ref,B,C,D,E,F,G,H,I,Memo", "1,b,c,d,e,f,g,h,i,Widget", ",,,,,,,,,blue", "2,b,c,d,e,f,g,h,i,Gadget"}
+        File.WriteAllLines(Fn, Lines)
+        P.OnUi(Sub()
+                   With aTransImporterM.FormMain
+                       Dim WasPath As String = .filInput.Path, WasPattern As String = .filInput.Pattern, WasShown As Boolean() = {.cmdSpecialConvert.Visible, .cmdSpecialConvert.Enabled}
+                       .filInput.Path = Path.GetDirectoryName(Fn) & "\" : .filInput.Pattern = "*.csv"
+                       .filInput.SetSelected(.filInput.Items.IndexOf("j23-special.csv"), True)
+                       .cmdSpecialConvert.Visible = True : .cmdSpecialConvert.Enabled = True ' as a start with SpecialConvert.ini
+                       .cmdSpecialConvert.PerformClick()
+                       .cmdSpecialConvert.Visible = WasShown(0) : .cmdSpecialConvert.Enabled = WasShown(1)
+                       .filInput.Path = WasPath : .filInput.Pattern = WasPattern
+                   End With
+               End Sub)
+        Assert.Equal({Lines(0), Lines(1) & "\lblue", Lines(3)}.Select(Function(L) L.Replace(",", vbTab)), File.ReadAllLines(Fn & ".tdt"))
+    End Sub
 End Class
