@@ -33,7 +33,7 @@ Partial Module aTransImporterM
         ' is not parsed at all; the Import= and FTPIMPORT commands are left to Logical_Form_Load.
         T = InStr(1, MyCommand, "/")
         If T = 0 Then
-            If UCase(Left(MyCommand, Len(CommandImport))) <> UCase(CommandImport) AndAlso Not UCase(MyCommand).Contains(CommandFTPImport) Then FileToImport = MyCommand
+            If UCase(Left(MyCommand, Len(CommandImport))) <> UCase(CommandImport) AndAlso Not UCase(MyCommand).Contains(CommandFTPImport) Then FileToImport = Trim(MyCommand)
         Else
             For i = 0 To ArgCnt
                 ' Arguments containing "=" are key/value pairs. The keyword is matched

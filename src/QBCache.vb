@@ -43,7 +43,7 @@ Module QBCache
     ''' Holds the list-delete types sent with the deleted-list query. DoItemBuildIIF also reads this
     ''' array.
     ''' </summary>
-    Private DeletedTypeAR() As ENListDelType ' enumerated value
+    Private DeletedTypeAR() As ENListDelType = {} ' enumerated value
     Public DeltaStatAR() As String
     Public delPtr As Integer
     Public ThisCacheItemNdx As Integer
@@ -153,6 +153,7 @@ Module QBCache
             InAssembleBol = False
             GrpAsmCntL = 0
             CheckItemXBounds(True, 2000, 1000, -33)
+            CollectionClear(ItemCollection)
         End If
         If frmSettingsBase.chkBypassCustomerQuery.CheckState = CheckState.Checked Then
             CheckCustomerBounds(True, 500, 100, -9)

@@ -302,4 +302,13 @@ Public Class AutomationTests
                    P.Boxes.RemoveRange(Boxes, P.Boxes.Count - Boxes)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub RestartCommandForNoProfileLeavesNoFileToImport()
+        Dim Logged As Integer = P.ErrLog().Length
+        ' The restart command the program writes when the profile is set back to none (frmMain.9.vb).
+        P.OnUi(Sub() StartWith(" restarting restarting restarting"))
+        Assert.Equal("", aTransImporterM.FileToImport)
+        Assert.DoesNotContain("File Not Found", P.ErrLog().Substring(Logged))
+    End Sub
 End Class

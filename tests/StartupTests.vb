@@ -33,4 +33,32 @@ Public Class StartupTests
                    Assert.DoesNotContain(" Err=", P.StartErrLog)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub StartWithListCachingLoadsTheItemsTheSettingsCachedWithoutAnError()
+        Dim Logged As Integer = P.ErrLog().Length
+        P.OnUi(Sub()
+                   qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError""><ItemServiceAddRq><ItemServiceAdd><Name>Cached</Name>" &
+                       "<SalesOrPurchase><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq></QBXMLMsgsRq></QBXML>")
+                   aTransImporterM.FormMain.mnuLoadQBItems_Click(Nothing, Nothing)
+                   With aTransImporterM.FormSettingsBase
+                       ' Base Settings: "Caching Enabled (Lists)" ticked, Close saves the settings and writes the cache.
+                       .Show()
+                       .chkCacheEnabled.Checked = True
+                       Try
+                           .cmdClose.PerformClick()
+                           ' What the next start's GetLists runs with caching on.
+                           Assert.True(QBCache.BuildListARsFromCache())
+                           Assert.Contains("Cached", qbCommon.ItemXFNAR.Take(qbCommon.ItemXNdx))
+                           ' One collection entry per item, as the delta merge needs.
+                           Assert.Equal(qbCommon.ItemXNdx, qbCommon.ItemCollection.Count)
+                       Finally
+                           .chkCacheEnabled.Checked = False
+                           aTransImporterM.FormMain.mnuLoadQBItems_Click(Nothing, Nothing)
+                       End Try
+                   End With
+               End Sub)
+        ' The error a start without a command line shows in a box, here logged.
+        Assert.DoesNotContain(" Err=", P.ErrLog().Substring(Logged))
+    End Sub
 End Class
