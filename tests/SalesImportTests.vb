@@ -267,4 +267,30 @@ Public Class SalesImportTests
         Assert.Contains("Complete Trans Added=1,", Msg)
         Assert.Contains("Errs=1,", Msg)
     End Sub
+
+    <Fact>
+    Public Sub PlatinumInvoicesTheOpenSalesOrdersOfEveryCustomerFromTheFileMenu()
+        ' The orders' first lines are of the item the run's default filter asks for.
+        Assert.True(Import("Sales Order", {InvoiceHeader,
+                                           "Smith" & Id & ",,,Tracking,Parcel tracking,2,4.50,2020-01-02,S" & Id,
+                                           "Jones" & Id & ",,,Tracking,Parcel tracking,3,4.50,2020-01-03,T" & Id,
+                                           "Jones" & Id & ",,,Setup" & Id & ",Setup work,1,95.00,2020-01-03,T" & Id}))
+        ' Platinum, set behind the trial's check (the trial reaches it only through its own edition picker).
+        Dim WasPV As Short
+        P.OnUi(Sub()
+                   WasPV = CommonM.thisPV
+                   CommonM.thisPV = 8
+                   Try
+                       aTransImporterM.FormMain.mnuCreateInvoicesFromSOs.PerformClick()
+                       ' The orders' dates it read leave the program's own expiry date as it was: the company opens again.
+                       Assert.True(qbCommon.QBClose() AndAlso qbCommon.QBOpen())
+                   Finally
+                       CommonM.thisPV = WasPV
+                   End Try
+               End Sub)
+        For Each SO As String In {"S" & Id, "T" & Id}
+            Assert.Equal("true", P.Txn("SalesOrder", SO).Element("IsFullyInvoiced").Value)
+            Assert.Single(P.Records("Invoice"), Function(I) CStr(I.Element("LinkedTxn")?.Element("RefNumber")) = SO)
+        Next
+    End Sub
 End Class

@@ -5,7 +5,9 @@
 ' the package's closing TOTAL row (so an empty report still has its report data).
 '   unpaid bills detail       the bills with an open amount
 '   report type 18            the sales order lines not yet invoiced (the program's default type
-'                             in GeneralDetailReportQuerySub, used to make invoices from orders)
+'                             in GeneralDetailReportQuerySub, used to make invoices from orders),
+'                             grouped by customer: a text row naming the customer, the customer's
+'                             lines, a subtotal row (its label in the first column)
 '   other general and custom  every transaction of the types asked for
 '   aging                     the invoices and charges with a balance (the bills, for a type
 '                             whose name starts with AP)
@@ -46,7 +48,7 @@ Namespace Interop.QBFC16
             Dim summary As Boolean = Text(pRq, "ReportDetailLevelFilter") = "SummaryOnly" AndAlso reportType <> OpenSalesOrdersReport
 
             Dim rows As New List(Of XElement())
-            For Each rec As XElement In txns.OrderBy(Function(r) Text(r, "TxnDate") & Text(r, "TxnNumber").PadLeft(9, "0"c))
+            For Each rec As XElement In txns.OrderBy(Function(r) If(reportType = OpenSalesOrdersReport, Text(EntityRefOf(r), "FullName"), "")).ThenBy(Function(r) Text(r, "TxnDate") & Text(r, "TxnNumber").PadLeft(9, "0"c))
                 Dim kind As String = rec.Name.LocalName.Replace("Ret", "")
                 If types.Count > 0 AndAlso Not types.Contains("All") AndAlso Not types.Contains(kind) Then Continue For
                 Dim entity As XElement = EntityRefOf(rec)
@@ -79,15 +81,20 @@ Namespace Interop.QBFC16
                                      New XElement("ColType", Columns(cols(n), 0)), New XElement("colID", n + 1), New XElement("dataType", "STRTYPE")))
             Next
             Dim data As New XElement("ReportData")
+            Dim grouped As Boolean = reportType = OpenSalesOrdersReport
             For r As Integer = 0 To rows.Count - 1
+                Dim customer As String = Text(EntityRefOf(rows(r)(0)), "FullName")
+                If grouped AndAlso (r = 0 OrElse customer <> Text(EntityRefOf(rows(r - 1)(0)), "FullName")) Then data.Add(New XElement("TextRow", New XElement("rowNumber", data.Elements().Count() + 1), New XElement("value", customer)))
                 Dim row As New XElement("DataRow", New XElement("RowData", New XElement("rowType", "TxnID"), New XElement("value", Text(rows(r)(0), "TxnID"))))
                 For n As Integer = 0 To cols.Count - 1
                     row.Add(New XElement("ColData", New XElement("colID", n + 1), New XElement("value", Value(Columns(cols(n), 0), rows(r)(0), rows(r)(1))), New XElement("dataType", "STRTYPE")))
                 Next
-                row.Add(New XElement("rowNumber", r + 1))
+                row.Add(New XElement("rowNumber", data.Elements().Count() + 1))
                 data.Add(row)
+                If grouped AndAlso (r = rows.Count - 1 OrElse customer <> Text(EntityRefOf(rows(r + 1)(0)), "FullName")) Then data.Add(New XElement("SubtotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "Total " & customer), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", data.Elements().Count() + 1)))
             Next
-            data.Add(New XElement("TotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "TOTAL"), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", rows.Count + 1)))
+            data.Add(New XElement("TotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "TOTAL"), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", data.Elements().Count() + 1)))
+            ret.SetElementValue("NumRows", data.Elements().Count())
             ret.Add(data)
             Return Requests.Answer(pName, ret, "Report")
         End Function
