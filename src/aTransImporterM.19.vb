@@ -121,6 +121,7 @@ ExitNow:
         Dim InvoicesAddedCnt As Integer = 0
         Dim SONoInvoiceList As New List(Of String)
         Dim ErCode As String
+        Dim MyDate As String
 
         '===========================================================================================
         'Report Heading Lines Constants
