@@ -75,7 +75,7 @@ Namespace Interop.QBFC16
 
             Dim ret As New XElement("ReportRet", New XElement("ReportTitle", Requests.Words(If(reportType = OpenSalesOrdersReport, "OpenSalesOrders", If(reportType <> "" AndAlso Not IsNumeric(reportType), reportType, pName.Replace("Query", ""))))),
                                     New XElement("ReportSubtitle", ""), New XElement("ReportBasis", "Accrual"),
-                                    New XElement("NumRows", rows.Count + 1), New XElement("NumColumns", cols.Count), New XElement("NumColTitleRows", 1))
+                                    New XElement("NumRows"), New XElement("NumColumns", cols.Count), New XElement("NumColTitleRows", 1))
             For n As Integer = 0 To cols.Count - 1
                 ret.Add(New XElement("ColDesc", New XElement("ColTitle", New XElement("titleRow", 1), New XElement("value", Columns(cols(n), 1))),
                                      New XElement("ColType", Columns(cols(n), 0)), New XElement("colID", n + 1), New XElement("dataType", "STRTYPE")))
@@ -94,7 +94,7 @@ Namespace Interop.QBFC16
                 If grouped AndAlso (r = rows.Count - 1 OrElse customer <> Text(EntityRefOf(rows(r + 1)(0)), "FullName")) Then data.Add(New XElement("SubtotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "Total " & customer), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", data.Elements().Count() + 1)))
             Next
             data.Add(New XElement("TotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "TOTAL"), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", data.Elements().Count() + 1)))
-            ret.SetElementValue("NumRows", data.Elements().Count())
+            ret.SetElementValue("NumRows", data.Elements().Count()) ' every row laid out above, group and TOTAL rows included
             ret.Add(data)
             Return Requests.Answer(pName, ret, "Report")
         End Function
