@@ -162,6 +162,12 @@ Module QBCache
             ' placeholders to the collection.
             CustomerRet = Nothing
         End If
+        If frmSettingsBase.chkBypassVendorQuery.CheckState = CheckState.Checked Then
+            CheckVendorBounds(True, 500, 100, -9)
+            CollectionClear(VendorCollection)
+            ' As for customers, DoVendorBuildIIF adds VendorRet (Nothing) as a placeholder.
+            VendorRet = Nothing
+        End If
         ZS = FreeFile()
         FileOpen(ZS, RecIN, OpenMode.Input)
 

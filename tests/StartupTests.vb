@@ -35,26 +35,32 @@ Public Class StartupTests
     End Sub
 
     <Fact>
-    Public Sub StartWithListCachingLoadsTheItemsTheSettingsCachedWithoutAnError()
+    Public Sub StartWithListCachingLoadsTheItemsAndVendorsTheSettingsCachedWithoutAnError()
         Dim Logged As Integer = P.ErrLog().Length
         P.OnUi(Sub()
                    qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError""><ItemServiceAddRq><ItemServiceAdd><Name>Cached</Name>" &
-                       "<SalesOrPurchase><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq></QBXMLMsgsRq></QBXML>")
+                       "<SalesOrPurchase><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+                       "<VendorAddRq><VendorAdd><Name>Cached</Name></VendorAdd></VendorAddRq></QBXMLMsgsRq></QBXML>")
                    aTransImporterM.FormMain.mnuLoadQBItems_Click(Nothing, Nothing)
+                   aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing)
                    With aTransImporterM.FormSettingsBase
                        ' Base Settings: "Caching Enabled (Lists)" ticked, Close saves the settings and writes the cache.
                        .Show()
                        .chkCacheEnabled.Checked = True
                        Try
                            .cmdClose.PerformClick()
-                           ' What the next start's GetLists runs with caching on.
+                           ' What the next start's GetLists runs with caching on, before any vendor query.
+                           qbCommon.VendorCollection = Nothing
                            Assert.True(QBCache.BuildListARsFromCache())
                            Assert.Contains("Cached", qbCommon.ItemXFNAR.Take(qbCommon.ItemXNdx))
                            ' One collection entry per item, as the delta merge needs.
                            Assert.Equal(qbCommon.ItemXNdx, qbCommon.ItemCollection.Count)
+                           Assert.Contains("Cached", qbCommon.VendorNameAR.Take(qbCommon.VendorNdx))
+                           Assert.Equal(qbCommon.VendorNdx, qbCommon.VendorCollection.Count)
                        Finally
                            .chkCacheEnabled.Checked = False
                            aTransImporterM.FormMain.mnuLoadQBItems_Click(Nothing, Nothing)
+                           aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing)
                        End Try
                    End With
                End Sub)
