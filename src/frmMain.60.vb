@@ -105,10 +105,10 @@ Partial Friend Class frmMain
             End If
 
             ' If the customer was not found and option 25 is unchecked, the customer is added and
-            ' takes the next index.
+            ' its answer fills the next index.
             If Not bOk Then
                 If Not lstOptSettings.GetItemChecked(25) Then ' add customer automatically.
-                    If AddModTheCustomer(False, "", "", pName, "", True, "") Then
+                    If AddModTheCustomer(False, "", "", pName, "", True, "") AndAlso AddCustomerToARFromRet(CustomerRet, CustomerNdx, True, Nothing, "") Then
                         ThisCustomerNdx = CustomerNdx
                         CustomerNdx = CustomerNdx + 1
                     ElseIf retB = 2 Then

@@ -61,4 +61,29 @@ Public Class StartupTests
         ' The error a start without a command line shows in a box, here logged.
         Assert.DoesNotContain(" Err=", P.ErrLog().Substring(Logged))
     End Sub
+
+    <Fact>
+    Public Sub ListCacheWrittenAfterAnImportThatAddedTwoCustomersListsBothByName()
+        Dim Id As String = Guid.NewGuid.ToString("N").Substring(0, 6)
+        Assert.True(P.Import(Path.Combine(Path.GetTempPath, "ti4-startup-input"), "Invoice" & Id & ".csv", "Invoice",
+                             {"Name,Accnt No,,Item Name,Desc,Quantity,Price,Date,Ref #",
+                              "First" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,F" & Id,
+                              "First" & Id & ",,,Widget" & Id & ",Blue widget,2,4.50,2024-01-15,F" & Id,
+                              "Second" & Id & ",,,Widget" & Id & ",Blue widget,3,4.50,2024-01-15,S" & Id}))
+        ' Base Settings' Close with "Caching Enabled (Lists)" ticked writes the cache from the lists in memory.
+        P.OnUi(Sub()
+                   With aTransImporterM.FormSettingsBase
+                       .Show()
+                       .chkCacheEnabled.Checked = True
+                       Try
+                           .cmdClose.PerformClick()
+                           Dim Cached As String() = File.ReadAllLines(OSCommon.ProdPath & "Cache\" & .txtCacheFN.Text)
+                           Assert.Contains(Cached, Function(L) L.StartsWith("CUST" & vbTab & "First" & Id & vbTab))
+                           Assert.Contains(Cached, Function(L) L.StartsWith("CUST" & vbTab & "Second" & Id & vbTab))
+                       Finally
+                           .chkCacheEnabled.Checked = False
+                       End Try
+                   End With
+               End Sub)
+    End Sub
 End Class
