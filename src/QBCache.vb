@@ -310,11 +310,11 @@ Module QBCache
             ElseIf Flds(CacheHdrEn) = "CUSTITEMDICT" Then
                 ' CUSTITEMDICT rows not marked INUSE "N" store their LABEL at position INDEX of
                 ' IIFCFNamesAR.
-                GetFldIfThere(TmpIn, fINUSE, True)
+                GetIfThere(TmpIn, sNdxAR, fINUSE, Flds, True)
                 If TmpIn <> "N" Then
-                    GetFldIfThere(sTypeStr, fINDEX)
+                    GetIfThere(sTypeStr, sNdxAR, fINDEX, Flds)
                     i = CommonM.ValDecSymFun(sTypeStr)
-                    GetFldIfThere(IIFCFNamesAR(i), fLABEL)
+                    GetIfThere(IIFCFNamesAR(i), sNdxAR, fLABEL, Flds)
                 End If
 
             End If
@@ -360,11 +360,11 @@ Err_Renamed:
                 GoTo DoItemBuildIIF_Exit
             End If
         End If
-        GetFldIfThere(ItemType, fINVITEMTYPE)
+        GetIfThere(ItemType, sNdxAR, fINVITEMTYPE, Flds)
         If InGroupBol Or InAssembleBol Then
         Else
             CheckItemXBounds(False, 2000, 1000, -33)
-            GetFldIfThere(Hidden, fHIDDEN, True)
+            GetIfThere(Hidden, sNdxAR, fHIDDEN, Flds, True)
             FullName = Flds(sNdxAR(fNAME))
             ' Hidden items and rows with an empty name are not loaded, so they also drop out of
             ' the next cache write.
@@ -386,30 +386,28 @@ Err_Renamed:
             ' Neither name may stay empty. Each falls back to the other.
             If ItemXNameAR(ItemXNdx) = "" Then ItemXNameAR(ItemXNdx) = ItemXFNAR(ItemXNdx)
             If ItemXFNAR(ItemXNdx) = "" Then ItemXFNAR(ItemXNdx) = ItemXNameAR(ItemXNdx)
-            GetFldIfThere(Hidden, fListID)
+            GetIfThere(Hidden, sNdxAR, fListID, Flds)
             DeletedNdx = Array.IndexOf(DeletedTypeAR, Hidden)
             If DeletedNdx > -1 Then GoTo Add2xCol_Const
             ItemXListIDAR(ItemXNdx) = Hidden
-            GetFldIfThere(ItemXPriceAR(ItemXNdx), fPRICE)
-            GetFldIfThere(ItemXCostAR(ItemXNdx), fCOST)
-            GetFldIfThere(ItemXTaxCodeAR(ItemXNdx), fSALESTAXCODE)        'TaxCode or tax code
-            GetFldIfThere(ItemXMPNAR(ItemXNdx), fMPN)
-            GetFldIfThere(ItemXPrefVendorAR(ItemXNdx), fPREFVEND)
+            GetIfThere(ItemXPriceAR(ItemXNdx), sNdxAR, fPRICE, Flds)
+            GetIfThere(ItemXCostAR(ItemXNdx), sNdxAR, fCOST, Flds)
+            GetIfThere(ItemXTaxCodeAR(ItemXNdx), sNdxAR, fSALESTAXCODE, Flds)        'TaxCode or tax code
+            GetIfThere(ItemXMPNAR(ItemXNdx), sNdxAR, fMPN, Flds)
+            GetIfThere(ItemXPrefVendorAR(ItemXNdx), sNdxAR, fPREFVEND, Flds)
             ' The Hidden variable is reused here for the pass-through flag. "Y" marks the item as
             ' used for both sales and purchases.
-            GetFldIfThere(Hidden, fISPASSEDTHRU, True)
+            GetIfThere(Hidden, sNdxAR, fISPASSEDTHRU, Flds, True)
             If Hidden = "Y" Then ItemXSalesAndPurchaseAR(ItemXNdx) = True
-            GetFldIfThere(ItemXPrefVendorAR(ItemXNdx), fPREFVEND)    'Preferred Vendor
+            GetIfThere(ItemXPrefVendorAR(ItemXNdx), sNdxAR, fPREFVEND, Flds)    'Preferred Vendor
             ' A Nothing placeholder keeps ItemCollection entry ItemXNdx + 1 matched to array index
             ' ItemXNdx, which the delta merge uses for CollectionReplace.
             ItemCollection.Add(Nothing)
-            ' GRP and ASSEMBLY rows open a block, and the member rows that follow are skipped.
-            ' InGroupBol is cleared only by an ENDGRP row.
+            ' GRP and ASSEMBLY rows open no block: WriteQBCacheFromAR writes one row per item and
+            ' no member rows or ENDGRP, so the rows that follow are items of their own.
             If ItemType = "GRP" Then
-                InGroupBol = True
                 ItemXTypeAR(ItemXNdx) = ENORItemRet.orirItemGroupRet
             ElseIf ItemType = "ASSEMBLY" Then
-                InGroupBol = True
                 ItemXTypeAR(ItemXNdx) = ENORItemRet.orirItemInventoryAssemblyRet
             Else
                 ItemXTypeAR(ItemXNdx) = GetOrirFromIIFInvType(ItemType)
@@ -487,8 +485,8 @@ Err_Renamed:
         If FullName <> "" Then
             sAR = Split(FullName, ":")
             VendorNameAR(VendorNdx) = FullName
-            GetFldIfThere(VendorListIDAR(VendorNdx), fListID)
-            GetFldIfThere(VendorAccntNOAR(VendorNdx), fNOTE)
+            GetIfThere(VendorListIDAR(VendorNdx), sNdxAR, fListID, Flds)
+            GetIfThere(VendorAccntNOAR(VendorNdx), sNdxAR, fNOTE, Flds)
 
             VendorNdx = VendorNdx + 1
             ' Adds one collection entry per array slot, in the same order as the vendor arrays.
@@ -563,7 +561,7 @@ Err_Renamed:
             If frmSettingsBase.chkCacheItems.CheckState = CheckState.Checked Then
                 For i = 0 To ItemXNdx - 1 'Listing 3
                     If i = 0 Then
-                        HdrRec = "!INVITEM,NAME,LISTID,INVITEMTYPE,PRICE,COST,SALESTAXCODE,PREFVENDOR,VENDOR,MPN"
+                        HdrRec = "!INVITEM,NAME,LISTID,INVITEMTYPE,PRICE,COST,SALESTAXCODE,PREFVEND,MPN"
                         TempIn = Replace(HdrRec, ",", vbTab)
                         PrintLine(ZX, TempIn)
                     End If

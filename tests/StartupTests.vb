@@ -38,11 +38,18 @@ Public Class StartupTests
     Public Sub StartWithListCachingLoadsTheItemsAndVendorsTheSettingsCachedWithoutAnError()
         Dim Logged As Integer = P.ErrLog().Length
         P.OnUi(Sub()
-                   qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError""><ItemServiceAddRq><ItemServiceAdd><Name>Cached</Name>" &
-                       "<SalesOrPurchase><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
-                       "<VendorAddRq><VendorAdd><Name>Cached</Name></VendorAdd></VendorAddRq></QBXMLMsgsRq></QBXML>")
+                   qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<VendorAddRq><VendorAdd><Name>Cached</Name><AccountNumber>V-77</AccountNumber></VendorAdd></VendorAddRq><ItemInventoryAssemblyAddRq><ItemInventoryAssemblyAdd><Name>Assembly</Name>" &
+                       "<IncomeAccountRef><FullName>Sales</FullName></IncomeAccountRef></ItemInventoryAssemblyAdd></ItemInventoryAssemblyAddRq><ItemInventoryAddRq><ItemInventoryAdd><Name>Cached</Name>" &
+                       "<ManufacturerPartNumber>MPN-1</ManufacturerPartNumber><SalesPrice>12.50</SalesPrice><IncomeAccountRef><FullName>Sales</FullName></IncomeAccountRef><PurchaseCost>7.25</PurchaseCost>" &
+                       "<PrefVendorRef><FullName>Cached</FullName></PrefVendorRef></ItemInventoryAdd></ItemInventoryAddRq></QBXMLMsgsRq></QBXML>")
                    aTransImporterM.FormMain.mnuLoadQBItems_Click(Nothing, Nothing)
                    aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing)
+                   ' What the cache keeps of each item and vendor, as loaded from the package.
+                   Dim Lists As Func(Of String()) = Function() Enumerable.Range(0, qbCommon.ItemXNdx).Select(Function(I) String.Join("|", qbCommon.ItemXFNAR(I), qbCommon.ItemXListIDAR(I), CInt(qbCommon.ItemXTypeAR(I)),
+                       qbCommon.ItemXPriceAR(I), qbCommon.ItemXCostAR(I), qbCommon.ItemXTaxCodeAR(I), qbCommon.ItemXPrefVendorAR(I), qbCommon.ItemXMPNAR(I))).Concat(
+                       Enumerable.Range(0, qbCommon.VendorNdx).Select(Function(I) String.Join("|", qbCommon.VendorNameAR(I), qbCommon.VendorListIDAR(I), qbCommon.VendorAccntNOAR(I)))).ToArray()
+                   Dim Loaded As String() = Lists()
                    With aTransImporterM.FormSettingsBase
                        ' Base Settings: "Caching Enabled (Lists)" ticked, Close saves the settings and writes the cache.
                        .Show()
@@ -52,10 +59,14 @@ Public Class StartupTests
                            ' What the next start's GetLists runs with caching on, before any vendor query.
                            qbCommon.VendorCollection = Nothing
                            Assert.True(QBCache.BuildListARsFromCache())
-                           Assert.Contains("Cached", qbCommon.ItemXFNAR.Take(qbCommon.ItemXNdx))
+                           ' Each item (Cached too, which the cache lists after the assembly) and vendor back with
+                           ' its ListID, type, prices, codes and account number.
+                           Assert.Contains(Loaded, Function(L) L.StartsWith("Assembly|") AndAlso L.EndsWith("|4|||||"))
+                           Assert.Contains(Loaded, Function(L) L.StartsWith("Cached|") AndAlso L.EndsWith("|V-77"))
+                           Assert.Contains(Loaded, Function(L) L.StartsWith("Cached|") AndAlso L.EndsWith("|3|12.5|7.25||Cached|MPN-1"))
+                           Assert.Equal(Loaded, Lists())
                            ' One collection entry per item, as the delta merge needs.
                            Assert.Equal(qbCommon.ItemXNdx, qbCommon.ItemCollection.Count)
-                           Assert.Contains("Cached", qbCommon.VendorNameAR.Take(qbCommon.VendorNdx))
                            Assert.Equal(qbCommon.VendorNdx, qbCommon.VendorCollection.Count)
                        Finally
                            .chkCacheEnabled.Checked = False
