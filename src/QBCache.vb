@@ -403,11 +403,13 @@ Err_Renamed:
             ' A Nothing placeholder keeps ItemCollection entry ItemXNdx + 1 matched to array index
             ' ItemXNdx, which the delta merge uses for CollectionReplace.
             ItemCollection.Add(Nothing)
-            ' GRP and ASSEMBLY rows open no block: WriteQBCacheFromAR writes one row per item and
-            ' no member rows or ENDGRP, so the rows that follow are items of their own.
+            ' GRP and ASSEMBLY rows open a block, and the member rows that follow are skipped.
+            ' InGroupBol is cleared only by an ENDGRP row.
             If ItemType = "GRP" Then
+                InGroupBol = True
                 ItemXTypeAR(ItemXNdx) = ENORItemRet.orirItemGroupRet
             ElseIf ItemType = "ASSEMBLY" Then
+                InGroupBol = True
                 ItemXTypeAR(ItemXNdx) = ENORItemRet.orirItemInventoryAssemblyRet
             Else
                 ItemXTypeAR(ItemXNdx) = GetOrirFromIIFInvType(ItemType)
@@ -579,6 +581,8 @@ Err_Renamed:
                   & ItemXTaxCodeAR(i) & vbTab _
                   & ItemXPrefVendorAR(i) & vbTab _
                   & ItemXMPNAR(i))
+                        ' No member rows are written, so the block a group or assembly opens is closed at once.
+                        If TempIn = "GRP" Or TempIn = "ASSEMBLY" Then PrintLine(ZX, "ENDGRP")
                     End If
                 Next
             End If
