@@ -82,16 +82,17 @@ Namespace Interop.QBFC16
             Next
             Dim data As New XElement("ReportData")
             Dim grouped As Boolean = reportType = OpenSalesOrdersReport
+            Dim customers As List(Of String) = rows.Select(Function(x) Text(EntityRefOf(x(0)), "FullName")).ToList()
             For r As Integer = 0 To rows.Count - 1
-                Dim customer As String = Text(EntityRefOf(rows(r)(0)), "FullName")
-                If grouped AndAlso (r = 0 OrElse customer <> Text(EntityRefOf(rows(r - 1)(0)), "FullName")) Then data.Add(New XElement("TextRow", New XElement("rowNumber", data.Elements().Count() + 1), New XElement("value", customer)))
+                Dim customer As String = customers(r)
+                If grouped AndAlso (r = 0 OrElse customer <> customers(r - 1)) Then data.Add(New XElement("TextRow", New XElement("rowNumber", data.Elements().Count() + 1), New XElement("value", customer)))
                 Dim row As New XElement("DataRow", New XElement("RowData", New XElement("rowType", "TxnID"), New XElement("value", Text(rows(r)(0), "TxnID"))))
                 For n As Integer = 0 To cols.Count - 1
                     row.Add(New XElement("ColData", New XElement("colID", n + 1), New XElement("value", Value(Columns(cols(n), 0), rows(r)(0), rows(r)(1))), New XElement("dataType", "STRTYPE")))
                 Next
                 row.Add(New XElement("rowNumber", data.Elements().Count() + 1))
                 data.Add(row)
-                If grouped AndAlso (r = rows.Count - 1 OrElse customer <> Text(EntityRefOf(rows(r + 1)(0)), "FullName")) Then data.Add(New XElement("SubtotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "Total " & customer), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", data.Elements().Count() + 1)))
+                If grouped AndAlso (r = rows.Count - 1 OrElse customer <> customers(r + 1)) Then data.Add(New XElement("SubtotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "Total " & customer), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", data.Elements().Count() + 1)))
             Next
             data.Add(New XElement("TotalRow", New XElement("ColData", New XElement("colID", 1), New XElement("value", "TOTAL"), New XElement("dataType", "STRTYPE")), New XElement("rowNumber", data.Elements().Count() + 1)))
             ret.SetElementValue("NumRows", data.Elements().Count()) ' every row laid out above, group and TOTAL rows included
