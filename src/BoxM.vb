@@ -83,7 +83,7 @@ Module BoxM
             Dim FormL As Integer = .Left
             ' -1 is the Win32 HWND_TOPMOST value, which places the window above all non-topmost
             ' windows.
-            SetWindowPos(.Handle.ToInt32, HWND_TOPMOST, .Top, .Left, 0, 0, conSwpNoSize And conSwpNoMove)
+            SetWindowPos(.Handle.ToInt32, HWND_TOPMOST, .Top, .Left, 0, 0, conSwpNoSize Or conSwpNoMove)
             .Height = FormH
             .Width = FormW
             .Top = FormT
@@ -98,7 +98,7 @@ Module BoxM
             Dim FormT As Integer = .Top
             Dim FormL As Integer = .Left
             ' -2 is the Win32 HWND_NOTOPMOST value, which removes topmost status.
-            SetWindowPos(.Handle.ToInt32, HWND_NORMAL, .Top, .Left, 0, 0, conSwpNoSize And conSwpNoMove)
+            SetWindowPos(.Handle.ToInt32, HWND_NORMAL, .Top, .Left, 0, 0, conSwpNoSize Or conSwpNoMove)
             .Height = FormH
             .Width = FormW
             .Top = FormT
