@@ -564,7 +564,7 @@ ErrHandlerDoCommonHdr:
                 ' Underscores are stripped from the heading only, and the test ignores case. A
                 ' DEP_TYPE heading becomes DEPTYPE and so matches the DepType name. The first
                 ' matching slot is taken.
-                If UCase(Replace(CommonM.Flds(ColNum), "_", "")) = UCase(IIFNamesAR(i)) Then
+                If Len(IIFNamesAR(i)) > 0 AndAlso UCase(Replace(CommonM.Flds(ColNum), "_", "")) = UCase(IIFNamesAR(i)) Then
                     ' Column numbers start at 1, because Flds(0) holds the row tag. If a heading
                     ' appears twice, the later column wins. Fields whose heading is missing from
                     ' this row keep the value sNdxAR already held.
