@@ -247,7 +247,7 @@ L0:
         strResult = strResult & "_" & strResult2
 
         ''* Return date format YYYY-MM-DD
-        pOutDate = Left(strResult, 4) & "-" & Mid(strResult, 5, 2) & "-" & Right(strResult, 2)
+        pOutDate = Left(strResult, 4) & "-" & Mid(strResult, 5, 2) & "-" & Mid(strResult, 7, 2)
         pOutTime = Left(strResult2, 2) & ":" & Mid(strResult2, 3, 2) & ":" & Right(strResult2, 2)
         GetDateTimeString = strResult
         Exit Function
@@ -284,6 +284,7 @@ L0:
             Return True
         Catch ex As Exception
             i = i + 1
+            If iniFFn = ProdPath & "~" & iniFn & ".tmp" Then iniFFn = saveINIFFn
             Msg = "Log All Ctls Err=" & Ern & " " & ex.Message
             If MyTesting Then Stop
             fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
