@@ -70,9 +70,9 @@ DoError:
         ' Nothing.
         V = pContain
         If TypeOf V Is System.Windows.Forms.Form Or TypeOf V Is System.Windows.Forms.TabControl Or TypeOf V Is ToolStripMenuItem Then GetBaseContainer = Nothing : Exit Function
-        V = pContain.Container
+        V = pContain.Parent
         Dim tNm As String, tC
-        tC = pContain.Container
+        tC = pContain.Parent
         tNm = V.Name
         If TypeOf V Is System.Windows.Forms.Form Or TypeOf V Is System.Windows.Forms.TabControl Or TypeOf V Is ToolStripMenuItem Then GetBaseContainer = Nothing : Exit Function
 
@@ -80,7 +80,7 @@ DoError:
         ' what is returned.
         Do Until TypeOf V Is System.Windows.Forms.Form Or TypeOf V Is System.Windows.Forms.TabControl Or IsNothing(V) = True Or tNm = pStopAtName
 LoopB:
-            V = tC.Container
+            V = tC.Parent
             If TypeOf V Is System.Windows.Forms.Form Or TypeOf V Is System.Windows.Forms.TabControl Then Exit Do
             If IsNothing(V) = False Then
                 tNm = V.Name
@@ -94,7 +94,7 @@ LoopB:
 
 DoError:
         Ern = Err.Number : Erd = Err.Description : Msg = "Get Base Container Err=" & Ern & " " & Erd
-        ' Error 438 means the late-bound object lacks Container or Name. It is treated as having
+        ' Error 438 means the late-bound object lacks Parent or Name. It is treated as having
         ' no base container.
         If Ern = 438 Then GetBaseContainer = Nothing : Exit Function
         If MyTesting Then Stop : Resume
@@ -124,9 +124,9 @@ DoError:
         If NumOfLevels <= 0 Then
             NumOfLevels = 0
             OutSimpleARIx = 0 ' start at the beginning for the optional simpleAr
-            ' Fresh top-level parse. The complex array is indexed (row, 0..60) with rows 0 to 2,
-            ' and the simple array starts with 31 slots.
-            pOutPHPComplexAR = New Object((3 - 1), (61 - 1)) {}
+            ' Fresh top-level parse. The complex array is indexed (row, 0..60) with one row per
+            ' input character at most, and the simple array starts with 31 slots.
+            pOutPHPComplexAR = New Object(Len(ContentsS), (61 - 1)) {}
             pOutSimpleAR = New Object((31 - 1)) {}
             LoopCounter = 0 'check for infinite loop
         Else  'just enlarge the array
@@ -148,7 +148,7 @@ DoError:
         IxB = IxLn + 2 'after colon
 
         ' Each pass consumes one token (a, s, i or d) and moves IxB past it.
-        For HowMany = 0 To ValueLenDec - 1
+        For HowMany = 0 To ValueLenDec * 2 - 1
             LoopCounter = LoopCounter + 1
             ' LoopCounter is shared by every level of one parse, so the 50000 cap covers the whole
             ' input, not one array.
@@ -253,9 +253,9 @@ FunEnd:
         ' ParseB4Vals, ParseMulti and ParseWd must be tested before the plain "Parse" prefix,
         ' which also matches all of them.
         If UCase(Left(uOpts, Len(ParseB4ValsCon))) = UCase(ParseB4ValsCon) Then
-            CleanedupS = ParseB4Vals(pS, pOpts, ",", pOffSet, pTrim)
+            CleanedupS = ParseB4Vals(pS, uOpts, ",", pOffSet, pTrim)
         ElseIf UCase(Left(uOpts, Len(ParseMultiCon))) = UCase(ParseMultiCon) Then
-            CleanedupS = ParseMulti(pS, pOpts, pNdx, True, pOffSet, False)
+            CleanedupS = ParseMulti(pS, uOpts, pNdx, True, pOffSet, False)
         ElseIf UCase(Left(uOpts, Len(ParseWdCon))) = UCase(ParseWdCon) Then
             CleanedupS = ParseWd(pS, uOpts, ",", pOffSet)
         ElseIf UCase(Left(uOpts, Len(ParseSimpleCon))) = UCase(ParseSimpleCon) Then
@@ -279,7 +279,7 @@ FunEnd:
         'format (tyep, instanceNo,,) all comma delimitted, varb lens in digits
         Dim tOpts As String
         tOpts = Mid(pOpt, Len(ParseB4ValsCon) + 1)
-        If Left(tOpts, 1) <> "(" AndAlso Right(tOpts, 1) <> ")" Then Call fnDebug("Parse Wd error - missing parens " & pOpt, 5, False, True, True, False, False, False, 2000000, 0, "") : GoTo ExitFun2
+        If Left(tOpts, 1) <> "(" OrElse Right(tOpts, 1) <> ")" Then Call fnDebug("Parse Wd error - missing parens " & pOpt, 5, False, True, True, False, False, False, 2000000, 0, "") : GoTo ExitFun2
         ' This drops the first and last characters, the parentheses, leaving the comma-separated
         ' list.
         ParseOn = Mid(tOpts, 2, Len(tOpts) - 2) '
