@@ -117,7 +117,7 @@ Partial Module CommonM
         ' 3 is offiset from parsed
 
         Dim isYNdx As Integer = ValDecSymFun(OptAR(1), "")
-        If isYNdx > doi Then Exit Function ' invalid shouldnt be > ubound
+        If isYNdx - 1 > UBound(Split(pS, sOrgCol)) Then Exit Function ' invalid shouldnt be > ubound
 
         isYNdx -= 1
 
@@ -184,7 +184,7 @@ ErrorHandler:
         End If
 
         mS = Mid(pOpt, Len(ParseWdCon) + 1)
-        If Left(mS, 1) <> "(" AndAlso Right(mS, 1) <> ")" Then
+        If Left(mS, 1) <> "(" OrElse Right(mS, 1) <> ")" Then
             fnDebug("Parse Wd error - missing parens " & pOpt, 5, False, True, True, False, False, False, 2000000, 0, "")
             Exit Function
         End If
@@ -307,8 +307,7 @@ ErrorHandler:
 
     Public Function ParseSimple(ByRef pS As String, ByRef pOpt As String, Optional ByRef pOptDlm As String = ",", Optional ByRef pOffSet As Short = 0, Optional ByRef pBlankIfNotThere As Boolean = False, Optional ByRef pOutReason As String = "", Optional ByRef pNoDlmIsErr As Boolean = False, Optional ByRef pLen As Short = -4, Optional ByRef pJustRight As Boolean = False) As String
 
-        pOutReason = "Parse Simple error - missing parens " & pOpt
-        fnDebug(pOutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
+        pOutReason = ""
 
         On Error GoTo ErrorHandler
         WhereAT = "Parse simple Enter "
@@ -338,7 +337,7 @@ ErrorHandler:
         End If
 
         mS = Mid(pOpt, Len(ParseSimpleCon) + 1)
-        If Left(mS, 1) <> "(" AndAlso Right(mS, 1) <> ")" Then
+        If Left(mS, 1) <> "(" OrElse Right(mS, 1) <> ")" Then
             pOutReason = "Parse Simple error - missing parens " & pOpt
             fnDebug(pOutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
             Exit Function
