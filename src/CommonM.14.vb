@@ -286,15 +286,15 @@ SkipRead:
                         DoErrorsNoReturn(Msg, "ERROR" & vbTab & Msg, MsgYesNo, MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                         GoTo L20
                     Else
-                        ' The split position comes from the trimmed line. KeyVal1 is cut from the
-                        ' untrimmed line so that trailing spaces in the value survive for text
-                        ' boxes and DropDown combos.
+                        ' The keyword and KeyVal are split from the trimmed line. KeyVal1 is cut from
+                        ' the untrimmed line at its own "=" so that trailing spaces in the value
+                        ' survive for text boxes and DropDown combos.
                         KeyWord1 = Left$(KeyWordUp, i - 1)
                         KeyWord = Left(x, i - 1)
                         KeyVal = Mid(x, i + 1)
 
                         KeyValU = UCase$(KeyVal)
-                        KeyVal1 = Mid$(KeyValF, i + 1)
+                        KeyVal1 = Mid$(KeyValF, InStr(KeyValF, "=") + 1)
                         KeySubName1 = ""
                         CtlArray1 = ""
                         ' A "[name]" suffix gives a list item name; e.g. "lstTypes[Invoice]=True"
@@ -362,6 +362,7 @@ SkipRead:
                             ' Once every exact keyword has been found, the next keyword takes the
                             ' count below zero and the load stops at that keyword.
                             CtlArrayNo = CtlArrayNo - 1
+                            GoTo L20
                         End If
                     End If
 L10:
@@ -449,7 +450,7 @@ L10:
                                         TrnsAccountDisp = TrnsAccountDisp + 1
                                         If TrnsAccountDisp < TCTrnsAccntModedEn Then
                                             ReadIniErrorList = ReadIniErrorList & KeyVal & ", screen=[" & IniForm.Text & " #" &
-                                                                    iList & " " & Mid$(CBO.Text, 4) & KeyValF & NL
+                                                                    iList & " " & Mid$(CHK.Text, 4) & KeyValF & NL
                                         End If
                                         GoTo L20
                                     End If
@@ -518,8 +519,9 @@ L10:
                                             iList & " " & Mid$(CBO.Text, 4) & KeyValF & NL
                                                 End If
                                             ElseIf CBO.DropDownStyle = ComboBoxStyle.Simple OrElse CBO.DropDownStyle = ComboBoxStyle.DropDown Then
-                                                CBO.Items.Add(KeyVal)
+                                                CBO.Items.Add(If(CBO.DropDownStyle = ComboBoxStyle.DropDown, KeyVal1, KeyVal))
                                                 CBO.SelectedIndex = CBO.Items.Count - 1
+                                                GoTo L20
                                             Else
                                                 TrnsAccountDisp = TrnsAccountDisp + 1
                                                 If TrnsAccountDisp < TCTrnsAccntModedEn Then
@@ -527,9 +529,9 @@ L10:
                                             iList & " " & Mid$(CBO.Text, 4) & KeyValF & NL
                                                 End If
                                             End If
-                                            ' A list with fewer than two items, or a DropDown
-                                            ' combo, gets the value appended and selected so that
-                                            ' it shows. DropDown combos use the untrimmed value.
+                                            ' A reported value is still appended and selected
+                                            ' when the list has fewer than two items, so that it
+                                            ' shows.
                                             If CBO.Items.Count < 2 OrElse CBO.DropDownStyle = ComboBoxStyle.DropDown Then
                                                 If CBO.DropDownStyle = ComboBoxStyle.DropDown Then
                                                     CBO.Items.Add(KeyVal1)
@@ -617,15 +619,15 @@ L10:
                                     ' selection modes are skipped.
                                     If LST.SelectionMode = SelectionMode.MultiExtended Then
                                         If KeySubName1 <> "" Then
-                                            If Not IsNumeric(KeySubName1) Then
-                                                For i = 0 To LST.Items.Count - 1
-                                                    Z1 = UCase$(Trim(LST.Items(i).ToString))
-                                                    If UCase(KeySubName1) = Z1 Then
-                                                        LST.SetSelected(i, KeyVal)
-                                                        GoTo L20
-                                                    End If
-                                                Next i
-                                            End If
+                                            ' The name is the item's text, as the settings save
+                                            ' writes it, so a numeric name is matched as text too.
+                                            For i = 0 To LST.Items.Count - 1
+                                                Z1 = UCase$(Trim(LST.Items(i).ToString))
+                                                If UCase(KeySubName1) = Z1 Then
+                                                    LST.SetSelected(i, KeyVal)
+                                                    GoTo L20
+                                                End If
+                                            Next i
                                         Else
                                             i = ValDecSymFun(KeySubName1, "")
                                             If LST.Items.Count > i Then
@@ -653,16 +655,15 @@ L10:
                                     End If
                                 ElseIf TypeOf CTL Is DateTimePicker Then
                                     Dtm = CTL
-                                    ' A value with both date and time keeps only the text before
-                                    ' the first space, and a date with no time is ignored. A bare
+                                    ' A value with both date and time is used as it is, and a
+                                    ' date with no time is ignored. A bare
                                     ' time gets today's date in front; e.g. "10:30" becomes
                                     ' today's date followed by " 10:30".
                                     If Dtm.Format = DateTimePickerFormat.Time Then
                                         i = InStr(KeyVal, "/")
                                         n = InStr(KeyVal, ":")
                                         If i > 0 AndAlso n > 0 Then
-                                            i = InStr(KeyVal, " ")
-                                            KeyVal = Trim(Left$(KeyVal, i - 1))
+                                            KeyVal = Trim(KeyVal)
                                         ElseIf i > 0 AndAlso n = 0 Then
                                             GoTo L20
                                         Else
