@@ -252,10 +252,8 @@ Err_:
         GetIfThereEither(custN, 35, False, Nothing, pOutNxtFlds, False, False, "", 0, True, custNdx, "", "")
         If nxtcustN = "" AndAlso LastchkN = "" AndAlso custN = "" Then
             ' When none of the three looked-up fields holds a value, every blank field takes the
-            ' previous row's value. The loop bound comes from the global Flds, not from either
-            ' argument, and stops at UBound(Flds)-1, so the last index of Flds is never filled
-            ' here.
-            For nxtcustNdx = 0 To UBound(Flds) - 1
+            ' previous row's value. The loop runs over every index present in both arguments.
+            For nxtcustNdx = 0 To Math.Min(UBound(pOutNxtFlds), UBound(pFlds))
                 If pOutNxtFlds(nxtcustNdx) = "" Then pOutNxtFlds(nxtcustNdx) = pFlds(nxtcustNdx)
             Next
             GoTo Rtn
@@ -307,7 +305,7 @@ Err_:
         ' The field is written back only when a code was replaced.
         If FromToFld <> tFld Then
             If pFlds IsNot Nothing Then
-                Call PutIfThere(FromToFld, tNdxAR, fMEMO, pFlds, 0)
+                Call PutIfThere(FromToFld, pNdxAR, pNdx, pFlds, 0)
             Else
                 pOutInToFld = FromToFld
             End If
