@@ -199,6 +199,7 @@ L6:
             lb = True
         End If
 1:
+        If lClient IsNot Nothing AndAlso (Not pAsync OrElse Not lb) Then lClient.Dispose()
 
         fnDebug("Get Web File Exit " + CStr(lb) + " " + pOutReason)
         Return lb
@@ -256,6 +257,7 @@ L6:
 
         End If
 L0:
+        If TypeOf eventSender Is WebClient Then CType(eventSender, WebClient).Dispose()
         Exit Sub
 L6:
         Ern = Err.Number
@@ -333,6 +335,7 @@ L6:
         End If
 
         fnDebug(Msg)
+        SetCtls(True)
         Resume L0
 
     End Sub
@@ -563,6 +566,8 @@ L6:
             Stop
             Resume
         End If
+        SetCtls(True)
+        If pForm IsNot Nothing Then pForm.DialogResult = DialogResult.Cancel : pForm.Hide()
         Resume L0
 
     End Sub
