@@ -92,10 +92,11 @@ Partial Module CommonM
         For Each CBO As ComboBox In pCBOLO
             If Ndx > 0 Then
                 CBO.Items.Clear()
-                For RtnV = 1 To CBO.Items.Count - 1
-                    CBO.Items.Add(pCBOLO(0).Items(0).ToString)
+                For RtnV = 0 To pCBOLO(0).Items.Count - 1
+                    CBO.Items.Add(pCBOLO(0).Items(RtnV).ToString)
                 Next
             End If
+            Ndx = Ndx + 1
         Next
 
     End Function
@@ -192,7 +193,7 @@ Partial Module CommonM
             RtnS = pPath & pFn
         End If
         Dlg.FileName = ""
-        If pFn <> "" Then Dlg.FileName = FC1 + pFn
+        If pFn <> "" Then Dlg.FileName = If(pFn.Contains("\"), pFn, FC1 + pFn)
         Dlg.Filter = "All Excel (*.xls*;*.csv)|*.xls*;*.csv|All xls* (*.xls*)|*.xls*|All csv (*.csv)|*.csv|All tab delimited text (*.tab;*.tdt,*.tsv;*.txt)|*.tab;*.tdt;*.tsv;*.txt|All files (*.*)|*.*"
         If Len(pFilter) > 0 Then Dlg.Filter = pFilter
         Dlg.FilterIndex = pFilterIndex
@@ -206,7 +207,10 @@ Partial Module CommonM
         fnDebug("Do Browse Show Dialog path=" & Dlg.InitialDirectory & " lblNavigateFolderName=" & FormMain.lblNavigateFolderName.Text &
                 " filInput=" & FormMain.filInput.Text & " lblPath=" & FormMain.lblPath.Text, 5, False, True, True, False, False, False, 2000000, 0, "")
 
-        Dlg.ShowDialog()
+        If Dlg.ShowDialog() <> DialogResult.OK Then
+            pOutReason = "Cancelled"
+            GoTo L0
+        End If
         fnDebug("cmdCD_Click showopen returned  " & PickedFn & " cdFN=" & Dlg.FileName & " lblNavigateFolderName=" & FormMain.lblNavigateFolderName.Text &
                 " filInput=" & FormMain.filInput.Text & " lblPath=" & FormMain.lblPath.Text, 5, False, True, True, False, False, False, 2000000, 0, "")
 
@@ -293,10 +297,10 @@ L6:
     Public Sub MakeLstOptsSameAs0(plstOptsName As List(Of CheckedListBox), Optional ByRef pOutReason As String = "")
         Dim Ndx As Integer = 0
         For Each List0 As CheckedListBox In plstOptsName
-            ' A nonzero Short counts as True, so only a list whose name yields index 0 is left as
-            ' it is. Names without the underscore form return -1 or -3, so those lists are cleared
-            ' and refilled as well.
-            If GetIndexFromEventSender(List0) Then
+            ' The first list is the source and is left as it is. A nonzero Short counts as True, so
+            ' a list whose name yields index 0 is also left as it is. Names without the underscore
+            ' form return -1 or -3, so those lists are cleared and refilled as well.
+            If List0 IsNot plstOptsName(0) AndAlso GetIndexFromEventSender(List0) Then
                 List0.Items.Clear()
                 For Ndx = 0 To plstOptsName(0).Items.Count - 1
                     List0.Items.Add(plstOptsName(0).Items(Ndx).ToString)
