@@ -456,7 +456,7 @@ Partial Module CommonM
             Try
                 If My.Computer.FileSystem.FileExists(AssemblyEXEPathFileName) Then
                     'check Assembly date for file just date, no time - time is always 11pm or 10 pm UTC=GMT  20131223
-                    ASplit = SysFileObj.GetFile(AssemblyEXEPathFileName).OpenAsTextStream(Scripting.IOMode.ForReading, Scripting.Tristate.TristateFalse).ReadLine
+                    ASplit = CStr(SysFileObj.GetFile(AssemblyEXEPathFileName).DateLastModified)
                     If IsDate(ASplit) Then
                         DateTimeLastExecuted = CDate(ASplit)
                     End If
