@@ -503,9 +503,9 @@ Err:
         ' Tab-separated fields: code, record number, name, ref number, message.
         s = pErrCode & vbTab & CStr(InCntWorkingOn) & vbTab & TheName & vbTab & TheRefNo & vbTab & pMsg
 
-        ' Passes True, 1 and False whatever values pDoDontAsk, pRetBDefault and pSetSkip were
+        ' Passes on the values that pDoDontAsk, pRetBDefault and pSetSkip were
         ' given.
-        Return DoErrorsNoReturnStd(pMsg, s, pMsgYesNo, pVbYesNo, pTermOn, pForce, pUseMyBox, True, 1, False, pForm)
+        Return DoErrorsNoReturnStd(pMsg, s, pMsgYesNo, pVbYesNo, pTermOn, pForce, pUseMyBox, pDoDontAsk, pRetBDefault, pSetSkip, pForm)
     End Function
 
 
