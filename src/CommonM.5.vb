@@ -43,7 +43,7 @@ Partial Module CommonM
       Dim iniFnd As Short
 
       On Error GoTo ErrHand
-      ts2 = pForm.Name()
+      If pForm IsNot Nothing Then ts2 = pForm.Name()
 
       If pForm IsNot Nothing Then
          f = pForm
@@ -297,7 +297,7 @@ CtlScan:
                      ts2 = s2 & "=" & FIL.Path & "\" & Ctl.Text
                   ElseIf TypeOf Ctl Is ListBox Then
                      LST = CType(Ctl, ListBox)
-                     ts2 = LST.Name
+                     ts2 = s2 & "=" & Ctl.Text
                      If TypeOf Ctl Is CheckedListBox Then
                         L = L
                      End If
@@ -330,6 +330,7 @@ ListEnd:
                   If Left(ts2, 12) = "cboAccntDisc" Then
                      L = L
                   End If
+                  ts2 = Replace(Replace(Replace(ts2, NL, NLc), vbLf, LFc), vbCr, CRc)
                   PrintLine(118, ts2)
                   IniAR(iniNdx) = ts2
                   iniLines = CShort(iniLines + 1)
@@ -459,7 +460,12 @@ ErrHand:
       If Ern = 52 Then
 
       End If
-      ' Other errors are reported and end the save without closing file 118.
+      ' Other errors close file 118, put back the previous INI from the .bak file if it is
+      ' missing, and are reported before ending the save.
+      FileClose(118)
+      If pOpenHow <> "A" AndAlso Not My.Computer.FileSystem.FileExists(iniFFn) AndAlso My.Computer.FileSystem.FileExists(iniFFn & ".bak") Then
+         My.Computer.FileSystem.CopyFile(iniFFn & ".bak", iniFFn)
+      End If
       DoErrorsNoReturn(pOutReason, ErrorC & t & t & t & t & pOutReason, MsgYesNo, MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
       Resume ExitSave
 
