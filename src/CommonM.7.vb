@@ -154,11 +154,11 @@ Partial Module CommonM
                                     End If
                                     If ii > 1 Then
                                         For Ctr = ii - 1 To 1 Step -1
-                                            If Mid(pFixedDateStrOurFormat, ii, 1) = " " Then Exit For
+                                            If Mid(pFixedDateStrOurFormat, Ctr, 1) = " " Then Exit For
                                         Next
                                     End If
                                     If ii > Ctr AndAlso ii <> 0 AndAlso Ctr <> 0 Then
-                                        sa = Trim(Mid(pFixedDateStrOurFormat, Ctr, ii - ii))
+                                        sa = Trim(Mid(pFixedDateStrOurFormat, Ctr, ii - Ctr + 1))
                                     ElseIf ii > 0 Then
                                         sa = Trim(Left(pFixedDateStrOurFormat, ii))
                                     End If
@@ -230,7 +230,7 @@ Partial Module CommonM
         Public Sub WriteErr(ByRef pMsg As String, Optional ByRef pDisplay As Boolean = False)
             Dim TheDate As String
             fnDebug("Write Err Entered " & pMsg, 5, False, True, True, False, False, False, 2000000, 0, "")
-            Replace(pMsg, NL, t)
+            Dim sLogMsg As String = Replace(pMsg, NL, t)
             If ErrLogOpened = False Then
                 ' The result is not checked; the ErrLogOpened test below skips the write if
                 ' opening still failed.
@@ -239,7 +239,7 @@ Partial Module CommonM
             TheDate = ""
             TheDate = Now.ToString("yyyy-MM-dd HH:mm:ss")
             If ErrLogOpened = True Then
-                PrintLine(122, TheDate & vbTab & pMsg)
+                PrintLine(122, TheDate & vbTab & sLogMsg)
             End If
             ' Display the results if required by the users options and level of error
             If pDisplay = True Then
@@ -361,8 +361,9 @@ Partial Module CommonM
                 If aTransImporterM.FormMain.chkAlertEmailActive.Checked _
                     AndAlso (TheStatus = Crit OrElse TheStatus = ErrorC _
                     OrElse (TheStatus = Warning AndAlso aTransImporterM.FormMain.cboAlertOnSeverity.Text.StartsWith("W") = True)) Then
+                    ' The alert's body is Msg2user; Msg3 gets back the reason a send failed.
                     If bActionI = False AndAlso eMailMod.DoSendEmailFromSettings("TransImporter4 " & TheStatus & " Message Alert", Msg2user, Msg3) = False Then
-                        WriteErr("Failed to send alert " & Msg2user & " " & Msg2user)
+                        WriteErr("Failed to send alert " & Msg2user & " " & Msg3)
                     End If
                 End If
 
@@ -443,7 +444,7 @@ Partial Module CommonM
             GoTo Invalid
         End If
         If Not IsNothing(pbGood) Then pbGood = True
-            TestIt = pAmt
+            TestIt = Replace(pAmt, OSCommon.RegistryDecimalSeparator, ".")
             GoTo L6
 Invalid:    fnDebug("INVALID FIXAMT", 0)
             If Not IsNothing(pbGood) Then pbGood = False
