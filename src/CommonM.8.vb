@@ -349,6 +349,7 @@ ValEuroErr:
     Public Function SetFileAttr(ByRef pFn, ByRef pAttr) As Boolean
         ' The Win32 result, nonzero on success, is left in the shared retB.
         retB = SetFileAttributes(CStr(pFn), CInt(pAttr))
+        Return CBool(retB)
     End Function
 
     Public Function MyTrim(ByRef pX, ByRef pS, Optional ByRef pMySide = "B", Optional ByRef pTrimSide = "B")
