@@ -44,8 +44,14 @@ Partial Module CommonM
                 v1 = Trim(Left(v1, Mx - 1))
             End If
             v2 = v1
-            ' Tried on the whole text first, then on the first token. CDate follows the current
-            ' culture, so the day and month order of slash dates depends on the system locale.
+            ' With pEuro the first token is read day first. Otherwise the whole text is tried first,
+            ' then the first token. CDate follows the current culture, so without pEuro the day and
+            ' month order of slash dates depends on the system locale.
+            If pEuro AndAlso DateTime.TryParseExact(v2, {"d/M/yyyy", "d/M/yy"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, DateTimeNow) Then
+                pTo = Format(Year(DateTimeNow), "0000") & "-" & Format(Month(DateTimeNow), "00") & "-" & Format(DateTimeNow.Day, "00")
+                FixDate = True
+                GoTo L0
+            End If
             If IsDate(pFrom) Then
                 DateTimeNow = CDate(pFrom)
                 sYr = Year(DateTimeNow)
@@ -68,6 +74,7 @@ Partial Module CommonM
                 FixDate = True
                 GoTo L0
             End If
+            v2 = ""
             Mx = InStr(v1, "-")
             If Mx > 0 Then
                 ' Only a dash at position 5 (a four-digit year first) is accepted, and the token
@@ -130,7 +137,8 @@ Partial Module CommonM
                         If sAR.Length < 2 Then
                             GoTo L0
                         End If
-                        If Len(sAR(1)) = 0 Then sAR(1) = "20" & sAR(1)
+                        If Len(sAR(1)) = 0 Then GoTo L0
+                        If Len(sAR(1)) = 2 Then sAR(1) = "20" & sAR(1)
                         Mx = InStr(pFrom, " ")
                         ' The day is the text between the first space and the next comma. "Jan 5,
                         ' 2020" gives Mx=4, UBX=6, day "05" and result "2020-01-05". If there is
@@ -147,8 +155,7 @@ Partial Module CommonM
                     v2 = sYr & "-" & sMnth & "-" & sDay
                 End If
             End If
-            ' When no format matched, v2 still holds the first token, so it is returned as is and
-            ' counts as success whenever it is non-empty.
+            ' When no format matched, v2 is empty, so pTo is empty and the function returns False.
             pTo = v2
             If Len(v2) > 0 Then
                 FixDate = True
