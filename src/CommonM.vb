@@ -16,7 +16,7 @@ Partial Module CommonM
     ''' </summary>
     Public Const Ms24Hrs As Long = 24& * 60 * 60 * 1000
     Public Const Sec24Hrs As Long = 24& * 60 * 60 ' '86400
-    Public Const SecsIn12Hrs As Integer = 8640
+    Public Const SecsIn12Hrs As Integer = 43200
     ''' <summary>
     ''' For 1234567 this gives "1,234,567". For 0 it gives "0", since only the last digit is a '0'
     ''' placeholder.
