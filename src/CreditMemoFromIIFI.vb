@@ -51,8 +51,6 @@ Module CreditMemoFromIIFI
                 Else
                     If LastTime Then
                         InvoiceRet = Response.Detail
-                        TheCountsAR(18) += j
-                        DoWriteLog(, , , , "TRNS", , InvoiceRet, " Changed ")
                     End If
                 End If
                 ' Clearing the edit sequence makes the check above skip this entry if it is ever
@@ -175,6 +173,7 @@ ErrorHandler:
                     DoWriteLog(pName, , TheAOrigAmt, pRefNo, "TRNS", ReceivePaymentTxnID, ReceivePaymentRet, "Added / Deleted ")
                 Else
                     DoWriteLog(pName, , TheAOrigAmt, pRefNo, "TRNS", ReceivePaymentTxnID, ReceivePaymentRet, "Added")
+                    PostCreditToInvoice = True
                     GoTo RP1
                 End If
 
