@@ -416,9 +416,9 @@ ExitFunc:
 
                 LFA = Split(Lin, "|")
                 J = UBound(LFA)
-                ' Only lines that split into at least four "|" parts are loaded. Each non-empty
-                ' part is one entry, with its fields separated by tabs.
-                If J <= 2 Then
+                ' Lines with no "|", or that split into at least four "|" parts, are loaded. Each
+                ' non-empty part is one entry, with its fields separated by tabs.
+                If J >= 1 AndAlso J <= 2 Then
                     Continue For
                 End If
 
@@ -428,6 +428,7 @@ ExitFunc:
                     VA = Split(LFA(Z), VFCRLF)
                     VFMaxNdx = UBound(VA)
 
+                    CheckDoneBounds()
                     FileNameDoneFFnAR(FileNameDoneNdx) = VA(DCFsEn.FileName)
                     ' Split always returns at least one element, so the file name is always
                     ' present. Missing trailing fields leave that slot's defaults.
@@ -535,15 +536,15 @@ ExitFunc:
             End If
         End If
 
-        FileNameDoneFFnOnly = OSCommon.CTLPath & FileNameDoneFFn
-        If My.Computer.FileSystem.FileExists(FileNameDoneFFnOnly & ".OLD") Then
+        FileNameDoneFFnOnly = FileNameDoneFFn
+        If My.Computer.FileSystem.FileExists(FileNameDoneFFnOnly & "." & pFileExtOld) Then
             X = "Write Done Array Killing " & FileNameDoneFFnOnly & "." & pFileExtOld
             fnDebug(X, 5, False, True, True, False, False, False, 2000000, 0, "")
             Kill(FileNameDoneFFnOnly & "." & pFileExtOld)
         End If
 
         If My.Computer.FileSystem.FileExists(FileNameDoneFFnOnly) Then
-            My.Computer.FileSystem.RenameFile(FileNameDoneFFnOnly, FileNameDoneFFn & "." & pFileExtOld)
+            My.Computer.FileSystem.RenameFile(FileNameDoneFFnOnly, My.Computer.FileSystem.GetName(FileNameDoneFFn) & "." & pFileExtOld)
         End If
 
         ' Before rewriting, the current control file is copied to a backup whose extension is
