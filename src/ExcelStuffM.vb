@@ -177,6 +177,7 @@ L0:
         retB = 0
         pOutReason = ""
         Dim ssOpenedWb As Boolean
+        Dim NewAppB As Boolean = False
         Dim SheetsI As Integer
         Try
             ' When a spreadsheet is already open, opening is skipped and True is returned with pWB
@@ -205,6 +206,7 @@ L0:
                     '0x800a03ec 
                     Try
                         Err.Clear()
+                        Ern = 0
                         ExcelAppObj = GetObject(, "Excel.Application")
                     Catch ex As Exception
                         Ern = Err.Number
@@ -222,7 +224,7 @@ L0:
                         For Each wb In ExcelAppObj.Workbooks
                             pWB = wb
                             If WBName = UCase(pWB.Name) Then
-                                pWS = pWB.Worksheets(sheet2Open)
+                                pWS = SheetByNumOrName(pWB, sheet2Open)
                                 ssOpened = True
                                 ssOpenedWb = ssOpened
                                 ' The workbook belongs to a running Excel the user already has, so
@@ -246,6 +248,7 @@ L0:
             ' Reached when attaching fails or the file is not open in the running Excel. A
             ' separate Excel instance is started.
             ExcelAppObj = New Excel.Application
+            NewAppB = True
             aTransImporterM.FormMain.lblMsg.Text = "Excel file Opened " & pFFn
             aTransImporterM.FormMain.lblMsg.Refresh()
 L0:
@@ -291,6 +294,14 @@ L0:
             fnDebug("Open SS Object ws.name=" & NStr)
         Catch ex As Exception
             Ern = Err.Number
+            If NewAppB AndAlso Not ssOpened Then
+                Try
+                    ExcelAppObj.Quit()
+                Catch exQ As Exception
+                    iNop = iNop
+                End Try
+                ExcelAppObj = Nothing
+            End If
             pOutReason = "open SS Err=" & Ern & " " & ex.Message
             If ex.InnerException IsNot Nothing Then pOutReason = pOutReason & " " & ex.InnerException.Message
             If ex.StackTrace IsNot Nothing Then pOutReason = pOutReason & " " & ex.StackTrace.ToString()
@@ -337,12 +348,11 @@ L1:
                     Exit Sub
                 End If
             ElseIf pWB IsNot Nothing Then
-                ' pSheet is passed as text, so Sheets.Item looks it up by sheet name, not by
-                ' position as openSS does for numeric text.
-                pWS = pWB.Sheets.Item(pSheet)
+                ' pSheet is taken by position or by sheet name, as openSS does for numeric text.
+                pWS = SheetByNumOrName(pWB, pSheet)
             Else
                 pWB = ExcelAppObj.Workbooks.Open(pFFn, True)
-                pWS = pWB.Sheets.Item(pSheet)
+                pWS = SheetByNumOrName(pWB, pSheet)
             End If
         End With
 
@@ -357,11 +367,19 @@ L1:
                 If Not openSS(pFFn, pWB, pWS, pSheet, pVisible, pHow, pOutHow) Then
                     Exit Sub
                 End If
+            Else
+                pWB = ExcelAppObj.Workbooks.Open(pFFn, True)
+                pWS = SheetByNumOrName(pWB, pSheet)
             End If
-            pWB = ExcelAppObj.Workbooks.Open(pFFn, True)
-            pWS = pWB.Sheets.Item(pSheet)
         End With
     End Sub
+
+    Private Function SheetByNumOrName(ByVal pWB As Excel.Workbook, ByVal pSheet As String) As Excel.Worksheet
+        If IsNumeric(pSheet) AndAlso Not pSheet.Contains(".") AndAlso CInt(pSheet) <= pWB.Worksheets.Count Then
+            Return pWB.Worksheets(CInt(pSheet))
+        End If
+        Return pWB.Worksheets(pSheet)
+    End Function
 
     Sub CloseSSBook(ByRef pWB As Excel.Workbook, Optional ByRef pSave As Boolean = False, Optional ByRef pNewName As Object = "")
         On Error Resume Next
@@ -504,7 +522,7 @@ L2:
 L3:
         If My.Computer.FileSystem.FileExists(pPth & pToFN) Then
             On Error GoTo L4
-            Kill(pPth & pToFN)
+            FileLen(pPth & pToFN)
             On Error GoTo 0
 
             Exit Sub
