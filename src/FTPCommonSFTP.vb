@@ -55,11 +55,11 @@ Module FTPCommonSFTP
                 ' should return a file
                 sExists = DoSFTP("GETFILE", pURL, pUser, pPW,
                            CommonM.SlashAdd(pRemotePath, "/") & sFN,
-                           CommonM.SlashAdd(DataPath, "\") & sFN,
+                           CommonM.SlashAdd(pLocalPath, "\") & sFN,
                            pNewFFn, Nothing, Nothing, True, False, True, pDeleteAfterDownload, "", pOutReason)
                 If sExists = False Then Exit Try
                 'check the length of get does it match
-                L = FileLen(DataPath & sFN)
+                L = FileLen(CommonM.SlashAdd(pLocalPath, "\") & sFN)
                 If L <> pOutLenLO.Item(ndx) Then
                     pOutReason = pOutReason & "File (" & sFN & ") lengths do not match Local=" & L & " Remote=" & pOutLenLO.Item(ndx) & vbCrLf
                 End If
@@ -155,7 +155,7 @@ Module FTPCommonSFTP
             pOutListLO = Nothing
 
         End If
-        sFTPGetDirectories = True
+        sFTPGetDirectories = pOutListLO IsNot Nothing
         sTxt = " none"
         If pOutListLO IsNot Nothing Then sTxt = " Cnt=" & pOutListLO.Count & " " & Join(pOutListLO.ToArray, "|")
         fnDebug("sFTP Get Directories Exit " & sFTPGetDirectories & " " & pOutReason & sTxt, 5, False, True, True, False, False, False, 2000000, 0, "")
@@ -281,7 +281,7 @@ Module FTPCommonSFTP
                                             If sAR(1).Contains("Length ") Then
 
                                                 sLenVal = Mid(sAR(1), 8).Trim
-                                                If pDirectoriesOK OrElse Not pGet0LenFiles OrElse Val(sLenVal) > 0 Then
+                                                If pDirectoriesOK OrElse pGet0LenFiles OrElse Val(sLenVal) > 0 Then
                                                     SftpFilesStr = theFile.lastwritetime
                                                     sFF = theFile.lastwritetimeutc
                                                     pOutListLO.Add(sName)
@@ -292,10 +292,12 @@ Module FTPCommonSFTP
                                                 SftpFilesStr = theFile.lastwritetime
                                                 sFF = theFile.lastwritetimeutc
                                                 pOutListLO.Add(sName)
+                                                pOutLenLO.Add(0)
                                             End If
 
                                         Else
                                             pOutListLO.Add(sName)
+                                            pOutLenLO.Add(0)
                                         End If 'isdirectorys
                                     End If
                                 End If
@@ -339,6 +341,7 @@ Module FTPCommonSFTP
 
                                 pOutReason &= "Some names are blank Remote=" & sRemoteFF & " Local=" & sLocalFF & " "
                                 fnDebug("Do SFTP " & pOutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
+                                I = I + 1
                             End If
                         Next
                         sGotFilesBln = True
