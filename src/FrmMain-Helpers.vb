@@ -76,7 +76,7 @@ Partial Friend Class frmMain
             Else
                 sTrnsDate = "" : sNxtTrnsDate = "" : TrnsDate = NoDateCon : NxtTrnsDate = NoDateCon
             End If
-            sRefNo = "" : NxtRefNo = "" : If cboCol(36).Text <> "" Then sColNum = cboCol(36).Text : GetIfThereEither(sFldData, 35, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "") : GetIfThereEither(Row, 35, False, Nothing, nxtFlds, False, False, "", 0, True, -4, "", "")
+            sRefNo = "" : NxtRefNo = "" : If cboCol(36).Text <> "" Then sColNum = cboCol(36).Text : GetIfThereEither(sRefNo, 36, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "") : GetIfThereEither(NxtRefNo, 36, False, Nothing, nxtFlds, False, False, "", 0, True, -4, "", "")
             If cboCol(67).Text <> "" Then sColNum = cboCol(67).Text : GetIfThereEither(ThisBreakData, 67, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "") : GetIfThereEither(NxtBreakData, 67, False, Nothing, nxtFlds, False, False, "", 0, True, -4, "", "")
             'MORE LOOKUPS
             sAcctNo = ""
