@@ -58,6 +58,7 @@ Partial Friend Class frmSpecial
 			DesignerExtensions()
 			CommonM.ReadIni(Me, True, True, Nothing, False)
 			CommonM.SetPVEnables(Me, "for testing", True, False, False, "internal use", Me.ToolTip1)
+			iniRead = True
 			Logical_Form_Load = True
 		End If
 	End Function
