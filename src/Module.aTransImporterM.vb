@@ -448,16 +448,14 @@ ReceivePaymentsLinkToDepositsChk:
                 For RetNdx = 0 To Payment2DepTxnNdx - 1
                     TxnID = Payment2DepTxnIDAR(RetNdx)
                     ' A "~" prefix marks a TxnID already added as a deposit line, so a repeated
-                    ' call does not add it twice. The mark is set only after the line add
-                    ' succeeds.
+                    ' call does not add it twice. The mark is set only after the deposit
+                    ' request succeeds.
                     If TxnID <> "" AndAlso Not TxnID.StartsWith("~") Then
                         LocalRetB = qbCommon.DepositLineAddSub("", "", "", "", Nothing, "", "", "", "", "", TxnID, "", Nothing, Nothing, False, pOutReason)
                         If LocalRetB = False Then
                             ' A failed line add leaves before qbDoRequest, so no deposit request
-                            ' is sent. Entries before the failure keep their "~" mark.
+                            ' is sent. No entries are marked with "~".
                             GoTo ReceivePaymentsLinkToDepositsErr
-                        Else
-                            Payment2DepTxnIDAR(RetNdx) = "~" & Payment2DepTxnIDAR(RetNdx)
                         End If
                     End If
 
@@ -469,6 +467,12 @@ ReceivePaymentsLinkToDepositsChk:
                 LocalRetB = qbDoRequest(pWhere, DisposeIDS, Nothing, Nothing, True, True, Nothing, False,
                     Nothing, Nothing, Nothing, False, "", "")
                 If LocalRetB Then
+                    For RetNdx = 0 To Payment2DepTxnNdx - 1
+                        TxnID = Payment2DepTxnIDAR(RetNdx)
+                        If TxnID <> "" AndAlso Not TxnID.StartsWith("~") Then
+                            Payment2DepTxnIDAR(RetNdx) = "~" & TxnID
+                        End If
+                    Next
                     ' Slot 4 of TheCountsAR counts deposits added.
                     TheCountsAR(4) += 1
                     FormMain.DoWriteLog("", "", "", "", "TRNS", "", Nothing, "Added", "")
