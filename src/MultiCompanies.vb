@@ -66,7 +66,7 @@ Module MultiCompanies
                         GoTo ExitFunction
                     End If
                     CoNdx = CoNdx + (CoCode.Length + 1)
-                    TheCo = Mid(pFn, CoNdx, DotNdx - CoNdx)
+                    TheCo = Mid(pFn, CoNdx, DotNdx - CoNdx + 1)
                 Case Else
                     Dim TypeNdx As Integer = 135
                     Dim NotFound As Boolean = False
