@@ -135,7 +135,7 @@ Module OSCommon
         HomePathNoDrive = Environ$("HomePath")
         HomePath = HomeDrive & HomePathNoDrive & BackSlash
         RootDrive = Environ$("SystemDrive")
-        EnvironVarsAR(EnvironVarsNdx) = "SystemDrive=SystemDrive"
+        EnvironVarsAR(EnvironVarsNdx) = "SystemDrive=" & RootDrive
         EnvironVarsNdx += 1S
         OS = Environ$("OS")
         EnvironVarsAR(EnvironVarsNdx) = "OS=" & OS
@@ -219,7 +219,7 @@ Module OSCommon
                         If Not My.Computer.FileSystem.DirectoryExists(SafePath) Then SafePath = ""
                     Else
                         DecSepstring = sAR(0) & BackSlash & sAR(1) & BackSlash & "Default" & BackSlash
-                        If My.Computer.FileSystem.FileExists(DecSepstring) Then
+                        If My.Computer.FileSystem.DirectoryExists(DecSepstring) Then
                             SafePath = DecSepstring
                         End If
                     End If
@@ -294,7 +294,7 @@ Module OSCommon
         LorveTorProdExePath = LorveTorProductProgramFiles
         LorveTorProdPath = LorveTorSharedPath & "TransImporter4\"
 
-        UserDocumentsPath = UserProfilePath & "\My Documents\"
+        UserDocumentsPath = UserProfilePath & "My Documents\"
 
         UserLorveTorPath = UserProfilePath & "My Documents\LorveTor\"
         UserProdPath = UserLorveTorPath & "TransImporter4\"
@@ -446,14 +446,20 @@ DoEnviron_Err:
             fslSys = LorveTorProdExePath & "TransImporter4.SYS"
             If My.Computer.FileSystem.FileExists(fslSys) Then
                 tsys = SysFileObj.GetFile(fslSys).OpenAsTextStream
-                s = tsys.ReadAll
-                tsys.Close()
+                Try
+                    s = tsys.ReadAll
+                Finally
+                    tsys.Close()
+                End Try
             Else
                 fslSys = ProdPath & "TransImporter4.SYS"
                 If My.Computer.FileSystem.FileExists(fslSys) Then
                     tsys = SysFileObj.GetFile(fslSys).OpenAsTextStream
-                    s = tsys.ReadAll
-                    tsys.Close()
+                    Try
+                        s = tsys.ReadAll
+                    Finally
+                        tsys.Close()
+                    End Try
                 End If
             End If
             ' Only set when a site file was opened. Without one, no flag changes and the DoEnviron
@@ -517,7 +523,7 @@ DoEnviron_Err:
 
                                     LorveTorSharedPath = LorveTorFolder
                                     ProductSharedPath = LorveTorFolder & "TransImporter4\"
-                                    LorveTorProdPath = UserLorveTorPath
+                                    LorveTorProdPath = UserLorveTorPath & "TransImporter4\"
                                     ProdPath = LorveTorFolder & "TransImporter4\"
 
 
