@@ -65,6 +65,8 @@ Module QBCacheTrans
         Dim MaxAlpha As String = ""
         Dim MaxLen As Integer
         BranchCnt = ValDecSymFun(ValAlpha, MaxAlpha)
+        ' The five fields that Write appends after the column headings are not kept as headings.
+        ReDim Preserve CacheTransRptColDescAR(InColCnt - 5)
 
         ' Passing True reallocates the table and resets CacheTransRptNdx to 0. For example, a
         ' result of 250 with 9 heading fields (upper bound 8) gives rows 0 to 350 and columns 0 to
@@ -98,6 +100,7 @@ Module QBCacheTrans
         Success = True
 
         CacheTransRptLoadedBol = If(InRecCnt > 0, True, False)
+        CacheTransRptNdx = InRecCnt
         CacheTransRptFileLoad = InRecCnt
         Exit Function
 ' Any error unchecks the cache setting, and lookups and adds then exit at once.
@@ -106,6 +109,7 @@ ERholding:
         Msg = "Cache Trans Rpt File Load Err=" & Ern & " " & Erd
         ' In testing, execution stops and Resume retries the failing statement.
         If MyTesting Then Stop : Resume
+        If FilNoL > 0 Then FileClose(FilNoL)
         Msg = "Internal problem with Cache Transactions - Being Disabled" & vbNewLine & vbNewLine & Msg
         DoErrorsNoReturn(Msg, "WARNING" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, 0, 0, 1, 0, Nothing)
         frmSettingsBase.chkCacheTransReportEnabled.CheckState = CheckState.Unchecked
@@ -185,6 +189,7 @@ ERholding:
             Resume
         End If
         If MyTesting Then Stop : Resume
+        If FilNoL > 0 Then FileClose(FilNoL)
         Msg = "Internal problem with Cache Transactions - Being Disabled" & vbNewLine & vbNewLine & Msg
         DoErrorsNoReturn(Msg, "WARNING" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, 0, 0, 1, 0, Nothing)
         frmSettingsBase.chkCacheTransReportEnabled.Checked = False
@@ -267,6 +272,7 @@ ERH:
         CacheTransRptAR(CacheTransRptNdx, CacheTransRptNameCol) = pName
         CacheTransRptAR(CacheTransRptNdx, CacheTransRptDateCol) = pDate
         CacheTransRptAR(CacheTransRptNdx, CacheTransRptAmtCol) = pAmt
+        Success = True
 
         CacheTransAddTo = Success
         Exit Function
@@ -452,9 +458,10 @@ EH:
             Col1Val2 = pInitVal2
             ReDim CacheTransRptAR(Row1Val2, Col1Val2)
         ElseIf Row1Val2 >= UBound(CacheTransRptAR) Then
-            ' Example: index 2000 at upper bound 2000 grows the rows to 0 to 3000. Columns return
-            ' to pInitVal2.
+            ' Example: index 2000 at upper bound 2000 grows the rows to 0 to 3000. Columns take
+            ' the larger of pInitVal2 and the current column upper bound.
             Row1Val2 = (Row1Val2 + pIncrVal1)
+            If Col1Val2 < UBound(CacheTransRptAR, 2) Then Col1Val2 = UBound(CacheTransRptAR, 2)
             s2AR = CacheTransRptAR
             ReDim CacheTransRptAR(Row1Val2, Col1Val2)
             For Row1Val2 = 0 To UBound(s2AR)
