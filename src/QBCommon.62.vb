@@ -207,7 +207,7 @@ FldStr = Microsoft.VisualBasic.Left(FldStr, 20)
 WriteErr("WARNING" & vbTab & InCnt & FldStr & " truncated from " & vbTab & FldStr2)
 End If
         GetIfThereEither(FldStr2, 72)
-        GetIfThereEither(CheckNumber, 36)
+        CheckNumber = FldStr
         ' Column 72 starting with "Y", "T" or "1" marks the check to be printed, as a missing
         ' check number also does. Lower-case values do not match.
         If FldStr2 <> "" Then
