@@ -76,6 +76,7 @@ Partial Module qbCommon
                     fnDebug("Customer add sub com hdr, Adding parent=" & mParent)
                     ' The nested call adds the parent, with its own parents first. Its returned
                     ' name lands in this depth's aNames slot.
+                    aNames(incQuery - 1) = ""
                     If CustomerAddFromCheckSub(mParent, "", pOutNewName:=aNames(incQuery - 1)) Then
                         If aNames(incQuery - 1) = "" Then
                             mName = Trim(Names(incQuery - 1))
@@ -89,7 +90,6 @@ Partial Module qbCommon
                         End If
                         i = i
                     Else
-                        incQuery = 0
                         GoTo ExitLblCustAddSub
                     End If
                 Else
@@ -165,7 +165,7 @@ Partial Module qbCommon
                     fnDebug("RequestXML " & RequestMsgSetC.ToXMLString())
                     retB = 6
                     ' On the first duplicate-name error the name gets "-C" and the request is sent
-                    ' again. For example, "Smith" under "A" is reported as "A-C:Smith-C". A second
+                    ' again. For example, "Smith" under "A" is reported as "A:Smith-C". A second
                     ' duplicate, or DidName not 0, leaves the loop and looks up the existing
                     ' record instead.
                     If StatusCode = qbErrAlreadyInList And InStr(UCase(StatusMessage), "ALREADY IN") > 0 Then
@@ -176,7 +176,6 @@ Partial Module qbCommon
                             mName = mName & "-C"
                             mNameSaved = mName
                             If mParent <> "" Then
-                                mParent = mParent & "-C"
                                 mNameSaved = mParent & ":" & mName
                             End If
                             If IsNothing(pOutNewName) = False Then
@@ -214,7 +213,7 @@ Partial Module qbCommon
             fnDebug(RequestMsgSetC.ToXMLString)
             fnDebug(ResponseMsgSetC.ToXMLString)
             DoErrorsNoReturn(Msg, "ERROR" & vbTab & InCnt & vbTab & mFullName & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, , , True)
-            Exit Function
+            GoTo ExitLblCustAddSub
         End If
         ListID = CustomerRet.ListID.GetValue
         EditSequence = CustomerRet.EditSequence.GetValue
@@ -250,13 +249,14 @@ L1:         'Success
 L2:
         WhereAT = "After Customer Collection"
 L3:
-        ' The ListID is read from CustomerRet only when no earlier step set it.
-        If Len(ListID) = 0 Then
+        ' The ListID is read from CustomerRet only when no earlier step set it and a record was
+        ' returned.
+        If Len(ListID) = 0 AndAlso Not IsNothing(CustomerRet) Then
             ListID = CustomerRet.ListID.GetValue
             EditSequence = CustomerRet.EditSequence.GetValue
         End If
-        If IsNothing(pOutNewName) = False Then
-            pOutNewName = aNames(0)
+        If IsNothing(pOutNewName) = False AndAlso mNameWasTooLong Then
+            pOutNewName = mNameSaved
         End If
 ExitLblCustAddSub:
         ' Every exit through this label undoes the increment at the start, so the depth stays
