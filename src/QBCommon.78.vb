@@ -112,7 +112,7 @@ Partial Module qbCommon
             ' The name-order check runs only when exactly one entity came back for a query that
             ' included the reversed name.
             If pDoReverseAlso And R <> "" And OREntityRetList.Count = 1 Then
-                C = pName
+                C = O.Name.getValue
                 'We have a reverse, we have 1 entry
                 'if it matches the original then we have a clear version
                 If UCase(C) = UCase(R) Then
