@@ -33,12 +33,13 @@ Partial Module qbCommon
 
         CheckQuery = RequestMsgSetQ.AppendCheckQueryRq
 
-        QBAddVal(CheckQuery.ORTxnQuery.RefNumberList, pRefNo, False)
         Dim TxnInc As Boolean
-        ' A reference number replaces every other filter. The name, modified-date, account and
-        ' transaction-date filters are used only when pRefNo is empty.
-        If Len(pRefNo) > 0 Then
+        ' A transaction id or reference number replaces every other filter. The name, modified-date, account and
+        ' transaction-date filters are used only when pTxnID and pRefNo are empty.
+        If Len(pTxnID) > 0 Then
             QBAddVal(CheckQuery.ORTxnQuery.TxnIDList, pTxnID, False)
+        ElseIf Len(pRefNo) > 0 Then
+            QBAddVal(CheckQuery.ORTxnQuery.RefNumberList, pRefNo, False)
         Else
             If Len(pName) > 0 Then
                 If CheckQuery.ORTxnQuery.TxnFilter.EntityFilter.OREntityFilter.FullNameWithChildren IsNot Nothing Then '20090222 II>0
@@ -99,9 +100,6 @@ Partial Module qbCommon
                 Dim bail As Boolean
 
                 CheckRet = CheckRetList.GetAt(mI)
-                ' This is set before the amount filter runs. After the loop it holds the last
-                ' check returned, even one that the amount filter skipped.
-                pOutRetObj = CheckRet
 
                 QBGetVal(CheckRet.RefNumber, tempRefNumber, False, False, False)
 
@@ -123,6 +121,8 @@ Partial Module qbCommon
 
                 ' True once at least one returned check passes the amount filter.
                 mCheckOK = True
+                ' After the loop this holds the last check that passed the amount filter.
+                pOutRetObj = CheckRet
 
 
                 ' Whole checks are collected only for a query without name, list id or transaction
