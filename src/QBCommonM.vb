@@ -205,7 +205,7 @@ ClassQErr:
         End If
         Dim Temp As String = ""
         Dim TempName2 As String = ""
-        If pRemoveCommas OrElse pRemoveCommas Then
+        If pDoReverse OrElse pRemoveCommas Then
             ' Commas are removed and runs of 2 to 5 spaces collapse to one. "SMITH,  JOHN" becomes
             ' "SMITH JOHN".
             NameUC = Replace(Replace(Replace(Replace(NameUC, ",", ""), "    ", " "), "   ", " "), "  ", " ")
@@ -250,10 +250,11 @@ ClassQErr:
                 Temp = Replace(Temp, ",", "")
                 TempName2 = Replace(TempName2, ",", "")
             End If
-            ' A match occurs when the job equals the cached short name, or the name equals the
-            ' cached full name.
-            Dim Case10Bool = pDoJob AndAlso NameUC <> "" AndAlso JobUC = TempName2
-            Dim Case20Bool = NameUC = Temp
+            ' A match occurs when the job equals the cached short name of a job under the given
+            ' name (of any customer when only the job is given), or the name equals the cached
+            ' full name; with reversing on, the reversed name and job match the same way.
+            Dim Case10Bool = pDoJob AndAlso NameUC <> "" AndAlso ((JobUC = TempName2 AndAlso (NameUC = JobUC OrElse Temp = NameUC & ":" & JobUC)) OrElse (pDoReverse AndAlso NewJob = TempName2 AndAlso (NewName = NewJob OrElse Temp = NewName & ":" & NewJob)))
+            Dim Case20Bool = NameUC = Temp OrElse (pDoReverse AndAlso NewName = Temp)
             Dim TestBool21 = Case10Bool Or Case20Bool
 
             Dim Case11Bool = Not pDoJob AndAlso NameUC <> "" AndAlso NameUC = Temp
@@ -397,6 +398,8 @@ CustomerQTabOrQBErr:
                 If pName.Length > MaxLen2 Then
                     pOutReason = "Name length > max=" & MaxLen2 & " name length=" & pName.Length & vbCrLf & "name=" & pName & vbCrLf & "  to=" & Left(pName, MaxLen2) & vbCrLf
                     pName = Left(pName, MaxLen2)
+                    UcNewName = UCase(pName)
+                    UCName = UcNewName
 
                     Dim MesgStr As String = "INFO" + vbTab & InCntWorkingOn & vbTab & pName & vbTab & pOutReason
                     WriteLog(MesgStr, False, False, "", "", "", "", "", "", "added", "")
