@@ -23,7 +23,7 @@ Friend Module QBreportStuff
         QBReportTransTypesAR(j) = UCase("Payment") : j = j + 1
         QBReportTransTypesAR(j) = UCase("Invoice") : j = j + 1
         QBReportTransTypesAR(j) = UCase("Sales Order") : j = j + 1
-        QBReportTransTypesAR(j) = UCase("Estamate") : j = j + 1
+        QBReportTransTypesAR(j) = UCase("Estimate") : j = j + 1
         QBReportTransTypesAR(j) = UCase("Transfer") : j = j + 1
         ' j ends one past the last name, so 11 names give indices 0 to 11 and leave one trailing
         ' empty slot.
