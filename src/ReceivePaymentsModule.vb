@@ -193,25 +193,27 @@ Module ReceivePaymentsModule
                 ' amount. For example, 150 left and 100 unused applies 100 and leaves 50.
                 ApplAmt = RunningPaymentAmtDbl
                 If RunningPaymentAmtDbl > D Then ApplAmt = D
-                RunningPaymentAmtDbl -= ApplAmt
                 If Not DoInvoiceAutoApplyInvoice(ReceivePaymentRet, pInvoiceRet, ApplAmt,
                                                  True, True, False, pOutReason) Then
                     ' A retB of 2 stops the whole run; any other value moves on.
                     If CommonM.retB = 2 Then
                         GoTo ExitFunction2
                     End If
+                Else
+                    RunningPaymentAmtDbl -= ApplAmt
+                    DoInvoicesAutoApply = True
+
+                    ' Once the invoice is covered the run ends before marking, since the marking only
+                    ' matters for the passes below.
+                    If RunningPaymentAmtDbl <= 0 Then
+                        GoTo ExitFunction2
+                    End If
+
+                    TrnsBalAmtAR(LRefNumber) -= ApplAmt
+
+                    ' this check number is now marked as used
+                    TrnsIDAR(LRefNumber) = TxnIDDoneCon & TrnsIDAR(LRefNumber)
                 End If
-
-                ' Once the invoice is covered the run ends before marking, since the marking only
-                ' matters for the passes below.
-                If RunningPaymentAmtDbl <= 0 Then
-                    GoTo ExitFunction2
-                End If
-
-                TrnsBalAmtAR(LRefNumber) -= ApplAmt
-
-                ' this check number is now marked as used
-                TrnsIDAR(LRefNumber) = TxnIDDoneCon & TrnsIDAR(LRefNumber)
 
             Else
                 If FormMain.chkInvoiceAutoRefNotFndIsErr.Checked Then
@@ -235,10 +237,18 @@ Module ReceivePaymentsModule
         ' date-ordered pass.
         If FormMain.cboInvoiceAutoApply.Text.ToLower.Contains("exact") Then
             'Matching "by check#" or "excat amt" or "exact amt ONLY"
-            Dim PaymentOnlyCollExact As New Collection
-            If Not DoInvoicesAutoApplyFindExact(PaymentOnlyCollExact, RunningPaymentAmtDbl, SortPtrAR,
+            If Not DoInvoicesAutoApplyFindExact(PaymentOnlyColl, RunningPaymentAmtDbl, SortPtrAR,
                                             FoundPaymentRet, "", SortNdxC, ReccordNo, pOutReason) Then
                 If CommonM.retB = 2 Then
+                    GoTo ExitFunction2
+                End If
+            Else
+                If DoInvoiceAutoApplyInvoice(FoundPaymentRet, pInvoiceRet, RunningPaymentAmtDbl,
+                                                True, True, False, pOutReason) Then
+                    RunningPaymentAmtDbl = 0
+                    DoInvoicesAutoApply = True
+                    GoTo ExitFunction2
+                ElseIf CommonM.retB = 2 Then
                     GoTo ExitFunction2
                 End If
             End If
@@ -248,10 +258,9 @@ Module ReceivePaymentsModule
         End If
 
         For Nd = 0 To SortPtrAR.Length - 1
-            ' The second tab column of each cboSort entry is the zero-based collection index.
-            ' Entry Nd must line up with position Nd of the Trns arrays, which were filled in the
-            ' same order.
-            UApplNdx = CommonM.ValDecSymFun(Split(FormMain.cboSort.Items(Nd).ToString, vbTab).Last)
+            ' TrnsXNdxAR maps position Nd of the Trns arrays back to the zero-based collection
+            ' index.
+            UApplNdx = TrnsXNdxAR(Nd)
 
             'INTERNAL dup of ndx
             n = Nd
@@ -281,6 +290,7 @@ Module ReceivePaymentsModule
                 ' The running amount and the payment's balance are reduced only when the modify
                 ' request succeeded, so the remainder passes to the next payment in order.
                 RunningPaymentAmtDbl -= ApplAmt
+                DoInvoicesAutoApply = True
 
                 TrnsBalAmtAR(n) -= ApplAmt
                 TrnsIDAR(n) = TxnIDDoneCon & TrnsIDAR(n)
@@ -492,7 +502,7 @@ SortError:
 
         FormMain.cboSort.Items.Clear()
 
-        For s1 = 0 To CInt(pSortNdxAR.Length = 1) 'so it will skip processing when only 1 is in array
+        For s1 = 0 To pSortNdxAR.Length - 1 'every payment in the array is checked
             'to get record number from array
             SortString = Split(pSortNdxAR(s1), vbTab).Last
             RecordNo = CommonM.ValDecSymFun(SortString)
@@ -503,6 +513,7 @@ SortError:
             If pAmtDbl = pOutReceivePaymentRet.UnusedPayment.GetValue Then
                 pOutSortNdx = RecordNo
                 pOutSortPtr = s1
+                DoInvoicesAutoApplyFindExact = True
                 GoTo SuccessfulExit
             End If
         Next
