@@ -32,9 +32,9 @@ Module SpecialCharReplacmentsM
         ReDim SpecCharRepAR(SpecCharNdx + sp)
 
         l = 0
-        SpecCharRepAR(l) = "&copy;" : SpecCharRepAR(l + 1) = "© " : l += 2
-        SpecCharRepAR(l) = "&reg;" : SpecCharRepAR(l + 1) = "®" : l += 2
         SpecCharRepAR(l) = "&amp;" : SpecCharRepAR(l + 1) = "&" : l += 2
+        SpecCharRepAR(l) = "&reg;" : SpecCharRepAR(l + 1) = "®" : l += 2
+        SpecCharRepAR(l) = "&copy;" : SpecCharRepAR(l + 1) = "© " : l += 2
         SpecCharRepAR(l) = "&acute;" : SpecCharRepAR(l + 1) = "´" : l += 2
         SpecCharRepAR(l) = "&lt;" : SpecCharRepAR(l + 1) = "<" : l += 2
         SpecCharRepAR(l) = "&gt;" : SpecCharRepAR(l + 1) = ">" : l += 2
@@ -90,7 +90,7 @@ Module SpecialCharReplacmentsM
                                     t2,
                                     t3)
             End If
-            For i = 0 To SpecCharNdx Step 2
+            For i = SpecCharNdx - 1 To 0 Step -2
                 rtn = Replace(rtn, SpecCharRepAR(i), SpecCharRepAR(i + 1))
             Next
 
@@ -148,7 +148,7 @@ Module SpecialCharReplacmentsM
             End If
 
 
-            For i = 0 To SpecCharNdx Step 2
+            For i = SpecCharNdx - 1 To 0 Step -2
                 rtn = Replace(rtn, SpecCharRepAR(i), SpecCharRepAR(i + 1))
             Next
             'convert no mans ques for superscript 2
@@ -217,7 +217,7 @@ On Error GoTo Err
             If i > 0 Then
                 i = i + Len("&#")
                 'should be a hex
-                j = InStr(bstr, ";")
+                j = InStr(i, bstr, ";")
                 If j > 0 Then
                     n = j - i
 
@@ -258,14 +258,16 @@ On Error GoTo Err
                             Next
                             ' A larger value stops all remaining replacement, and the text built
                             ' so far is returned.
-                            If HexDig > 256 Then
+                            If HexDig > 255 Then
                                 'error?
                                 Exit Do
                             End If
                             b = Chr(HexDig)
                         Else
-                            ' Non-numeric digits raise an error, and the handler then returns the
-                            ' original pS, discarding earlier passes.
+                            ' A value above 255 stops replacement as for hex. Non-numeric digits
+                            ' raise an error, and the handler then returns the original pS,
+                            ' discarding earlier passes.
+                            If Val(tstr) > 255 Then Exit Do
                             b = Chr(CInt(tstr))
                         End If
                         ' i - p2 - 1 is the position just before "&#" (or "&#x"). j was advanced
