@@ -76,9 +76,9 @@ Module SpecialsM
             ' "*" accepts any name.
             If UCase(XMLNameAR(i)) Like UCase(pName) Then
                 B = True
-                ' Only an empty string skips the date test. The date is checked against the paying
+                ' An empty string or the "*" default skips the date test. The date is checked against the paying
                 ' bill date, not the record's own transaction date.
-                If Not pBillTxnDate = "" Then
+                If Not pBillTxnDate = "" AndAlso Not pBillTxnDate = "*" Then
                     If CDate(XMLPayingBillDateAR(i)) <> CDate(pBillTxnDate) Then B = False
                 End If
 
@@ -132,12 +132,12 @@ ErrorRtn:
             If UCase(XMLRefNoAR(i)) Like UCase(pRefNo) AndAlso
                 UCase(XMLNameAR(i)) Like UCase(pName) Then
                 B = True
-                If Not pTxnDate = "" Then
+                If Not pTxnDate = "" AndAlso Not pTxnDate = "*" Then
                     If CDate(XMLTxnDateAR(i)) <> CDate(pTxnDate) Then B = False
                 End If
 
                 If B = True Then
-                    If IsNumeric(XMLRefNoAR) AndAlso
+                    If IsNumeric(pRefNo) AndAlso
                         IsNumeric(XMLRefNoAR(i)) Then
                         If CommonM.ValDecSymFun(CStr(pRefNo)) = CommonM.ValDecSymFun(XMLRefNoAR(i)) Then
                             tblNdx = i : Exit For
