@@ -152,7 +152,7 @@ Module TaxesM
                 If OptsTaxesAR(6) Then
                     'taxable if tax was calculated for the line or collected
                     B = False
-                    If pTaxAmtNot0TF <> "" Then B = CBool(pTaxAmtNot0TF)
+                    If pTaxAmtNot0TF <> "" Then Bts = UCase(Left(pTaxAmtNot0TF, 1)) : B = (Bts = "T") Or (Bts = "Y") Or (Bts = "1")
                     ' TotalTaxDblAR and ThisTaxNdx must already be filled by the caller for the
                     ' current record.
                     If (TotalTaxDblAR(CShort(ThisTaxNdx)) <> 0) Or B Then
@@ -167,7 +167,7 @@ Module TaxesM
                     If OptsTaxesAR(3) Then
                         'Billing
                         Bts = Cty : If Bts = "" Then Bts = SState
-                        PostStr = State : If PostStr = "" Then PostStr = State
+                        PostStr = State : If PostStr = "" Then PostStr = ZipStr
                         CountyPick = County
                     ElseIf OptsTaxesAR(4) Then
                         'Shipping
@@ -239,7 +239,7 @@ SaveCustomer:
                     B = (Bts = "T") Or (Bts = "Y") Or (Bts = "1")
                     ' Falls back to the taxable code and item only when nothing was found, tax was
                     ' flagged as collected, and the caller passed pIfTaxAmtTaxIsOn.
-                    If (pOutTaxCode = "") And (pOutTaxCode = "") Then
+                    If (pOutTaxCode = "") And (pOutTaxItem = "") Then
                         If B Then
                             If pIfTaxAmtTaxIsOn Then
                                 pOutTaxCode = DefaultTaxableSalesTaxCode
@@ -341,6 +341,10 @@ DoErr:
                         If Trim(BState) = "" Then
                             Try
                                 QBGetVal(pTransAdd.BillAddress.State, BState, False, False, False)
+                            Catch ex As Exception
+                                J = J
+                            End Try
+                            Try
                                 If BState = "" Then  ' Try it as a PROVINCE
                                     QBGetVal(pTransAdd.BillAddress.Province, BState, False, False, False)
                                 End If
@@ -356,6 +360,10 @@ DoErr:
                         If Trim(SState) = "" Then
                             Try
                                 QBGetVal(pTransAdd.ShipAddress.State, SState, False, False, False)
+                            Catch ex As Exception
+                                J = J
+                            End Try
+                            Try
                                 If SState = "" Then  ' Try it as a PROVINCE
                                     QBGetVal(pTransAdd.ShipAddress.Province, SState, False, False, False)
                                 End If
@@ -369,7 +377,7 @@ DoErr:
                     If OptsTaxesAR(3) Then
                         'Billing
                         StatePick = BState : If StatePick = "" Then StatePick = SState
-                        ZipPick = BZip : If ZipPick = "" Then ZipPick = BZip
+                        ZipPick = BZip : If ZipPick = "" Then ZipPick = SZip
                         CountryPick = TransCountryB : If CountryPick = "" Then CountryPick = TransCountryS
                     ElseIf OptsTaxesAR(4) Then
                         'Shipping
@@ -379,7 +387,7 @@ DoErr:
                     ElseIf OptsTaxesAR(5) Then	'we will use shipping if both fields are the same as billing
                         StatePick = BState & vbTab & SState
                         ZipPick = BZip & vbTab & SZip
-                        CountryPick = TransCountryB & vbTab & TransCountryB
+                        CountryPick = TransCountryS : If CountryPick = "" Then CountryPick = TransCountryB
                     Else
                         'no field pick - use shipping
                         StatePick = SState
@@ -416,10 +424,10 @@ DoErr:
                     'Sales Tax Drop Down option
                     FoundA = aTransImporterM.FormSettings.cboItemTax.Count() - 1
                     For J = 0 To FoundA
-                        ' Both outputs are cleared on every pass. After the loop they hold either
-                        ' the matching row's item and code or nothing, which replaces any
+                        ' Both outputs are cleared on every pass for a home-country transaction.
+                        ' After the loop they hold the matching row's item and code, or else any
                         ' non-taxable code set above for a foreign country.
-                        pOutTaxItem = "" : pOutTaxCode = ""
+                        If UCase(CountryPick) = UCase(QBCountry) Then pOutTaxItem = "" : pOutTaxCode = ""
                         If aTransImporterM.FormSettings.txtSalesTaxState(J).Enabled Then
                             If aTransImporterM.FormSettings.txtSalesTaxState(J).Text <> "" Then
                                 If TaxCodeStr = UCase(aTransImporterM.FormSettings.txtSalesTaxState(J).Text) Then
@@ -437,7 +445,7 @@ SaveTrans:
                     ' "1" count as collected, while "False" and "" do not.
                     Bts = UCase(Left(pTaxAmtNot0TF, 1))
                     B = (Bts = "T") Or (Bts = "Y") Or (Bts = "1")
-                    If (pOutTaxCode = "") And (pOutTaxCode = "") Then
+                    If (pOutTaxCode = "") And (pOutTaxItem = "") Then
                         If B Then
                             pOutTaxCode = DefaultTaxableSalesTaxCode
                             GetIfThereEither(pOutTaxItem, 65, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
@@ -601,7 +609,7 @@ DoErr:
                                 J = J : CodeStr = UseItemTaxCode
                                 QBSetVal(pLineObj.SalesTaxCodeRef.FullName, CodeStr, False, False, False, "", True, "0.00", "")
                                 ' Jumps to DoNoSales return True but leave pWasSetOn unchanged,
-                                ' because it is assigned only at the end of the normal path.
+                                ' because it is not assigned on this path.
                                 GoTo DoNoSales
                             Else
                                 GoTo DoNoSales
@@ -629,8 +637,9 @@ DoErr:
                     On Error Resume Next
                     If CodeStr = "" Then CodeStr = DefaultTaxableSalesTaxCode
                     WhereAT = "Trans Line Set Tax 636 "
+                    QBSetVal(pLineObj.SalesTaxCodeRef.FullName, CodeStr, False, False, False, "", True, "0.00", "")
                     On Error GoTo DoErr
-                    BSetOn = True : GoTo DoNoSales
+                    BSetOn = True : pWasSetOn = BSetOn : GoTo DoNoSales
                 End If
                 If ItemStr = "" Then QBGetVal(pAddObj.BillAddress.State, ItemStr, False, False, False)
                 WhereAT = "Trans Line Set Tax 648 "  'this Is a Tax table - codes are selected by the state or province of the site
@@ -650,7 +659,7 @@ DoErr:
                         WhereAT = "Trans Line Set Tax 667 "
                         QBSetVal(pLineObj.SalesTaxCodeRef.FullName, CodeStr, False, False, False, "", True, "0.00", "")
                         On Error GoTo DoErr
-                        BSetOn = True
+                        BSetOn = True : pWasSetOn = BSetOn
                         GoTo DoNoSales
                     End If
                 End If
@@ -677,7 +686,7 @@ DoErr:
                     TaxCodeStr = pTaxCode
                     If TaxCodeStr = "" Then TaxCodeStr = DefaultTaxableSalesTaxCode
                     On Error Resume Next
-                    QBSetVal(InvoiceLineAdd.SalesTaxCodeRef.FullName, DefaultNonTaxableSalesTaxCode, False, False, False, "", True, "0.00", "")
+                    QBSetVal(pLineObj.SalesTaxCodeRef.FullName, DefaultNonTaxableSalesTaxCode, False, False, False, "", True, "0.00", "")
                     On Error GoTo DoErr
                 End If
             ElseIf (aTransImporterM.FormSettings.chkTaxDoLineSetNonTax(ChksTaxesOnEn).Checked) And (dTotalTaxSetIn4Line > 0) And (Not (BIsTaxed)) Then
