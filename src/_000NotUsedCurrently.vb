@@ -27,6 +27,8 @@ Module _000NotUsedCurrently
 
         Dim ListNm As String = ""
 
+        On Error GoTo Lookup_The_Name_ProgramErr
+
         ' Every output is reset first, so a caller reusing its variables never sees values left
         ' from an earlier lookup.
         pOutReason = ""
@@ -91,6 +93,8 @@ Module _000NotUsedCurrently
             pOutEmployeeFn = EmployeeNameLookups(pAccntNo, pOutEmployeeNdx, True, pOutReason)
             pOutOtherNameFn = OtherNameNameLookups(pAccntNo, pOutOtherNameNdx, pOutReason)
         End If
+
+        LookupTheNameOrAccntNOtUsed = True
 
 Lookup_The_Name_Exit:
         Dim msg As String
@@ -206,8 +210,12 @@ Lookup_The_Name_ProgramErr:
                 If Not itm.ItemLineRet Is Nothing Then
 
                     il = itm.ItemLineRet
-                    CustomerNm = il.CustomerRef.FullName.GetValue
-                    AccntID = il.CustomerRef.ListID.GetValue
+                    If il.CustomerRef IsNot Nothing Then
+                        CustomerNm = il.CustomerRef.FullName.GetValue
+                        AccntID = il.CustomerRef.ListID.GetValue
+                    Else
+                        CustomerNm = ""
+                    End If
 
                     If CustomerNm <> "" Then
 
@@ -239,6 +247,11 @@ Lookup_The_Name_ProgramErr:
             Next
 
             ' PC is 125, so full price is amt/1.25
+
+            If Val(DiscountPercent) = 0 Then
+                pOutReason = "Customer has no discount PC"
+                GoTo Do_Bill_Payment_Discount_Calcs_Exit
+            End If
 
             pOutFullAmt = pDiscountedAmt / (Val(DiscountPercent) / 100)
 
