@@ -15,6 +15,7 @@ Partial Module aTransImporterM
         Dim Tabel As Integer, AcctNdx As Integer
         Dim NotFnd As String = ""
         Dim RepVal As String
+        Dim CustColWarned As Boolean
 
         On Error GoTo L4
         Dim DelimitChar As String = ""
@@ -41,7 +42,7 @@ Partial Module aTransImporterM
             J = J
             If CommonM.ProfileName <> "" Then '2.4.1 Fix rep file big,, changed tm back to Prodpath May 27,2011
                 CommonM.TheFN = CommonM.ProfileName & pFtype & ".rep"
-                CommonM.TheFFN = CommonM.TheFFN & ".csv"
+                CommonM.TheFFN = ProdPath & CommonM.TheFN
                 If Not My.Computer.FileSystem.FileExists(CommonM.TheFFN) Then
                     fnDebug("Get Repl File didn't find " & CommonM.TheFFN, 5, False, True, True, False, False, False, 2000000, 0, "")
                     CommonM.Msg = CommonM.Msg & CommonM.TheFFN & vbCrLf
@@ -202,7 +203,8 @@ GotFile:
                                     ' and "D" gives 3.
                                     RepItemCustTypeColPtr = Asc(.txtItemCustTypeCol.Text) - 65
                                 Else
-                                    DoErrorsNoReturnStd("Invalid Item Cust type col " & .txtItemCustTypeCol.Text, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False)
+                                    If Not CustColWarned Then DoErrorsNoReturnStd("Invalid Item Cust type col " & .txtItemCustTypeCol.Text, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False)
+                                    CustColWarned = True
                                 End If
                             End If
                         End If
@@ -246,7 +248,7 @@ GotFile:
                                             Flds(Ri) = Mid$(Flds(Ri), 2, Len(Flds(Ri)) - 2)
                                         End If
                                     End If
-                                    If Microsoft.VisualBasic.Right(Flds(Ri), 1) = "'" Then Flds(Ri) = Mid$(Flds(Ri), 2)
+                                    If Microsoft.VisualBasic.Right(Flds(Ri), 1) = "'" Then Flds(Ri) = Microsoft.VisualBasic.Left(Flds(Ri), Len(Flds(Ri)) - 1)
                                 Next Ri
                             End If
                             ' All parallel arrays grow together in steps of 10, so pNdx stays a
@@ -277,24 +279,23 @@ GotFile:
                                     RepVal = UCase(Flds(1))
                                     If ListIDNdx > 0 Then
                                         If iFlds >= ListIDNdx Then
-                                            pOutListIDAR(LineNumber - 2) = Flds(ListIDNdx)
+                                            pOutListIDAR(pNdx) = Flds(ListIDNdx)
                                         End If
                                     End If
-                                    NotFnd = ""
                                     ' Payment method names are compared without regard to case
                                     ' against the list loaded from QuickBooks.
                                     If UCase(pFtype) = UCase("PayMethod") Then  '2.5.4.7
                                         If Not PaymentMethodCollection Is Nothing Then
                                             Tabel = PaymentMethodCollection.Count
                                             If Tabel > 0 Then
-                                                For Tabel = 1 To PaymentMethodCollection.Count - 1
+                                                For Tabel = 1 To PaymentMethodCollection.Count
                                                     PaymentMethodRet = PaymentMethodCollection(Tabel)
                                                     If Not PaymentMethodRet Is Nothing Then  '2.1.11.58 Jan 15, 2011
                                                         QBGetVal(PaymentMethodRet.Name, PayMethName, False, False, False)
                                                         If UCase(PayMethName) = RepVal Then Exit For
                                                     End If
                                                 Next
-                                                If Tabel > PaymentMethodCollection.Count Then NotFnd = NotFnd & PayMethName & " " '2.4.5.7
+                                                If Tabel > PaymentMethodCollection.Count Then NotFnd = NotFnd & Flds(1) & " " '2.4.5.7
                                             End If
                                         End If
                                     ElseIf UCase(pFtype) = UCase("QBCompany") Then
@@ -305,7 +306,7 @@ GotFile:
                                         End If
                                     End If  '2.0
                                     If RepItemCustTypeColPtr > -1 Then
-                                        If RepItemCustTypeColPtr >= iFlds Then  '4.4
+                                        If RepItemCustTypeColPtr <= iFlds Then  '4.4
                                             If UCase(pFtype) = UCase("Item") Then
                                                 If FormSettings.lstOptLookupRep.GetItemChecked(30) = True Then
                                                     If RepCustTypeNdx > UBound(RepCustTypeAR) Then
@@ -353,7 +354,7 @@ GotFile:
                         If pRepAR(AcctNdx) <> "" Then
                             Ri = GetThisAccntNdx(pRepAR(AcctNdx), "", True, True, Nothing, pOutReason)
                             If Ri < 0 Then
-                                If NotFnd = "" OrElse Not NotFnd.Contains(pRepAR(AcctNdx) & ",") Then NotFnd = NotFnd & pRepAR(AcctNdx) & ","
+                                If NotFnd = "" OrElse Not ("," & NotFnd).Contains("," & pRepAR(AcctNdx) & ",") Then NotFnd = NotFnd & pRepAR(AcctNdx) & ","
                             End If
                         End If
                     Next AcctNdx
