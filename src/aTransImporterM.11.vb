@@ -58,7 +58,7 @@ Partial Module aTransImporterM
                                 End If
                             End If
                             If Not IsNothing(pTab3AR) Then
-                                If pOut3 <> "" Then
+                                If pOut3 = "" Then
                                     pOut3 = pTab3AR(y)
                                 End If
                             End If
@@ -91,7 +91,7 @@ Partial Module aTransImporterM
                             End If
                             WhereAT = "MR, Testing Tab 3 no " & y
                             If Not IsNothing(pTab3AR) Then
-                                If pOut3 <> "" Then
+                                If pOut3 = "" Then
                                     pOut3 = pTab3AR(y)
                                 End If
                             End If
