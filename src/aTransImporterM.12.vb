@@ -106,9 +106,8 @@ CorrectAlreadyCustomFldItem:
         ItemXFNAR(nx) = pItem
 
         If Not itemRetObj Is Nothing Then
-            ' A caller-given index records the previous slot. Otherwise the slot itself is
-            ' recorded.
-            ThisItemNdx = nx - 1
+            ' The slot itself is recorded, whether or not the caller gave an index.
+            ThisItemNdx = nx
             If pNdx < 0 Then
                 ThisItemNdx = nx
                 i = i
