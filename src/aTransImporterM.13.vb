@@ -144,7 +144,8 @@ Partial Module aTransImporterM
                                 For I = 0 To sarCnt
                                     If pmTypeStr Like UCase(sAR(I)) Then
                                         pmIDX = I
-                                        GoTo foundIt
+                                        pOutReason = "No Excl Type " & pmTypeStr
+                                        GoTo ExitFun
                                     End If
                                 Next
                             End If
@@ -158,7 +159,7 @@ foundIt:
                 sar2Cnt = UBound(sAR)
                 I = 0
 
-                If pmIDX > 0 AndAlso pmIDX < sar2Cnt Then
+                If pmIDX > 0 AndAlso pmIDX <= sar2Cnt Then
                     I = pmIDX
                 End If
 
