@@ -48,7 +48,7 @@ Partial Module aTransImporterM
                 n = Array.IndexOf(ItemXFNAR, Item)
                 If n < 0 Then n = 0
                 For I = n To ItemXndx - 1
-                    If chkstr = UCase(ItemXFNAR(I)) OrElse chkstr = UCase(ItemXNameAR(I)) Then ItemXndx = I : Exit For
+                    If chkstr = UCase(ItemXFNAR(I)) OrElse chkstr = UCase(ItemXNameAR(I)) Then ThisItemNdx = I : Exit For
                 Next
 
                 WhereAT = "GE,, B4 Query  "
@@ -97,6 +97,7 @@ Partial Module aTransImporterM
                 CommonM.Msg = "Item Return is nothing item" & Item
                 pOutReason = CommonM.Msg
                 fnDebug("Group Expand - doing Group My Item Ret is nothing ", 5, False, True, True, False, False, False, 2000000, 0, "")
+                GoTo exitGroupExpand
             End If
             ItemGroupRet = CType(qbReturnObj, IItemGroupRet)
             Dim IGL As IItemGroupLineList = ItemGroupRet.ItemGroupLineList
@@ -172,6 +173,14 @@ SkipGetThisItemGroupExpand:
                     QtyDbl = 1
                 End If
 
+                If Not FormSettings.chkGroupExpand1stINSItem.Checked Then
+                    GetIfThereEither(chkstr, 2, False, Nothing, Nothing, False, B, "", 0, True, -4, "", "")
+                    If chkstr <> "" Then PriceStr = FixAmt(chkstr, False, True) : PriceDbl = ValDecSymFun(PriceStr, "")
+                    GetIfThereEither(chkstr, 52, False, Nothing, Nothing, False, B, "", 0, True, -4, "", "")
+                    If chkstr <> "" Then LineAmtStr = FixAmt(chkstr, False, True)
+                    If PriceStr = "" AndAlso LineAmtStr <> "" Then PriceDbl = ValDecSymFun(LineAmtStr, "") / QtyDbl
+                End If
+
                 Desc = FormMain.GetDesc(0, True, False, pOutReason)
 
                 ' Trim runs before "~" becomes a space, so "~" lets the wording keep spaces at its
@@ -211,12 +220,14 @@ SkipGetThisItemGroupExpand:
                     CommonM.WhereAT = "GE,, Do 2 lookup grp loop ndx=" & CStr(J) & " i=" & CStr(I) & " item x ndx=" & CStr(ItemXndx)
 
                     'loop thru ItemXNameAR())) 'points to our Item description lookup table, for fullname
+                    ItemRet = -1
                     For I = I To ItemXndx - 1
                         If MemberStr = UCase(ItemXFNAR(I)) Or MemberStr = UCase(ItemXNameAR(I)) Then
                             ItemRet = I
                             Exit For 'our item found in lookup table
                         End If
                     Next
+                    If ItemRet < 0 Then ItemRet = qbCommon.GetThisItemNdxEInt(NewName, IGL.GetAt(J).ItemRef.ListID.GetValue, True, qbReturnObj, qbReturnIORItemRet, qbReturnEnORItemRet, True, ItemCollection, False, True, True, "", -9, "", "", "")
 
                     Dim MemberQtyDbl As Double = 1
                     If IGL.GetAt(J).Quantity IsNot Nothing Then
@@ -232,6 +243,7 @@ SkipGetThisItemGroupExpand:
                     'note Hmm problem is the INS item won't report price only tot, amt and grps disregard that part of INS item!
 
                     If FormSettings.chkGroupExpand1stINSItem.Checked Then
+                        chkstr = CStr(QtyDbl * MemberQtyDbl)
                         ' Only the first inventory, non-inventory or service member takes the
                         ' imported price, because PriceStr or LineAmtStr is no longer empty after
                         ' it. Later members reach LineAdd with an empty price.
@@ -277,7 +289,7 @@ SkipGetThisItemGroupExpand:
 
                         'qty for price & amt is 1!
                         D1 = ValDecSymFun(QtyStr, "") * MemberQtyDbl
-                        chkstr = CStr(ValDecSymFun(QtyStr, "") * MemberQtyDbl)
+                        chkstr = CStr(QtyDbl * MemberQtyDbl)
 
                         ' A zero unit count keeps the whole share as D2 instead of dividing by
                         ' zero.
