@@ -212,14 +212,14 @@ Partial Module aTransImporterM
                         End If
 
                         ' The estimate unit price defaults to pPrice. It uses pAmt only when qty
-                        ' and price are both blank. When only the price is blank, it uses amt/qty
+                        ' and price are both blank. When only the price is blank and qty is not zero, it uses amt/qty
                         ' rounded to PriceDecimals: 100 / 3 with 2 decimals gives 33.33.
                         TrnsLineAmt = pPrice
                         '4.0.33.0 z "0" could be a price, don't default to amt
                         If pAmt <> "" Then
                             If pQty = "" AndAlso pPrice = "" Then
                                 TrnsLineAmt = pAmt
-                            ElseIf pPrice = "" Then
+                            ElseIf pPrice = "" AndAlso CommonM.ValDecSymFun(pQty, "") <> 0 Then
                                 ' Math.Round rounds halves to even by default, so a midpoint value
                                 ' may round down.
                                 TrnsLineAmt = CStr(Math.Round(CommonM.ValDecSymFun(pAmt, "") _
@@ -284,7 +284,7 @@ Partial Module aTransImporterM
         ' combined.
         If CommonM.thisPV >= eProductVersions.Pro Then
             'A/R only
-            If DoingTrnsNdx > -1 AndAlso DoingTrnsNdx < FormMain.txtNextNo.Count - 1 AndAlso FormMain.txtNextNo(DoingTrnsNdx).Text <> "" Then
+            If DoingTrnsNdx > -1 AndAlso DoingTrnsNdx < FormMain.txtNextNo.Count AndAlso FormMain.txtNextNo(DoingTrnsNdx).Text <> "" Then
                 'this is supposed to be the auto-refcount
                 RetStr = FormMain.txtNextNo(DoingTrnsNdx).Text
                 ' RetStr already holds the current text, so the caller gets the number before the
@@ -407,10 +407,9 @@ Partial Module aTransImporterM
 
                     CommonM.D = CommonM.ValDecSymFun(RetStr, "")
                 End If
+                '4.0.0.6
+                If qbCommon.FormatQty <> "" Then RetStr = Format(CommonM.D, qbCommon.FormatQty)
             End If
-
-            '4.0.0.6
-            If qbCommon.FormatQty <> "" Then RetStr = Format(CommonM.D, qbCommon.FormatQty)
         End If
         Return RetStr
     End Function
