@@ -81,7 +81,7 @@ Partial Module aTransImporterM
                                         GoTo get_out
                                     End If
                                 End While
-                                pOutReason = "New Per Container value entered " & pOutCFUnitsPerStr & " " & pOutReason
+                                pOutReason = "New Per Container value entered " & ThisInvUntChgStr & " " & pOutReason
                                 WriteLog("INFO" & vbTab & InCntWorkingOn & vbTab & qbCommon.Item & vbTab & pOutReason, False, False, "", "", "", "", "", "", "added", "")
                                 pOutCFUnitsPerStr = ThisInvUntChgStr
                                 pOutCFUnitsPerDbl = ValDecSymFun(pOutCFUnitsPerStr, "")
@@ -155,7 +155,7 @@ get_out:
                 End If
             End If
 
-            If FormatQty <> "" Then
+            If FormatQty <> "" AndAlso IsNumeric(Qty) Then
                 Qty = Format(D, FormatQty)
             End If
         End If
@@ -219,8 +219,10 @@ get_out:
                                         GoTo get_out
                                     End If
                                 End While
-                                ThisInvUntChgStr = pOutCFUnitsPerStr
+                                pOutCFUnitsPerStr = ThisInvUntChgStr
                                 pOutCFUnitsPerDbl = ValDecSymFun(pOutCFUnitsPerStr, "")
+                                D1 = D3 * Math.Abs(pOutCFUnitsPerDbl)
+                                Qty = Format(D1, FormatQty)
                             End If
                         Else    'units per exists and >0
                             pOutCFUnitsPerDbl = Math.Abs(pOutCFUnitsPerDbl)   ' Examples 1:40.0000, 40:1.0000   - big value calc small value by either * Or /
@@ -375,7 +377,7 @@ err_handler:
         pOutNdx = -5
 
         EmpNAmePossAvail = pLevelAny OrElse FormMain.lstOptSettingsPro.GetItemChecked(2) OrElse FormMain.lstOptSettingsPro.GetItemChecked(3)
-        EmpNAmePossAvail = If(pAccntNo = "" AndAlso FormMain.lstOptSettingsPro.GetItemChecked(2), True,
+        EmpNAmePossAvail = pLevelAny OrElse If(pAccntNo = "" AndAlso FormMain.lstOptSettingsPro.GetItemChecked(2), True,
                             FormMain.lstOptSettingsPro.GetItemChecked(3))
         ' Options 18 and 19 serve as the fallback when the earlier checks leave the lookup
         ' unavailable.
