@@ -99,7 +99,7 @@ ErrorTrap:
             Dim RL = DateDiff(DateInterval.Second, EndTime, LastRunTime)
 
             If LastRunTime > EndTime Then
-                rsecs = 0 - intVal
+                rsecs = (intVal Mod 86400) + 86400
             Else
                 rsecs = intVal
             End If
@@ -221,7 +221,6 @@ ExitNow:
                                 If ListTxnID = "" Or TheName = "" Then
                                     Cnt = Cnt
                                 Else
-                                    InvoicesAddedCnt = InvoicesAddedCnt + 1
                                     If Not InvoiceAddSub(TheName, CStr(Today.ToString), pInvMemo, "", ListID _
                                             , "", "", "", "" _
                                             , "", "", Nothing, Nothing _
@@ -233,6 +232,7 @@ ExitNow:
                                         DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & vbTab & pSONo & vbTab & pOutReason _
                                                                    , "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                                         If retB = 2 Then GoTo ExitNow
+                                        GoTo CloseRequest
                                     End If
 
                                     ErrString = ""
@@ -253,6 +253,7 @@ ExitNow:
                                     End If
 
                                     TheCountsAR(TheCountsConAR.AddOK) += 1
+                                    InvoicesAddedCnt = InvoicesAddedCnt + 1
                                     FormMain.AddAmtsToArray(ResponseList, "")
                                     RPTotalSoFarDbl = 0
                                     CreditMemoFromIIFI.DoWriteLog("", "", "", "", "TRNS", "", Nothing, "Added")
