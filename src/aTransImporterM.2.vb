@@ -149,7 +149,7 @@ Partial Module aTransImporterM
             RemoveAR(Lvl) = "'" : Lvl += 1
             RemoveAR(Lvl) = ":" : Lvl += 1
             RemoveAR(Lvl) = "_" : Lvl += 1
-            ReDim RemoveAR(Lvl) : rmNdx = Lvl
+            ReDim Preserve RemoveAR(Lvl) : rmNdx = Lvl
             ' The element before the first "/" is usually empty. Real switches start at index 1.
             ArgAR = Split(iMsg, "/")
             ArgCnt = UBound(ArgAR)
@@ -183,7 +183,7 @@ Partial Module aTransImporterM
             If My.Computer.FileSystem.FileExists(ProdPath & "HostName.txt") Then
                 '--if this file exists grab it, this will keep us from having to code the HostName and
                 '  Thus we can modify it on the fly and newly running TI4 will use it
-                iMsg = My.Computer.FileSystem.ReadAllText(ProdPath & "HostName.txt")
+                iMsg = My.Computer.FileSystem.ReadAllText(ProdPath & "HostName.txt").Trim()
                 If iMsg <> "" Then
                     If iMsg.Contains("<") Then
                         pOutReason = "Kill HostName.txt " & iMsg
