@@ -167,7 +167,7 @@ Partial Module aTransImporterM
                 Next
                 'Now simply apply any credit until the amount is used up. The amount = amount applied is required here. Any credits can be applied as an overpayment then.
                 For CrCnt = 0 To UBound(AmtAppl)
-                    If TxnID(CrCnt) <> "" AndAlso AmtAppl(CrCnt) > 0.0 Then 'We do not need to know that TxnID is present. That only means that we still have this array that they are in
+                    If Amt > 0.0 AndAlso TxnID(CrCnt) <> "" AndAlso AmtAppl(CrCnt) > 0.0 Then 'We do not need to know that TxnID is present. That only means that we still have this array that they are in
                         If pCreate = False Then
                         Else
                             PAcredits(AppCtr) = AmtAppl(CrCnt)
