@@ -104,6 +104,7 @@ Partial Module aTransImporterM
                     'error the payment amount is a neg number
                     pOutReason = "Payment Amounts cannot be negative - perhaps you should be applying by transaction,  Rec#=" & InCntWorkingOn & ", Amt = " & pAmt
                     DoErrorsNoReturn(pOutReason, "ERROR" & vbTab & InCntWorkingOn & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate", vbYesNo, 7)
+                    RPTotalSoFarDbl = 0
                     GoTo ExitFunction
                 End If
                 thePayRefNo = pRefNo
@@ -404,12 +405,12 @@ HaveName:
                         If Not ReceivePaymentLineAddSub(D, TxnIDAR(0), "", "BYTXNID", "", theCustomer, pTrnsDate, pRefNo, theMemo, Accnt2, UsePaymentARAccnt, PaymentMethod, True, pOutReason) Then
                             GoTo ExitFunction
                         End If
-                        TxnIDAR(ishortitemcntNbr) = "~" & TxnIDAR(ishortitemcntNbr)
+                        TxnIDAR(0) = "~" & TxnIDAR(0)
                         RPTotalSoFarDbl = RPTotalSoFarDbl + D    'keep a running total of the amount applied so that we know when 100% applied later
                         thePayTotalDbl = thePayTotalDbl - D
                         ' Resets the payment total to the post-credit amount after a partial line.
                         ReceivePaymentAdd.TotalAmount.SetValue(PaymentAmtDbl)
-                        dTrnsAmtAR(ishortitemcntNbr) = 0
+                        dTrnsAmtAR(0) = 0
                         DoReceivePayments2Ret = True
                         AappnHasSomethingBeenAppliedALreadyRPAATXNID = True         'mark that we are doing partial payments
                     ElseIf Not AappnHasSomethingBeenAppliedALreadyRPAATXNID Then
