@@ -103,7 +103,7 @@ Partial Module aTransImporterM
                         If BalRem > 0 AndAlso UCase(pName) = UCase(CustName) Then
                             ' All six parallel arrays grow together by 10 slots so a single index
                             ' (itrnNdx) addresses the same invoice in each.
-                            If itrnNdx >= UBound(TrnsNoAR) Then
+                            If TrnsNoAR Is Nothing OrElse itrnNdx >= UBound(TrnsNoAR) Then
                                 ReDim Preserve TrnsNoAR(itrnNdx + 10)
                                 ReDim Preserve TxnIDAR(itrnNdx + 10)
                                 ReDim Preserve TrnsBalAmtAR(itrnNdx + 10)
