@@ -72,7 +72,7 @@ Partial Module aTransImporterM
                         ' We have errors if we may not be doing all the transactions
                         MyUsePaymentARAccnt = TrnsARAccntFromInvAR(irow)
                         ' A zero amount pays the whole open balance.
-                        If PayThisAmt = 0 Then PayThisAmt = TrnsBalAmtAR(irow)
+                        If PayThisAmt = 0 Then PayThisAmt = TrnsBalAmtAR(irow) : RunningPaymentAmtDbl = PayThisAmt
                         RunningPaymentAmtDbl -= PayThisAmt : RPTotalSoFarDbl += PayThisAmt
                         WhereAt = "DRP, wwww "
                         ' If the line add fails, the row is left unmarked, but
@@ -177,8 +177,8 @@ ErrorRoutine:
                             WhereAt = "DRP, wwww "
 
                             irow = irow
-                            ' Post against an existing payment. The row is not marked used on this
-                            ' path, and the function always ends here.
+                            ' Post against an existing payment. The row is marked used on this
+                            ' path only when the modify succeeds, and the function always ends here.
                             If FormMain.chkPaymentPostInvoice.Checked Then
                                 GetIfThereEither(TxnIDInv, 36, False, Nothing, Nothing, False, B, "", 0, True, -4, "", FxEditSeq)
                                 ' Without a payment TxnID there is nothing to modify.
@@ -211,6 +211,7 @@ ErrorRoutine:
                                     irow = irow
                                 Else
                                     RPGetInvoiceFromCustExtactAmt = True : FormMain.DoWriteLog(TheName, TheDate, PayThisAmt, TheRefNo, "ReceivePayment", "", qbCommon.Response.Detail, "Changed", "")
+                                    qbCommon.TxnIDAR(irow) = TxnIDDoneCon & qbCommon.TxnIDAR(irow) : TrnsBalAmtAR(irow) = 0.0#
                                 End If
                                 ' Pending requests are cleared whether or not the modify
                                 ' succeeded.
