@@ -125,7 +125,7 @@ Partial Module aTransImporterM
                         PayThisAmt = 0
 
                         'If the sum paid for all customer invoices is 0 then we are done
-                        If Math.Abs(RunningPaymentAmtDbl) < 0.01 Then GoTo Exiter
+                        If Math.Abs(RunningPaymentAmtDbl) < 0.01 Then GoTo DoneCustomer
                         Exit For
                     ElseIf RunningPaymentAmtDbl < TrnsBalAmtAR(i) AndAlso TrnsBalAmtAR(i) <> 0 AndAlso Left(TxnIDAR(i), Len(TxnIDDoneCon)) <> TxnIDDoneCon Then
                         'pmt amt is less than inv amt
@@ -184,8 +184,8 @@ Partial Module aTransImporterM
                 GoTo Exiter
             End If
         Loop
-        ' The loop also stops when the running amount reaches zero or no invoices remain, and both
-        ' cases return False.
+        ' The loop also stops when no invoices remain, or never starts for an amount of zero or
+        ' less, and both cases return False. An amount used up inside the loop returns True there.
         GoTo Exiter
 
 Exit32: 'no transactions
@@ -251,7 +251,7 @@ Private Function DoAutoApply(ByRef pName As String, ByRef pAutoApply As Boolean,
         If ValDecSymFun(pAmt, "") <= 0 Then
             pOutReason = "Auto Apply Payment amount (" & pAmt & ") is zero or negative for refno=" & TheRefNo & " customer=" & TheName & " row=" & Row
             DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & Row & vbTab & TheRefNo _
-                & vbTab & TheName & vbTab & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                & vbTab & TheName & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
             GoTo Exiter
         End If
 
