@@ -297,9 +297,9 @@ ErrorHandler:
 
         fnDebug("Add Item To AR AddToCol=" & pItem & " myColPtr=" & myColPtr & " Item=" & pUCItemFN)
 
-        ' The swap happens only when the names match and myColPtr lies between 1 and
-        ' ItemCollection.Count.
-        If (pUCItemFN = UCase(pItem) AndAlso Not (ItemCollection Is Nothing) AndAlso myColPtr > 0 AndAlso myColPtr <= ItemCollection.Count) Then
+        ' The swap happens only when the names match and myColPtr lies between 0 and
+        ' ItemCollection.Count - 1.
+        If (pUCItemFN = UCase(pItem) AndAlso Not (ItemCollection Is Nothing) AndAlso myColPtr >= 0 AndAlso myColPtr < ItemCollection.Count) Then
 
             WhereAT = "AITAR, 333333A " & myColPtr
             ' Adding 1 converts the 0-based pointer to the Collection's 1-based index.
@@ -312,8 +312,12 @@ ErrorHandler:
             If (ItemCollection.Contains(pListID) = False) Then
 
                 ' Inserting before myColPtr + 1 after the removal puts the new object into the
-                ' vacated slot.
-                ItemCollection.Add(pItemObj, pListID, myColPtr + 1)
+                ' vacated slot; when the last entry was removed, the object is appended instead.
+                If (myColPtr < ItemCollection.Count) Then
+                    ItemCollection.Add(pItemObj, pListID, myColPtr + 1)
+                Else
+                    ItemCollection.Add(pItemObj, pListID)
+                End If
                 AddItemToARRepInCol = True
             Else
                 fnDebug("Add item to AR Rep In Col - Item already in the item collection " & pItem & " " & pListID)
@@ -322,7 +326,7 @@ ErrorHandler:
         Else
 
             If (pUCItemFN = UCase(pItem)) Then
-                If (ItemCollection Is Nothing OrElse myColPtr < 1 OrElse myColPtr > ItemCollection.Count) Then
+                If (ItemCollection Is Nothing OrElse myColPtr < 0 OrElse myColPtr >= ItemCollection.Count) Then
 
                     If (ItemCollection Is Nothing) Then
                         Lwhat2 = " Item Coll is nothing"
