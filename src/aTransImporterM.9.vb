@@ -46,7 +46,7 @@ Partial Module aTransImporterM
                         If RepItemListIDAR(J) = "" Then
                             For i = 0 To qbCommon.ItemXndx - 1
                                 If PC = UCase(qbCommon.ItemXFNAR(i)) Then
-                                    GoTo ItemsDone
+                                    GoTo NextRepItem
                                 End If
                             Next
                         Else
@@ -56,9 +56,9 @@ Partial Module aTransImporterM
                         ' When chkItemRepNoQuery is checked, replacement items are loaded but
                         ' never looked up in QuickBooks.
                         If Not .chkItemRepNoQuery.Checked Then
-                            If J = 0 Then
+                            If flag = 0 Then
                                 flag = 0
-                                ' The list is sized once, when J is 0, to hold one slot per
+                                ' The list is sized once, before the first name is stored, to hold one slot per
                                 ' replacement record. Each distinct upper-cased name is then
                                 ' queried only once per load.
                                 ReDim TempItemsAR(RepItemNdx - 1 + 1)
@@ -183,6 +183,7 @@ Err_:
                  Optional ByRef pRec1 As String = "") As Boolean
 
         Dim OutLine As String
+        Dim FNum As Short = 0
         On Error GoTo Err_
         ' With this option checked nothing is written, and the call still reports success.
         If frmSpecial.chkRepTabsDontUpdate.Checked = True Then
@@ -195,7 +196,6 @@ Err_:
         With FormMain
             Dim t2 As String = "Put Repl File Entry " & pRepTabName & " " & pOpenHow : fnDebug((t2), 5, False, True, True, False, False, False, 2000000, 0, "")
             Dim ccnt As Integer = 0
-            Dim FNum As Short = 0
             Dim ndx As Integer
             For ndx = 0 To pNdx - 1
                 ' Rows whose pTempAR entry is True are never written. The file is opened only on
@@ -245,6 +245,9 @@ Err_:
             Resume
         End If
 
+        If FNum <> 0 Then
+            FileClose(FNum)
+        End If
         Msg = "Put Repl File err=" & Ern & " " & Erd
 
         DoErrorsNoReturn(Msg, "CRITICAL" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
