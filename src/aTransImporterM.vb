@@ -698,8 +698,8 @@ Partial Module aTransImporterM
     Public Const lstOptSettingsAccntNoIfALWAYSEmployeeEn As Short = 19
 
     'past 19
-    Public Const lstOptSettingsAccntNoIfNoNameOtherNameEn As Short = 16
-    Public Const lstOptSettingsAccntNoIfALWAYSOtherNameEn As Short = 17
+    Public Const lstOptSettingsAccntNoIfNoNameOtherNameEn As Short = 20
+    Public Const lstOptSettingsAccntNoIfALWAYSOtherNameEn As Short = 21
 
     Public Const IgnoreIt As String = "--IGNORE--"
 
