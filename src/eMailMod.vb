@@ -62,7 +62,7 @@ L1:
                 GoTo L0
             End If
             If FormMain.chkAlertEmailActive.Checked = True Then
-                eMail.From = New MailAddress(FormMain.txtEmailFrom.Text)
+                eMail.From = New MailAddress(pFrom)
                 ' Commas and semicolons both separate recipients, and blank entries are skipped,
                 ' so "a@x; ;b@x" adds two addresses.
                 Dim toAddr() As String = pTo.Trim.Replace(";", ",").Split(","c)
