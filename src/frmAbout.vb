@@ -117,7 +117,7 @@ Partial Friend Class frmAbout
                         lblMsg.Text = lblMsg.Text & "QBW Size is large "
                     End If
 
-                    If QBCompanyFileNameCurrTLG <> "" Then
+                    If QBCompanyFileNameCurrTLG <> "" AndAlso SysFileObj.FileExists(QBCompanyFileNameCurrTLG) Then
                         fil1 = SysFileObj.GetFile(QBCompanyFileNameCurrTLG)
                         D = fil1.Size / 1024
                         lblQBTlgSize.Text = Format(D, "#,##0K")
@@ -208,7 +208,7 @@ badinfo:
         '------------------------------------------------------------
         'Open RegKey Under KeyRoot {HKEY_LOCAL_MACHINE...}
         '------------------------------------------------------------
-        rc = RegOpenKeyEx(KeyRoot, KeyName, 0, KEY_ALL_ACCESS, HKey) 'Open Registry Key
+        rc = RegOpenKeyEx(KeyRoot, KeyName, 0, KEY_QUERY_VALUE, HKey) 'Open Registry Key
 
         ' Any nonzero return code is a failure. KeyVal is then blanked and False is returned.
         If rc Then GoTo GetKeyError 'Handle Error
