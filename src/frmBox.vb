@@ -87,9 +87,8 @@ PopErr:
 	Public Function CapLen(ByRef Str_Renamed As Object) As Object
 		Dim J As Object
 		J = Len(Str_Renamed)
-		' The result depends only on Imax, never on the argument; Imax is at least 80, so this is
-		' at least 8000.
-		CapLen = Imax * 100
+		' The result is the pixel width of the argument's text in the form's font.
+		CapLen = TextRenderer.MeasureText(CStr(Str_Renamed), Me.Font).Width
 	End Function
 	
 	Private Sub frmBox_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -151,18 +150,19 @@ PopErr:
 		
 		UboundBoxAR = 0
 		lbl(0).Width = CapLen(BoxM.gLbl)
-		If lbl(0).Width > My.Computer.Screen.Bounds.Width Then
+		' A label wider than 500 is cut to 500, so the buttons placed after it stay on the form.
+		If lbl(0).Width > 500 Then
 			lbl(0).Width = 500
 		End If
 		
-		UboundBoxAR = 0
+		UboundBoxAR = -1
 		caNdx = 0
-		' UBound raises an error when gBoxAR is not an array, which leaves UboundBoxAR at 0 and
+		' UBound raises an error when gBoxAR is not an array, which leaves UboundBoxAR at -1 and
 		' selects the standard button style.
 		On Error Resume Next
 		UboundBoxAR = UBound(gBoxAR)
 		On Error GoTo 0
-		If UboundBoxAR = 0 Then GoTo SkipUbox
+		If UboundBoxAR < 0 Then GoTo SkipUbox
 		
 		'Set All the buttons
 		cmds(caNdx).Visible = True
