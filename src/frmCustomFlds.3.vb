@@ -80,7 +80,7 @@ NextItem:
 
 		For Each CBO In cboCFVend
 			If CBO.Text <> "" Then
-				If UCase(CBO.Text) <> "OTHER" Then
+				If UCase(CBO.Text) <> "OTHER" AndAlso UCase(CBO.Text) <> "OTHER1" AndAlso UCase(CBO.Text) <> "OTHER2" Then
 					For i = 0 To cf4Vndx - 1
 						If UCase(CBO.Text) = UCase(CustFld4VendAR(i)) Then GoTo NextVend
 					Next i
@@ -249,7 +249,7 @@ cerr:
 			If DoingQBOE Then lblMsg.Text = "Custom Fields not supported by QuickBooks Online"
 			ssTab1.SelectedIndex = 0
 
-		ElseIf StartTabNo > -1 AndAlso StartTabNo < ssTab1.TabPages.Count - 1 Then
+		ElseIf StartTabNo > -1 AndAlso StartTabNo < ssTab1.TabPages.Count Then
 			ssTab1.SelectedIndex = StartTabNo
 		End If
 
