@@ -46,6 +46,14 @@ ExitH:
         Dim pSourceFullFilename As String = Nothing
         Dim pRemoteFFn As String = Nothing
         SetCtls(False)
+        ' Upload reuses the FTPClass left by the previous button; if no button has run yet, one is
+        ' created from the boxes.
+        If FTP Is Nothing Then
+            FTP = New FTPClass
+            FTP.URLBase = txtFTPURL.Text
+            FTP.UserName = txtFTPUser.Text
+            FTP.Password = txtFTPPw.Text
+        End If
         If FTP.Upload(pSourceFullFilename, pRemoteFFn) Then
 
         Else
@@ -149,6 +157,8 @@ ExitH:
 ErrH:
         Ern = Err.Number : Erd = Err.Description : Msg = "Get Files In Folder List Err=" & Ern & SP & Erd
         If MyTesting Then Stop : Resume
+        lblMsg.Text = Msg
+        SetCtls(True)
 ExitH:
     End Sub
 
