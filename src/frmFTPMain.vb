@@ -44,7 +44,13 @@ ProcError:
         Dim pFile As String = NIL, pBAK As String = NIL
         SetCtls(False)
         ' Upload reuses the FTPClass left by the previous button, along with that operation's URL
-        ' and login.
+        ' and login. If no button has run yet, one is created from the boxes.
+        If FTP Is Nothing Then
+            FTP = New FTPClass
+            FTP.URLBase = txtFTPURL.Text
+            FTP.UserName = txtFTPUser.Text
+            FTP.Password = txtFTPPw.Text
+        End If
         If FTP.Upload(pFile, pBAK) Then
             rc = rc
         Else
@@ -169,13 +175,16 @@ ProcError:
         SetCtls(True)
         Exit Sub
 ProcError:
-        ' Outside testing, the error only fills Ern, Erd and Msg, and SetCtls(True) is not
-        ' reached.
+        ' Outside testing, the error fills Ern, Erd and Msg, is shown in lblMsg, and the cursor
+        ' is restored.
         Ern = Err.Number
         Erd = Err.Description
         Msg = "Get Files In Folder List Err=" & Ern & " " & Erd
         If MyTesting Then
             Stop : Resume
+        Else
+            lblMsg.Text = Msg
+            SetCtls(True)
         End If
     End Sub
 #End Region
