@@ -91,6 +91,7 @@ Partial Public Class frmFTPSettings
             End If
 
             CommonM.DoErrorsNoReturn(pOutReason, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & TheName & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+            Return False
         End Try
 
         Return True
@@ -99,7 +100,9 @@ Partial Public Class frmFTPSettings
     Private Sub cmdTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTest.Click
         Dim Junk As Integer = 0
 
-        Stop
+        If CommonM.MyTesting Then
+            Stop
+        End If
 
         Dim paths(0) As String
         ' The test download uses a single path, the server root "/".
