@@ -34,6 +34,7 @@ Err_Handler:
             Stop
             Resume
         End If
+        FileClose(FFN)
         pOutReason = Msg
         DoErrorsNoReturn(Msg, "CRITICAL" & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, True, False, True, False, Nothing)
         ' Nothing converts to False for a Boolean return.
@@ -84,6 +85,7 @@ Err_Handler:
             Stop
             Resume
         End If
+        FileClose(FFN)
         pOutReason = Msg
         DoErrorsNoReturn(Msg, "CRITICAL" & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, True, False, True, False, Nothing)
         Return Nothing
@@ -258,7 +260,7 @@ Err_Handler:
 
                     sAR2 = Split(Hh, vbTab)
                     If sAR2.Length > 1 Then
-                        spltDateFFn = sAR(1)
+                        spltDateFFn = sAR2(1)
                         If IsDate(spltDateFFn) Then
                             dat77 = Date.Parse(spltDateFFn)
                         End If
@@ -278,26 +280,25 @@ Err_Handler:
                         If Date.Compare(CDate(Hh), dat) > 0 Then
                             InputFiles(Index) = txtFTPRemotePath.Text & "/" & ((Me.lstFTPFileIn.Items(Ii)).ToString)
                             Me.lstFTPFileIn.SetItemChecked(Ii, True)
-                            ' The limit check runs before Index is raised, so with RecCnt = 3 the
-                            ' picks land in slots 0, 1 and 2, and the loop exits with Index = 2.
+                            ' The limit check runs after Index is raised, so with RecCnt = 3 the
+                            ' picks land in slots 0, 1 and 2, and the loop exits with Index = 3.
                             ' With RecCnt = 0 there is no limit, and every match is taken.
-                            If Index >= RecCnt - 1 Then
+                            Index += 1
+                            If Index >= RecCnt Then
                                 If RecCnt > 0 Then Exit For
                             End If
-                            Index += 1
                         End If
                     Else
                         InputFiles(Index) = txtFTPRemotePath.Text & "/" & ((Me.lstFTPFileIn.Items(Ii)).ToString)
                         Me.lstFTPFileIn.SetItemChecked(Ii, True)
-                        If Index >= RecCnt - 1 Then
+                        Index += 1
+                        If Index >= RecCnt Then
                             If RecCnt > 0 Then Exit For
                         End If
-                        Index += 1
                     End If
                 Next
-                ' If the loop stops on the count limit, Index is the last filled slot. If it runs
-                ' to the end, Index is one past the last filled slot, and the array keeps one
-                ' trailing empty entry.
+                ' Whether the loop stops on the count limit or runs to the end, Index is one past
+                ' the last filled slot, and the array keeps one trailing empty entry.
                 ReDim Preserve InputFiles(Index)
 
                 LabelUpdate(Me.lblMsg, "Files matching criteria=" & InputFiles.Length - 1, True, False, 5)
