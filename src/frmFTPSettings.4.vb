@@ -392,20 +392,19 @@ BadFileOrFolder:
         FTP.URLBase = FolderAddress
         FTP.UserName = Me.txtFTPUser.Text
         FTP.Password = DecodePSWD(Me.txtFTPPw.Text, "")
-        ' GetFiles is called with no pattern. A failure is shown only in lblMsg, and the function
-        ' still returns True because no error was raised.
+        ' GetFiles is called with no pattern. A failure is shown in lblMsg, and the function
+        ' then returns False.
         If FTP.GetFiles(outFiles0, Nothing, pOutReason, True, False, Nothing) Then
 
             J = J
             For Each fileName0 In outFiles0
                 Me.lstFTPFileIn.Items.Add(fileName0)
             Next fileName0
+            DoCmdGetFilesInFolderListFTPClass = True
         Else
             Me.lblMsg.Text = "faild to get files " & pOutReason
 
         End If
-
-        DoCmdGetFilesInFolderListFTPClass = True
 
 BadFileOrFolder:
         SetCtls(True)
@@ -480,9 +479,9 @@ ERR_Renamed:
 
         Me.lstFTPFileIn.Items.Clear()
 
-        FolderIndexSelected = Me.lstCompanyFolders.SelectedIndex
+        FolderIndexSelected = Me.lstFTPFolders.SelectedIndex
         ' Or evaluates both sides. A non-blank remote path is used first. Otherwise the folder
-        ' comes from the selected item in lstFTPFolders, not from lstCompanyFolders.
+        ' comes from the selected item in lstFTPFolders, the list the index is read from.
         If FolderIndexSelected > -1 Or Me.txtFTPRemotePath.Text <> Nothing Then
             If Me.txtFTPRemotePath.Text <> Nothing Then
                 FolderAddress = Me.txtFTPURL.Text & Me.txtFTPRemotePath.Text
