@@ -152,12 +152,11 @@ Partial Public Class frmFTPSettings
 
                 FormMain.filInput.Refresh()
                 For zRI = 0 To UBound(myFilesAR)
-                    zFIAsPutIn = UCase(myFilesAR(zRI))
+                    zFIAsPutIn = UCase(Split(myFilesAR(zRI), "/").Last)
                     For zS = 0 To FormMain.filInput.Items.Count - 1
                         zFile = UCase(FormMain.filInput.Items(zS))
-                        ' This compares the whole entry, including the leading slash added above,
-                        ' ignoring case. An item matches only if the list holds the same path
-                        ' text.
+                        ' This compares the bare file name of the entry, ignoring case. An item
+                        ' matches only if the list holds the same name text.
                         If zFile = zFIAsPutIn Then
                             FormMain.filInput.SetSelected(zS, True)
                         End If
@@ -213,16 +212,16 @@ Partial Public Class frmFTPSettings
                                 zS = zS
                             End If
                         ElseIf optFTPDispRenameFileWithPrefix.Checked AndAlso Trim(txtFTPDispRenameFileWithPrefix.Text <> Nothing) Then
-                            ' The prefix goes before the full path: "OLD" and "/in/a.csv" give
-                            ' "OLD/in/a.csv".
-                            zDT = txtFTPDispRenameFileWithPrefix.Text & zDest
+                            ' The prefix goes before the file name: "OLD" and "/in/a.csv" give
+                            ' "/in/OLDa.csv".
+                            zDT = Strings.Left(zDest, InStrRev(zDest, "/")) & txtFTPDispRenameFileWithPrefix.Text & Mid(zDest, InStrRev(zDest, "/") + 1)
                             If FTP.Rename(zDest, zDT, zMsg, zIsSingleFile, True) Then
                                 zS = zS
                             End If
                         ElseIf optFTPDispRenameFileWithPrefixDT.Checked AndAlso Trim(txtFTPDispRenameFileWithPrefix.Text <> Nothing) Then
-                            ' No separator is added, so the prefix, the full path and the stamp
-                            ' run together.
-                            zDT = txtFTPDispRenameFileWithPrefix.Text & zDest & zDTNow
+                            ' No separator is added, so the prefix, the file name and the stamp
+                            ' run together in the file's folder: "/in/OLDa.csv20240115_093000".
+                            zDT = Strings.Left(zDest, InStrRev(zDest, "/")) & txtFTPDispRenameFileWithPrefix.Text & Mid(zDest, InStrRev(zDest, "/") + 1) & zDTNow
                             If FTP.Rename(zDest, zDT, zMsg, zIsSingleFile, True) Then
                                 zS = zS
                             End If
@@ -410,17 +409,19 @@ Partial Public Class frmFTPSettings
                                     End If
                                 ElseIf optFTPDispRenameFileWithPrefix.Checked AndAlso Trim(txtFTPDispRenameFileWithPrefix.Text <> Nothing) Then
                                     zDT = txtFTPDispRenameFileWithPrefix.Text & zWhatDT
+                                    zDest = Strings.Left(zDestNM, InStrRev(zDestNM, "/"))
                                     zCmd = "RENAME"
-                                    ' zDest is never assigned in this function, so the target is
-                                    ' the prefix plus the bare file name with no folder. "OLD_"
-                                    ' and "/in/a.csv" give "OLD_a.csv".
+                                    ' zDest holds the folder of the file, so the target is the
+                                    ' folder, the prefix and the bare file name. "OLD_" and
+                                    ' "/in/a.csv" give "/in/OLD_a.csv".
                                     If DoSFTP(zCmd, txtFTPURL.Text, txtFTPUser.Text, zMsg, zDestNM, "", zDest & zDT, Nothing, Nothing, True, False, True, False, "", pOutReason) Then
                                         zS = zS
                                     End If
                                 ElseIf optFTPDispRenameFileWithPrefixDT.Checked AndAlso Trim(txtFTPDispRenameFileWithPrefix.Text <> Nothing) Then
                                     ' The prefix, the bare name and the stamp run together with no
-                                    ' separator.
+                                    ' separator, in the file's folder (zDest).
                                     zDT = txtFTPDispRenameFileWithPrefix.Text & zWhatDT & zDTNow
+                                    zDest = Strings.Left(zDestNM, InStrRev(zDestNM, "/"))
                                     zCmd = "RENAME"
                                     If DoSFTP(zCmd, txtFTPURL.Text, txtFTPUser.Text, zMsg, zDestNM, "", zDest & zDT, Nothing, Nothing, True, False, True, False, "", pOutReason) Then
                                         zS = zS
