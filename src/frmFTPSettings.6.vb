@@ -134,12 +134,12 @@ Partial Public Class frmFTPSettings
 
                         ElseIf optFTPDispRenameFileWithPrefixDT.Checked AndAlso Trim(Me.txtFTPDispRenameFileWithPrefix.Text <> Nothing) Then
                             sAR = newFN.Split("/"c)
-                            outRenFile = Me.txtFTPDispRenameFileWithPrefix.Text & origFN
+                            outRenFile = Me.txtFTPDispRenameFileWithPrefix.Text & sAR.Last()
                             sAR2 = outRenFile.Split("."c) 'filename prefix
                             ' The stamp goes before the last dot only, so "x.tar.gz" becomes
-                            ' "x.tar_yyyyMMdd_HHmmss.gz". A name with no dot gives index -1,
-                            ' which throws and ends in the Catch block.
-                            sAR2(sAR2.Length - 2) = sAR2(sAR2.Length - 2) & "_" & todayDateTime
+                            ' "x.tar_yyyyMMdd_HHmmss.gz". A name with no dot gets the stamp
+                            ' at its end.
+                            sAR2(Math.Max(sAR2.Length - 2, 0)) = sAR2(Math.Max(sAR2.Length - 2, 0)) & "_" & todayDateTime
                             outRenameFileName = Join(sAR2, ".") 'keep original extension
                             sAR(sAR.Length - 1) = outRenameFileName
                             outRenFile = Join(sAR, "/")
@@ -156,9 +156,9 @@ Partial Public Class frmFTPSettings
 
             End If
 
-            ' Success counts at least one less than the entry count mean done. With 5 entries,
-            ' 4 successful dispositions return True.
-            done = (cnt >= myFilesAR.Length - 1)
+            ' "Don't" has nothing to do and is done. Otherwise success counts at least one less
+            ' than the entry count mean done. With 5 entries, 4 successful dispositions return True.
+            done = optFTPDispRenameFileDont.Checked OrElse (cnt >= myFilesAR.Length - 1)
             If Not done Then
                 pOutReason = "Not all files done " & cnt & " < " & myFilesAR.Length - 1
             End If
