@@ -48,11 +48,11 @@ Friend Class frmGettingHelp
         SSTab1.SelectedIndex = 0
 		lblMsg.Text = ""
         lblWorkingFolder.Text = "Double Click to explore Working Folder=" & ProdPath
-        ' Starts at 1, so the first tab is never hidden. "TAB " is matched in any case, but
+        ' Stops at 1, so the first tab is never hidden. "TAB " is matched in any case, but
         ' "Internal" only in this exact case.
-        For n As Short = 1 To SSTab1.TabPages.Count - 1
+        For n As Short = SSTab1.TabPages.Count - 1 To 1 Step -1
             If UCase(VB.Left(SSTab1.TabPages(n).Text, 4)) = "TAB " Or VB.Left(SSTab1.TabPages(n).Text, 8) = "Internal" Then
-                SSTab1.TabPages(n).Visible = False
+                SSTab1.TabPages.RemoveAt(n)
             End If
         Next
         Try
