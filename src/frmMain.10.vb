@@ -30,10 +30,11 @@ Partial Friend Class frmMain
         End If
 
         i = InStr(UCase(Temp), "(")
-        If i = 0 Then Exit Function
+        If i = 0 Then GoTo ExitFunction
         StartPos = 0
         If StartPos = 0 Then StartPos = i
         SPos = InStr(StartPos, Temp, ")")
+        If SPos = 0 Then GoTo ExitFunction
         ' Takes the text between the first "(" and the next ")". A tooltip "Import bills (Gold
         ' edition or better)" gives "Gold edition or better".
         TempL = Trim(Mid(Temp, StartPos + 1, SPos - StartPos - 1))
@@ -46,7 +47,8 @@ Partial Friend Class frmMain
         If i = 0 Then i = InStr(UCase(TempL), "EDITION OR BETTER")
         If i = 0 Then i = InStr(UCase(TempL), "ONLY")
         If i = 0 Then i = InStr(UCase(TempL), "OR BETTER")
-        If i = 0 Then i = InStr(i, TempL, " ")
+        If i = 0 Then i = InStr(TempL, " ")
+        If i = 0 Then GoTo ExitFunction
         ' Keeps only the upper-cased text before the phrase. In "Gold edition or better" the
         ' phrase starts at 6, so Left(..., 5) gives "GOLD".
         TempL = UCase(Trim(Strings.Left(TempL, i - 1)))
