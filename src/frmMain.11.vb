@@ -13,8 +13,8 @@ Partial Friend Class frmMain
 		On Error GoTo derr
 		Dim ErrOpened As Boolean = CommonM.ErrLogOpened
 		Dim wasTheErrFFN As String = CommonM.TheErrFFN
-		' The error log is closed first so another program can open it. Only the Notepad branch
-		' reopens it.
+		' The error log is closed first so another program can open it. It is reopened once the
+		' viewer has been started.
 		If CommonM.ErrLogOpened Then CloseErrLog()
 		Dim olds As String
 		If CommonM.TheErrFFN <> "" Then
@@ -22,15 +22,20 @@ Partial Friend Class frmMain
 			CommonM.sarCnt = UBound(CommonM.sAR)
 			' With no backslash in the log path there is nothing to prefix, and the menu does
 			' nothing.
-			If CommonM.sarCnt < 1 Then Exit Sub
+			If CommonM.sarCnt < 1 Then
+				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
+				Exit Sub
+			End If
 			CommonM.sAR(CommonM.sarCnt) = "~" & CommonM.sAR(CommonM.sarCnt)
 			olds = Join(CommonM.sAR, "\")
 			olds = CommonM.TheErrFn
 			If Not My.Computer.FileSystem.FileExists(CommonM.TheErrFFN) Then
 				MsgBox("Log file not found " & vbCrLf & CommonM.TheErrFFN)
+				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
 				Exit Sub
 			ElseIf FormSettings.optViewLogExcel.Checked Then
 				Call openSS(olds, WB, WS, "1", True, "O", Nothing, True, "")
+				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
 			ElseIf FormSettings.optViewLogNotePad.Checked Then
 				ef = "Notepad " & CommonM.TheErrFFN
 				Shell(ef, vbNormalFocus)
@@ -43,6 +48,9 @@ Partial Friend Class frmMain
 				' When neither viewer option is checked, the file opens with whatever program
 				' Windows associates with it.
 				retB = ShellExecute(0, vbNullString, TheErrFFN, Nothing, AaaTeXEXEPath, 1)
+				DoEvents()
+				Sleep(1000)
+				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
 				Exit Sub
 			End If
 			Exit Sub
@@ -334,6 +342,9 @@ FYI:
 			If My.Computer.FileSystem.FileExists(profPath & ProfNew & ".Apf") Then
 				MsgBox("Profile already exists for " & ProfNew) : Exit Try
 			End If
+			If My.Computer.FileSystem.FileExists(ProdPath & ProfNew & ".ini") Then
+				MsgBox("Profile Settings already exists for " & ProfNew) : Exit Try
+			End If
 
 			' The old entry leaves the combo before the new file is written. The new name is
 			' appended at the end of the list, not put back in the old position. MainComplete is
@@ -349,9 +360,10 @@ FYI:
 			oldIniFFN = CommonM.iniFFn
 			' From here on, the new .apf is already written and cboProfiles already lists the new
 			' name. If the settings file exists, Exit Try leaves the old .apf in place and
-			' CommonM.iniFFn pointing at the new path.
+			' CommonM.iniFFn is put back to the old path.
 			CommonM.iniFFn = ProdPath & ProfileName & ".ini"
 			If My.Computer.FileSystem.FileExists(CommonM.iniFFn) Then
+				CommonM.iniFFn = oldIniFFN
 				MsgBox("Profile Settings already exists for " & ProfNew) : Exit Try
 			End If
 
@@ -390,7 +402,11 @@ FYI:
 							Catch ex As Exception
 								Ern = Err.Number : Erd = ex.Message
 							End Try
-							lblMsg.Text = lblMsg.Text & " ini deleted"
+							If Ern <> 0 OrElse Erd <> "" Then
+								lblMsg.Text = lblMsg.Text & " ini not deleted " & Ern & " " & Erd
+							Else
+								lblMsg.Text = lblMsg.Text & " ini deleted"
+							End If
 							WriteLog(lblMsg.Text, False, False, "", "", "", "", "", "", "added", "")
 						End If
 					End If
