@@ -84,7 +84,7 @@ Partial Friend Class frmMain
                             Catch exIni As Exception
                                 Ern = Err.Number : Erd = exIni.Message
                             End Try
-                            lblMsg.Text = lblMsg.Text & " ini deleted"
+                            If Ern <> 0 Then lblMsg.Text = lblMsg.Text & " ini not deleted " & Ern & " " & Erd Else lblMsg.Text = lblMsg.Text & " ini deleted"
                             lblMsgSave = lblMsg.Text : isLogging = False : logMessage = "" : sMsg = ""
                             WriteLog(lblMsgSave, False, False, "", "", "", logMessage, sMsg, sMsg, "added", logMessage)
                             lblMsg.Text = lblMsgSave
@@ -261,9 +261,9 @@ exitp:
                     If CBO.Text <> "" Then
                         myCN = myCN & CBO.Text & "1" & mySplit
                         CBOIndex = GetIndex(CBO)
-                        ' The order index comes from the combo's control-array position, which
-                        ' must fall within Myorder1 (0 to 3).
-                        If FormSettings.chkSortDesc(CBOIndex).Checked Then Myorder1(CBOIndex) = Excel.XlSortOrder.xlDescending
+                        ' The checkbox comes from the combo's control-array position, which
+                        ' must fall within Myorder1 (0 to 3); the order index is the key's position in myCN.
+                        If FormSettings.chkSortDesc(CBOIndex).Checked Then Myorder1(UBound(Split(myCN, mySplit)) - 1) = Excel.XlSortOrder.xlDescending
                     End If
                 Next
                 ' Drop the trailing separator, so "B1:D1:" becomes "B1:D1".
