@@ -143,7 +143,7 @@ Partial Friend Class frmMain
 			'******************************************************** begin  add recpts
 			Dim TxnTypeFilters(1) As ENTxnTypeFilter
 			TxnTypeFilters(0) = ENTxnTypeFilter.ettfInvoice
-			TxnTypeFilters(1) = ENTxnTypeFilter.ettfSalesOrder
+			TxnTypeFilters(1) = ENTxnTypeFilter.ettfSalesReceipt
 
 			FullTxnID = pCMTxnID
 
@@ -164,7 +164,7 @@ Partial Friend Class frmMain
 				' decides the type. A type starting with "I" is an invoice, and anything else is
 				' treated as a sales receipt. Item(1) is used because Collection is 1-based, and
 				' further matches are ignored.
-				If Not qbCommon.TransactionQuerySub(TheName, FullRefNo, True, "", "", True, "", "", "", "", "", "", "", "", "", "", TxnTypeFilters, ReturnListLinked, Nothing, Nothing, True, "", "") Then
+				If Not qbCommon.TransactionQuerySub(AName, FullRefNo, True, "", "", True, "", "", "", "", "", "", "", "", "", "", TxnTypeFilters, ReturnListLinked, Nothing, Nothing, True, "", "") Then
 					pOutReason = "Ref No not found in transactions "
 					GoTo Skip_All
 				Else
@@ -201,6 +201,7 @@ Partial Friend Class frmMain
 
 				Else
 					pOutReason = "Refno not found " & FullRefNo
+					GoTo Skip_All
 				End If
 
 				RetDate = InvoiceRet
@@ -210,7 +211,7 @@ Partial Friend Class frmMain
 				InvoiceRet.BalanceRemaining.GetValue()
 				GoodPayMeth = InvoiceRet.IsPaid.GetValue
 
-			ElseIf pBaseTypeIorSRStr.ToUpper.StartsWith("SALES R") Or pBaseTypeIorSRStr.ToUpper.StartsWith("SALESR") Then
+			ElseIf pBaseTypeIorSRStr.ToUpper = "SR" Or pBaseTypeIorSRStr.ToUpper.StartsWith("SALES R") Or pBaseTypeIorSRStr.ToUpper.StartsWith("SALESR") Then
 				InvoiceRefund = "SR"
 
 				If qbCommon.SalesReceiptQuerySub(AName, FullRefNo, True, "", FullTxnID, True, "", "", "", "", "", "", "", "", Nothing, Nothing, Nothing, "", TheSalesReceipt, "") = False Then
@@ -342,6 +343,7 @@ Partial Friend Class frmMain
 
 				If GoodCrMemo = False Then
 					InCntWorkedPosted = InCntWorkedPosted 'this is a harmless place to stop opsps
+					GoTo Skip_All
 				End If
 				If optCreditMemoRefundCheck.Checked = False Then
 					InCntWorkedPosted = InCntWorkedPosted 'this is a harmless place to stop opsps
@@ -387,9 +389,14 @@ Partial Friend Class frmMain
 							GoTo Skip_All
 						End If
 
+					Else
+						pOutReason = "Failed to Add Refund check "
+						GoTo Skip_All
 					End If
 				Else
 					InCntWorkedPosted = InCntWorkedPosted 'this is a harmless place to stop opsps
+					pOutReason = "Failed to Add Refund check "
+					GoTo Skip_All
 				End If
 
 			Else
@@ -600,7 +607,7 @@ These_Might_Be_CreditMemos:
 									' The raw reason is rewritten only when both the code and its
 									' message text appear. Any other error keeps the reason as
 									' returned.
-									If pOutReason.Contains("3120") And pOutReason.Contains("specified In the request cannot be found.") Then
+									If pOutReason.Contains("3120") And pOutReason.Contains("specified in the request cannot be found.") Then
 										pOutReason = "Invoice may have already been paid. Amount (" & FullAmt & ") - " & pOutReason
 									ElseIf pOutReason.Contains("3210") And pOutReason.Contains("You cannot pay more than the amount due") Then
 										pOutReason = "Credit amount (" & FullAmt & ") > Invoice open amount - " & pOutReason

@@ -340,6 +340,7 @@ Namespace Interop.QBFC16
     Public Enum ENTxnTypeFilter
         ettfInvoice = 0
         ettfSalesOrder = 1
+        ettfSalesReceipt = 10
         ttfAll = 2
         ttfBill = 3
         ttfCheck = 4
