@@ -155,6 +155,7 @@ Partial Friend Class frmMain
         Dim Env, Brief As String
         Dim LeftEnd As String
         Dim ItemQBInvtTypeDefault As ENReportPostingStatusFilter
+        Dim SheetNameSuffix As String = ""
 
         Try
 
@@ -243,7 +244,7 @@ Partial Friend Class frmMain
 
             If ssOpened AndAlso Not WS Is Nothing Then
                 Try
-                    ItemQBInvtTypeDefault = CInt(" Sheet " & WS.Name)
+                    SheetNameSuffix = " Sheet " & WS.Name
                 Catch ex As Exception
                 End Try
             End If
@@ -351,7 +352,7 @@ DispDone:
                 lblMsg.Text = lblMsg.Text & " Complete file=" & filInput.Text & Brief
             Else
                 Try
-                    If ssOpened AndAlso Not WS Is Nothing Then Brief = Brief & CInt(ItemQBInvtTypeDefault)
+                    Brief = Brief & SheetNameSuffix
                 Catch ex As Exception
                 End Try
                 lblMsg.Text = "Complete for file=" & filInput.Text & Brief & " Rows=" & CStr(Row)
