@@ -110,7 +110,7 @@ Partial Friend Class frmMain
             ElseIf cboCol(51).Text <> "" Then
                 If chkConsolidatedInputNO.Checked Then
                     sTmp = "Multi-Transaction is mutually exclusive with Consolidated Input No (unchecked) set on the Settings,..Specials Tab "
-                    CommonM.DoErrorsNoReturn(sTmp, sTmp, "", MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                    CommonM.DoErrorsNoReturn(sTmp, sTmp, "", MsgBoxStyle.OkOnly, 7, False, False, True, False, Nothing)
                     SSTab1.SelectedTab = TabSettings
                     TabControlSettings.SelectedTab = TabSettingsSpecial
                     chkConsolidatedInputNO.Focus()
@@ -205,7 +205,7 @@ Partial Friend Class frmMain
             CommonM.sAR3 = Split(frm.txtDispMoveToFolder.Text, "\")
             CommonM.sar3Cnt = CShort(UBound(CommonM.sAR3))
             If CommonM.sar3Cnt < 0 Then
-            ElseIf CommonM.sar3Cnt = 0 Then
+            ElseIf CommonM.sar3Cnt = 0 AndAlso CommonM.sAR3(0) <> "" Then
                 sMoveFolder = OSCommon.DataPath & CommonM.sAR3(0)
             Else
                 sMoveFolder = frm.txtDispMoveToFolder.Text
@@ -309,11 +309,11 @@ Partial Friend Class frmMain
             End If
             If CommonM.thisPV >= 7 AndAlso aTransImporterM.FormSettings.cboItemIfNotFound.Text <> "" Then
                 aTransImporterM.FormSettings.cboItemIfNotFound.Text = Trim(aTransImporterM.FormSettings.cboItemIfNotFound.Text)
-                iNdx = qbCommon.GetThisItemNdx(aTransImporterM.FormSettings.cboItemIfNotFound.Text, CStr(lstOptSettings.GetItemChecked(16)), True, True, Nothing, False, "", True, Nothing, pOutReason)
+                iNdx = qbCommon.GetThisItemNdx(aTransImporterM.FormSettings.cboItemIfNotFound.Text, "", True, True, Nothing, lstOptSettings.GetItemChecked(16), "", True, Nothing, pOutReason)
                 If iNdx < 0 Then
                     pOutReason = "Item if not found was not found QuickBooks " & aTransImporterM.FormSettings.cboItemIfNotFound.Text & " from the Xtra Settings, Items tab"
                     lblMsg.Text = pOutReason
-                    CommonM.DoErrorsNoReturn(lblMsg.Text, "ERROR" & vbTab & vbTab & aTransImporterM.FormSettings.cboItemIfBlank.Text & vbTab & lblMsg.Text, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                    CommonM.DoErrorsNoReturn(lblMsg.Text, "ERROR" & vbTab & vbTab & aTransImporterM.FormSettings.cboItemIfNotFound.Text & vbTab & lblMsg.Text, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                     Exit Try
                 End If
                 aTransImporterM.ItemNotFoundXNdx = iNdx
