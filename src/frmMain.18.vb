@@ -1029,7 +1029,10 @@ VendorDone:
                                     ' exit. Otherwise the stream is closed by the shared
                                     ' cleanup.
                                     If Not InputTextStream Is Nothing Then
-                                        If retB = 2 Then InputTextStream.Close()
+                                        If retB = 2 Then
+                                            InputTextStream.Close()
+                                            InputTextStream = Nothing
+                                        End If
                                     End If
                                     GoTo ProcInExit
                                 Else
@@ -1161,7 +1164,10 @@ NxtRow:
                             If Len(RequestMsgSet.ToXMLString) > MinReqSize Then
 
                                 If Not GetCustTaxInfoAndSetTransTaxItem(TheName, TrnsAdd, "", "") Then
-                                    If retB = 2 Then WhereAT = "PI, Failure after tax "
+                                    If retB = 2 Then
+                                        WhereAT = "PI, Failure after tax "
+                                        GoTo ProcInExit
+                                    End If
                                 End If
 
                                 ProcessInput = qbDoRequest("Item Assmb", False, Nothing, Nothing, True, True, Nothing, False, Nothing, Nothing, Nothing, False, "", "")
@@ -1521,19 +1527,28 @@ ProcInExit:
             sReturnStatus = "Stopped/Canceled"
             If Not FileNameMarkDone(InputFFn, sReturnStatus, lblMsg.Text, QBCompanyName, pOutReason) Then
                 If retB = 2 Then
-                    GoTo ProcInExit
+                    GoTo ProcInDone
                 End If
             End If
             If Not WriteDoneArray(Date.MinValue, "OLD", CInt(Val(FormSettingsBase.cboFileNameDoneDays.Text)), False, False, pOutReason) Then
                 If retB = 2 Then
-                    GoTo ProcInExit
+                    GoTo ProcInDone
                 End If
             End If
         End If
 
+ProcInDone:
         ' The spreadsheet is closed and the controls re-enabled on every exit, including
         ' Cancel and exceptions.
         closeSS()
+        If Not (InputTextStream Is Nothing) Then
+            InputTextStream.Close()
+            InputTextStream = Nothing
+        End If
+        If iFnoRedo <> 0 Then
+            FileClose(iFnoRedo)
+            iFnoRedo = 0
+        End If
         SetCtls(True, "")
     End Function
 
