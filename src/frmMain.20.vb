@@ -94,7 +94,7 @@ Partial Friend Class frmMain
             ' next line.
             Flds = VB6CopyArray(nxtFlds)
             If FormSettingsBase.chkDontReadAll.Checked AndAlso (pTS Is Nothing) Then
-                If bEOF Then Exit Function
+                If bEOF Then retB = 2 : Exit Function
                 ' At the first end of input the buffered last row is still returned, with an empty
                 ' look-ahead. The second call at the end stops.
                 bEOF = True
@@ -256,6 +256,7 @@ GetColNoFromCBONGErr:
             Resume
         End If
         DoErrorsNoReturnStdCancel(Msg, "CRITICAL" & vbTab & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, 1, False, Nothing)
+        Return -1
 
     End Function
 
