@@ -96,11 +96,10 @@ Partial Friend Class frmMain
             UsedRowsInt = WS.UsedRange.Rows.Count + RowStart
             UsedColsSht = WS.UsedRange.Columns.Count
             TotalStr = WS.UsedRange.Address
-            ' The first letter of the used-range address is the first used column, so the count is
+            ' The leading letters of the used-range address are the first used column, so the count is
             ' shifted to give the last used column index. "$C$2:$H$40" gives 6 columns + 3 - 1 =
-            ' 8. Only one character is read, which holds while the used range starts within A to
-            ' Z.
-            sCboCol = Mid(Replace(TotalStr, "$", ""), 1, 1)
+            ' 8.
+            sCboCol = Split(Replace(TotalStr, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
             UsedColsSht = UsedColsSht + Col2IntANew(sCboCol, Nothing, "", "") - 1
             ' UsedColsSht indexes ColNames when each row's range address is built, so it is capped
             ' to that array.
@@ -114,7 +113,7 @@ Partial Friend Class frmMain
                 ' retB holds the answer from the last prompt.
                 If retB = System.Windows.Forms.DialogResult.Cancel Then    'Special constant chosen
                     DoInventoryStuff = False
-                    Exit Function
+                    GoTo Do_InventoryStuffExit
                 Else
                     'ignore
                 End If
@@ -158,7 +157,7 @@ Partial Friend Class frmMain
                             ' columns.
                             If retB = System.Windows.Forms.DialogResult.Cancel Then    'Special constant chosen
                                 DoInventoryStuff = False
-                                Exit Function
+                                GoTo Do_InventoryStuffExit
                             End If
                         End If
                     End If
@@ -227,7 +226,7 @@ Partial Friend Class frmMain
                                     If retB = System.Windows.Forms.DialogResult.Cancel Then    'Special constant chosen
                                         pOutReason = Msg
                                         DoInventoryStuff = False
-                                        Exit Function
+                                        GoTo Do_InventoryStuffExit
                                     ElseIf retB = System.Windows.Forms.DialogResult.Yes Then    'Special constant chosen
                                         TheDlm = vbTab 'assume tab but still a csv file
                                     End If
@@ -357,7 +356,7 @@ Partial Friend Class frmMain
                                         If retB = System.Windows.Forms.DialogResult.Cancel Then 'Special constant chosen
                                             pOutReason = Msg
                                             DoInventoryStuff = False
-                                            Exit Function
+                                            GoTo Do_InventoryStuffExit
                                         ElseIf retB = System.Windows.Forms.DialogResult.Yes Then    'Special constant chosen
                                             TheDlm = vbTab 'assume tab but still a csv file but still a csv file
                                         End If
@@ -621,10 +620,13 @@ Partial Friend Class frmMain
                     If chkInventoryTransfer.Checked Then
                         TrnsLineQty = QtyStr
                         ' A transfer needs both a from site and a to site. A row missing either
-                        ' ends the whole run whatever button is pressed.
+                        ' is skipped on Yes and otherwise ends the whole run.
                         If invItemSiteFld = "" OrElse transItemSiteFld = "" Then
                             Msg = "A from and to location is required for Transfer Inventory row=" & CStr(InCntWorkingOn)
                             DoErrorsNoReturnCancel(Msg, Msg & vbTab & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, Nothing)
+                            If retB = System.Windows.Forms.DialogResult.Yes Then
+                                GoTo NextRow
+                            End If
                             GoTo Do_InventoryStuffExit
                         ElseIf invItemSiteFld = "" Then
                             Msg = "A from location is required for Transfer Inventory"
@@ -864,6 +866,7 @@ UseAdjLine:
                     If LineAddedOk Then
                         Call DoWriteLog("", "", "", "", "TRNS", "", CType(qbCommon.Response.Detail, Object), "Added", "")
                         TheCountsAR(4) += ResponseList.Count
+                        LineAddedOk = False
                     End If
                     LastWasNSOBol = False
                     ' Skipping the order discards every queued line in both request sets.
@@ -960,7 +963,7 @@ NextRow:
 Do_InventoryStuffDone:
 
             ' Only normal completion, or a failed final send without Cancel, reaches this close.
-            ' Cancel and error exits skip it.
+            ' Cancel, stop and error exits close it at the exit label.
             ExcelStuffM.closeSS()
             lblMsg.Text = "Inventory Adjustments Complete Cnt=" & VB6.Format(TheCountsAR(4), "#,##0") & ", Errs=" & VB6.Format(TheCountsAR(0), "0") & ", warnings=" & VB6.Format(TheCountsAR(1), "0")
             aLogMsg = "Do Inventory Stuff Exit " & CStr(DoInventoryStuff) & " " & pOutReason & " lblmsg=" & lblMsg.Text
@@ -969,6 +972,14 @@ Do_InventoryStuffDone:
             DoInventoryStuff = True
         End If
 Do_InventoryStuffExit:
+        On Error Resume Next
+        If InputTextStream IsNot Nothing Then
+            InputTextStream.Close()
+            InputTextStream = Nothing
+        End If
+        If DoingXLS AndAlso Not DoInventoryStuff Then
+            ExcelStuffM.closeSS()
+        End If
         Exit Function
 
 ' Err is copied first so later calls cannot reset it. In testing, Stop then Resume retries the
