@@ -131,7 +131,7 @@ Partial Friend Class frmMain
                     If qbCommon.ThisOtherNameNdx <> RowCnt Then
                         OutReason = "INFO" & vbTab & InCntWorkingOn & vbTab & AcctNo &
                     vbTab & "Multiple OtherName accounts numbers found. Using the first." &
-                    " AcctNo=" & AcctNo & " name=" & Nm & " Ndx=" & qbCommon.ThisEmployeeNdx & "/" & RowCnt
+                    " AcctNo=" & AcctNo & " name=" & Nm & " Ndx=" & qbCommon.ThisOtherNameNdx & "/" & RowCnt
                         Call WriteLog(OutReason, False, False, "", "", "", "", "", "", "added", "")
                     End If
                 End If
@@ -196,7 +196,7 @@ Partial Friend Class frmMain
                     Nm = Trim(Nm)
                 End If
 
-                If AcctNo = "" AndAlso AcctNo <> "" Then
+                If Nm = "" AndAlso AcctNo <> "" Then
                     qbCommon.ThisEmployeeNdx = qbCommon.GetEmployeeNdx("", False, True, Nothing, "", "", "", Nm, AcctNo, RowCnt, pOutReason)
                     If qbCommon.ThisEmployeeNdx <> RowCnt Then
                         OutReason = "INFO" & vbTab & InCntWorkingOn & vbTab & AcctNo &
@@ -212,7 +212,7 @@ Partial Friend Class frmMain
                         If qbCommon.ThisOtherNameNdx <> RowCnt Then
                             OutReason = "INFO" & vbTab & InCntWorkingOn & vbTab & AcctNo &
                         vbTab & "Multiple OtherName accounts numbers found. Using the first." &
-                        " AcctNo=" & AcctNo & " name=" & Nm & " Ndx=" & qbCommon.ThisEmployeeNdx & "/" & RowCnt
+                        " AcctNo=" & AcctNo & " name=" & Nm & " Ndx=" & qbCommon.ThisOtherNameNdx & "/" & RowCnt
                             Call WriteLog(OutReason, False, False, "", "", "", "", "", "", "added", "")
                         End If
                     End If
@@ -224,7 +224,7 @@ Partial Friend Class frmMain
                         If qbCommon.ThisVendorNdx <> RowCnt Then
                             OutReason = "INFO" & vbTab & InCntWorkingOn & vbTab & AcctNo &
                         vbTab & "Multiple vendor accounts numbers found. Using the first." &
-                        " AcctNo=" & AcctNo & " name=" & Nm & " Ndx=" & qbCommon.ThisEmployeeNdx & "/" & RowCnt
+                        " AcctNo=" & AcctNo & " name=" & Nm & " Ndx=" & qbCommon.ThisVendorNdx & "/" & RowCnt
                             Call WriteLog(OutReason, False, False, "", "", "", "", "", "", "added", "")
                         End If
                     End If
@@ -331,8 +331,8 @@ Partial Friend Class frmMain
                         If ValDecSymFun(Qty, "") = 0 Then
                             OutReason = "Do Time Tracking - Skipping blank/zero Qty  name=" & Nm & " Record#=" & InCntWorkingOn & ", Item=" & qbCommon.Item & "/" & ItemDesc & " row=" & InCntWorkingOn
                             CommonM.fnDebug(OutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
-                            Call fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
-                            RetMsg &= Msg & vbNewLine
+                            Call fnDebug(OutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
+                            RetMsg &= OutReason & vbNewLine
                             ' A zero Qty under option 2 skips only this item.
                             Continue For
                         End If
@@ -407,7 +407,7 @@ Partial Friend Class frmMain
                         ' Input with four or more parts is not padded.
                         ReDim Preserve TimeArray(3)
                     End If
-                    If sLen <> 0 AndAlso Qty <> "" Then
+                    If Qty <> "" Then
                         If InStr(Qty, ".") > 0 Then
                             Dim DecFlds As Double
                             Dim HrMinFlds As String
@@ -423,8 +423,8 @@ Partial Friend Class frmMain
                             TimeArray(2) = "0"
                         End If
 
-                        ' Slot 3 is set only when sLen is not 0, so a whole number of hours such
-                        ' as "-8" does not store the flag. The Boolean goes into an Int16, so True
+                        ' Slot 3 is set whenever Qty is not empty, so a whole number of hours such
+                        ' as "-8" also stores the flag. The Boolean goes into an Int16, so True
                         ' is stored as -1 by the VB conversion.
                         TimeArray(3) = NegTimeFlg
                         sLen = sLen
