@@ -111,9 +111,9 @@ Partial Friend Class frmMain
 			UsedColsSht = CShort(WS.UsedRange.Columns.Count)
 			Dim WholeRange As String
 			WholeRange = WS.UsedRange.Address
-			' This is the first character of the used-range address with "$" removed, e.g.
+			' These are the leading letters of the used-range address with "$" removed, e.g.
 			' "$C$3:$H$50" gives "C".
-			t = VB.Mid(VB.Replace(WholeRange, "$", ""), 1, 1) 'gets first column letter
+			t = VB.Split(VB.Replace(WholeRange, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray()) 'gets first column letters
 			
 			' Turns the column count into the last used column number: 6 columns starting at C (3)
 			' give 6 + 3 - 1 = 8.
@@ -371,7 +371,7 @@ BypassSort:
                         sCellContents = ""
                         fnDebug("Do JE Stuff B EOF ", 5, False, True, True, False, False, False, 2000000, 0, "")
                         Exit For
-                    ElseIf InputTextStream.AtEndOfLine Then
+                    ElseIf InputTextStream.AtEndOfStream Then
                         fnDebug("Do JE Stuff EOF ", 5, False, True, True, False, False, False, 2000000, 0, "")
                         InputTextStream.Close()
                         InputTextStream = Nothing
@@ -423,7 +423,7 @@ BypassSort:
             
             If DoingXLS Then
 				If lstOptSettings.GetItemChecked(8) OrElse (Chks(16).Checked AndAlso thisPV >= 5) Then
-					B = WS.Rows(Row).Hidden
+					B = Row > 1 AndAlso WS.Rows(Row - 1).Hidden
 					
 					If B Then
 						fnDebug("Skipping Hidden Row " & Row, 5, False, True, True, False, False, False, 2000000, 0, "")
@@ -464,6 +464,7 @@ BypassSort:
             GetIfThereEither(NxtRefNo, 36, False, Nothing, nxtFlds, False, False, "", 0, True, -4, "", "")
             If cboCol(67).Text <> "" Then
                 GetIfThereEither(NxtBreakData, 67, False, Nothing, nxtFlds, False, False, "", 0, True, -4, "", "")
+                GetIfThereEither(ThisBreakData, 67, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
             End If
             
             Saves = Join(Flds, vbTab)
@@ -675,7 +676,7 @@ BypassSort:
             ' A non-numeric Amount1 skips the whole entry, and retB = 2 cancels the import.
             ' Amount2 uses a prompt without Cancel and always skips.
             If Len(S1) > 0 AndAlso Not IsNumeric(S1) Then
-                Msg = "Amount1 (" & S1 & ") is invalid Cell " & cboCol(52).Text & InCntWorkingOn - 1
+                Msg = "Amount1 (" & S1 & ") is invalid Cell " & cboCol(52).Text & InCntWorkingOn
 
                 DoErrorsNoReturnCancelStop(Msg, "ERROR" & vbTab & InCntWorkingOn - 1 & vbTab & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
 
@@ -686,7 +687,7 @@ BypassSort:
                 bSkipOrder = True
                 
             ElseIf Len(Amt2Str) > 0 AndAlso Not IsNumeric(Amt2Str) Then
-                Msg = "Amount2 is invalid Cell " & cboCol(48).Text & InCntWorkingOn - 1
+                Msg = "Amount2 is invalid Cell " & cboCol(48).Text & InCntWorkingOn
                 
                 DoErrorsNoReturn(Msg, "ERROR" & vbTab & InCntWorkingOn - 1 & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
 
@@ -816,7 +817,9 @@ BypassSort:
                         DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & Row & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
 
                         bSkipOrder = True
-                        GoTo DoJEStuffExit
+                        If retB = 2 Then
+                            GoTo DoJEStuffExit
+                        End If
                     End If
 
 chkifanyline: 
@@ -857,6 +860,8 @@ chkifanyline:
                     
                 End If
 
+            End If
+
                 bDoHdr = False
 
                 If bStop Then
@@ -867,12 +872,11 @@ chkifanyline:
                     GoTo DoJEStuffExit
                 End If
             
-                ' Multi-company editions (thisPV 9 and up) reopen QuickBooks when the next row's
-                ' company differs, and didnewqbmulti then forces the entry to end.
+                ' Multi-company editions (thisPV 9 and up) set didnewqbmulti when the next row's
+                ' company differs, which forces the entry to end and reopens QuickBooks after it.
                 If thisPV >= 9 Then
                     If UCase(TheQBCompanyRaw) <> UCase(nxtQBCompanyRaw) Then
                         
-                        Call DoCloseThenOpenQB(nxtQBCompany, "")
                         didnewqbmulti = True
                     End If
                 End If
@@ -926,6 +930,8 @@ chkifanyline:
                                 GoTo DoJEStuffExit
                             Else
                                 If ChksARs(8).Checked Then WriteRedo()
+                                RequestMsgSet.ClearRequests()
+                                iLineCntThisOrder = 0
                             End If
                         Else
 
@@ -968,9 +974,12 @@ chkifanyline:
                     SkipSPLs = False
                     saveNdx = 0
                     ReDim saveAR(saveNdx + 20)
+                    If didnewqbmulti Then
+                        Call DoCloseThenOpenQB(nxtQBCompany, "")
+                        didnewqbmulti = False
+                    End If
                     
                 End If
-            End If
 LastRow: 
 		
 	        ' Counts every loop pass, including blank and skipped rows. Reaching the limit leaves
@@ -1072,6 +1081,10 @@ LastRow:
         End Try
 
 DoJEStuffExit:
+        If (Not InputTextStream Is Nothing) Then
+            InputTextStream.Close()
+            InputTextStream = Nothing
+        End If
         fnDebug("Do JE Stuff Exit " & CStr(DoJEStuff) & " " & pOutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
 
     End Function
