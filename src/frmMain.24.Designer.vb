@@ -207,7 +207,7 @@ Partial Class frmMain
 		Me._cboTrnsType_15.Name = "_cboTrnsType_15"
 		Me._cboTrnsType_15.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me._cboTrnsType_15.Size = New System.Drawing.Size(105, 22)
-		Me._cboTrnsType_15.TabIndex = 232
+		Me._cboTrnsType_15.TabIndex = 238
 		Me._cboTrnsType_15.Tag = "cboTrnsType"
 		Me._cboTrnsTypeCol_0.BackColor = System.Drawing.SystemColors.Window
 		Me._cboTrnsTypeCol_0.Cursor = System.Windows.Forms.Cursors.Default
