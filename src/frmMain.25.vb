@@ -78,10 +78,10 @@ Partial Friend Class frmMain
 			UsedRowsInt = WS.UsedRange.Rows.Count + RowStart
 			UsedColsSht = WS.UsedRange.Columns.Count
 			s = WS.UsedRange.Address
-			' Only the first character of the used range address is taken as the first used
+			' The column letters of the used range address are taken as the first used
 			' column. For example, $C$1:$F$20 with 4 columns gives 4 + 3 - 1 = 6, so the count
 			' starts from column A.
-			UsedLastColStr = Mid(Replace(s, "$", ""), 1, 1)
+			UsedLastColStr = Split(Replace(s, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
 			UsedColsSht = UsedColsSht + Col2IntANew(UsedLastColStr, Nothing, "", "") - 1
 			' ColNames is indexed by UsedColsSht below, so the count must stay within its bounds.
 			If UsedColsSht > UBound(ColNames) Then UsedColsSht = CShort(UBound(ColNames))
@@ -215,7 +215,7 @@ DoSortXLSSkipped:
 					If bEOF Then Exit For
 					bEOF = True
 					ReDim nxtFlds(UBound(Flds))
-				ElseIf InputTextStream.AtEndOfLine = False Then
+				ElseIf InputTextStream.AtEndOfStream = False Then
 					s = InputTextStream.ReadLine
 					If s <> "" Then
 						If FExt = "csv" Then
@@ -240,7 +240,7 @@ DoSortXLSSkipped:
 					InCntWorkingOn = InCnt - 1
 					s = Join(Flds, vbTab)
 					WhereAT = "DSS -  txt rows " & CStr(InCntWorkingOn)
-				ElseIf InputTextStream Is Nothing = False AndAlso InputTextStream.AtEndOfLine Then
+				ElseIf InputTextStream Is Nothing = False AndAlso InputTextStream.AtEndOfStream Then
 					If bEOF Then Exit For
 					bEOF = True
 					ReDim nxtFlds(UBound(Flds))
@@ -254,8 +254,9 @@ DoSortXLSSkipped:
 				End If
 			End If
 
-			' A row is blank if it has fewer than 5 characters or starts with 5 delimiters.
-			If Len(s) < 5 OrElse VB.Left(s, 5) = New String(CChar(TheDlm), 5) Then
+			' A row is blank if it has fewer than 5 characters, starts with 5 delimiters, or holds
+			' only tabs (every field empty).
+			If Len(s) < 5 OrElse VB.Left(s, 5) = New String(CChar(TheDlm), 5) OrElse Replace(s, vbTab, "") = "" Then
 				bRows = bRows + 1
 				' A non-numeric limit raises error 13, which is handled in ErrHandler.
 				If bRows > CDbl(txtMaxBlankRows.Text) Then
@@ -378,6 +379,10 @@ DoneItOK:
 DoneIt2:
 		CreditCardCreditAdd = Nothing
 		CreditCardChargeAdd = Nothing
+		If InputTextStream IsNot Nothing Then
+			InputTextStream.Close()
+			InputTextStream = Nothing
+		End If
 		fnDebug("Do Credit Card Stuff Exit " & CStr(DoCreditCardStuff) & " " & pOutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
 		Exit Function
 
@@ -406,6 +411,10 @@ ErrHandler:
 		Msg = "the program had an error trying to do a CreditCard trans " & vbCrLf & Msg
 		Msg = Msg & vbCrLf & "row=" & CStr(InCntWorkingOn)
 		DoErrorsNoReturn(Msg, "ERROR" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+		If InputTextStream IsNot Nothing Then
+			InputTextStream.Close()
+			InputTextStream = Nothing
+		End If
 	End Function
 
 End Class
