@@ -214,7 +214,7 @@ Partial Friend Class frmMain
 			End If
 SkipQtyTest:
 
-			GetIfThereEither(ClassCreditCardLine, 70 + iIAB, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
+			GetIfThereEither(ClassCreditCardLine, 70, False, Nothing, Nothing, False, False, "", iIAB, True, -4, "", "")
 			If FormSettings.lstOptLookupRep.GetItemChecked(1) Then ClassCreditCardLine = MakeReplace(ClassCreditCardLine, RepLineClassFndAR, RepLineClassAR, RepLCNdx, Nothing, "", False, Nothing, False, "", -4, False, "")
 			L3 = GetClassNdx(ClassCreditCardLine)
 			If L3 > -1 Then
@@ -413,7 +413,7 @@ SkipPart:
 skipadd:
 			sMarkUP = ""
 			If Len(cboCol(6).Text) > 0 Then
-				GetIfThereEither(sMarkUP, 0, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
+				GetIfThereEither(sMarkUP, 6, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
 			End If
 			If Len(sMarkUP) > 0 Then
 				twL2 = sMarkUP
@@ -583,7 +583,7 @@ skipadd:
 						QBTag = "CreditCardCreditAddRs"
 						dAmt = ValDecSymFun(LineAmtStr, "")
 						DoCreditCardTrans = CreditCardCreditLineAddSub(CStr(-CDbl(dAmt.ToString(FormatAmt))), CStr(-CDbl(D.ToString(FormatAmt))), Accnt, Item, QtyStr, Desc, CustomerNm, ClassCreditCardLine, Memo, "", "", "", sDate, "", "", C1, "")
-						aIAdd = CreditCardChargeAdd
+						aIAdd = CreditCardCreditAdd
 					Else
 						DoCreditCardTrans = CreditCardChargeLineAddSub(LineAmtStr, CostStr, Accnt, Item, QtyStr, Desc, CustomerNm, ClassCreditCardLine, Memo, "", "", "", sDate, "", C1, "")
 						aIAdd = CreditCardChargeAdd
