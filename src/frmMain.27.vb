@@ -101,7 +101,7 @@ Partial Friend Class frmMain
                             End If
                         Else
                             ' The payment is tied to this invoice by its TxnID.
-                            If Not qbCommon.ReceivePaymentAddSub(aTransImporterM.TheName, PayName, aTransImporterM.TheDate, aTransImporterM.TheRefNo, Format(AppliedAmt, "0.00"), InvoiceBalance, "", "", False, _
+                            If Not qbCommon.ReceivePaymentAddSub(aTransImporterM.TheName, PayName, aTransImporterM.TheDate, OSCheckNum, Format(AppliedAmt, "0.00"), InvoiceBalance, "", "", False, _
                                                         False, "BYTXNID", RetTxnID, True, True, PayAccount, Nothing, True, pOutReason) Then
                                 GoTo Display
                             End If
