@@ -71,7 +71,7 @@ Partial Friend Class frmMain
                     If tmpH = UCase(itemname) Then
                         WhereAT = "DTPLE, PLR match " & cntr & " name=" & itemname
                         ' The four lists are filled together, so one index reads the same level
-                        ' from each; the second loop reads them by offset from the start column.
+                        ' from each; the second loop finds the index by header name, or uses the first entry.
                         aTransImporterM.PriceLevel4FileNameLO.Add(nam)
                         aTransImporterM.PriceLevel4FileListIdLO.Add(PriceLevelRet.ListID.GetValue)
                         aTransImporterM.PriceLevel4FileEditSequenceLO.Add(PriceLevelRet.EditSequence.GetValue)
@@ -117,13 +117,13 @@ Partial Friend Class frmMain
         Dim last As String = ""
         Dim lastlistid As String = ""
         Dim p As Integer
+        Dim mapIdx As Integer
         WhereAT = "DTPLE, b4 2nd loop " & i
         Dim Endcolnamed As Integer
-        ' Header mode may run to the end of the row; the combo mode runs past the start column
-        ' only when stop-at-blank is checked.
+        ' Header mode may run to the end of the row; the combo mode reads the start column only.
         Endcolnamed = 9999
         If chkPLNamesInHeader.Checked = False Then
-            If chkPLHorizStopAtBlank.Checked = False Then Endcolnamed = SPLLO  '4.0.29.0
+            Endcolnamed = SPLLO  '4.0.29.0
         End If
         For i = SPLLO To Endcolnamed
             WhereAT = "DTPLE, 2nd loop " & i
@@ -144,7 +144,10 @@ Partial Friend Class frmMain
             ' A blank level name ends the row, while a blank price only skips that column.
             If rowh = "" Then Exit For
             If value = "" Then Continue For
-            last = aTransImporterM.PriceLevel4FileNameLO(i - SPLLO)
+            mapIdx = i - SPLLO
+            If chkPLNamesInHeader.Checked Then mapIdx = aTransImporterM.PriceLevel4FileNameLO.IndexOf(rowh)
+            If mapIdx < 0 Then Continue For
+            last = aTransImporterM.PriceLevel4FileNameLO(mapIdx)
             ' A name that differs from the mapped level is only logged; the mapped entry is still
             ' used.
             If last <> rowh Then
@@ -152,8 +155,8 @@ Partial Friend Class frmMain
                 fnDebug(tmp, 5, False, True, True, False, False, False, 2000000, 0, "")
 
             End If
-            listidE = aTransImporterM.PriceLevel4FileListIdLO(i - SPLLO)
-            ValueEE = aTransImporterM.PriceLevel4FileEditSequenceLO(i - SPLLO)
+            listidE = aTransImporterM.PriceLevel4FileListIdLO(mapIdx)
+            ValueEE = aTransImporterM.PriceLevel4FileEditSequenceLO(mapIdx)
 
             WhereAT = "DTPLE, 2nd loop " & i & " name=" & rowh & " val=" & value
             If PriceLevelItemModSub(listidE, ValueEE, pItem, value, "", "", False, False, True,
@@ -193,6 +196,7 @@ Partial Friend Class frmMain
                             aTransImporterM.FormMain.lblMsg.Text = "Canceled - from Stepping "
                             aTransImporterM.bStop = True
                             doItemPriceLevels = False
+                            GoTo derrN
                         End If
                         If retB = DialogResult.No Then
                             aTransImporterM.FormMain.chkStepThru.Checked = False
