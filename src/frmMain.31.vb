@@ -105,7 +105,7 @@ Partial Friend Class frmMain
             ElseIf UCase(VB.Left(pTaxable, 1)) = "F" Then
                 TTaxable = DefaultTaxableSalesTaxCode
             ElseIf UCase(VB.Left(pTaxable, 1)) = "N" Then
-                TTaxable = DefaultTaxableSalesTaxCode
+                TTaxable = DefaultNonTaxableSalesTaxCode
             Else
                 TTaxable = DefaultNonTaxableSalesTaxCode
             End If
