@@ -35,8 +35,10 @@ ByRef myDoTransAdd As Boolean, _
                 If Not B3 Then
                     pOutReason = "Extra Item amount (" & qbCommon.LineAmtStr & ") is not numeric row=" & Row
                     DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & Row & vbTab & TheName & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
-                    ' Jumping to L2 skips setting the result, so the function returns False.
-                    GoTo L2
+                    ' With retB = 2 the jump to L2 skips setting the result, so the function returns False.
+                    ' Otherwise this column is skipped and the loop goes on.
+                    If retB = 2 Then GoTo L2
+                    Continue For
                 End If
 
                 If chkExtrItemNameInHdr.Checked Then
@@ -166,7 +168,10 @@ L2:
                         B3 = False
                         If Not LineAdd("", "", cboItemExtraShipping.Text, "", "", ItemDesc, "", True, "", "", "", "", "", False, False,
                                        "", "", "", "", "", "", "", "", B3, False, "", "", "", pOutReason) Then
-                            lCnt = lCnt
+                            pOutReason = "Shipping line add failed " & pOutReason
+                            DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & Row & vbTab & TheName & vbTab & pOutReason,
+                                                       "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                            If retB = 2 Then GoTo L3
                         End If
                     End If
                 End If
