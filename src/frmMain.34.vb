@@ -129,9 +129,10 @@ Partial Friend Class frmMain
         If DynaSwitchSignBol = True Then 'Then I start caring about what the + and - mean
             If qbCommon.LineAmtStr = "" AndAlso qbCommon.PriceStr <> "" Then
                 qbCommon.AmtStr = qbCommon.PriceStr
+            Else
+                CommonM.D = -CommonM.ValDecSymFun(qbCommon.LineAmtStr, "")   'brings it back to the original then it is reversed below in the if testing
+                qbCommon.LineAmtStr = CommonM.D.ToString(qbCommon.FormatAmt)
             End If
-            CommonM.D = -CommonM.ValDecSymFun(qbCommon.LineAmtStr, "")   'brings it back to the original then it is reversed below in the if testing
-            qbCommon.LineAmtStr = CommonM.D.ToString(qbCommon.FormatAmt)
         End If
         ' These are cleared first, so a branch that sets nothing never hands back objects from an
         ' earlier line.
