@@ -309,7 +309,7 @@ ERROR_HANDLER:
                 ' Unlike ReceivePayment, Charge continues on to read the totals below.
                 Case "Charge", "CHARGE"
                     GetQBRets = True
-                Case "ClassRet"    'added 010824
+                Case "Class"    'added 010824
                     GetQBRets = True
                     GoTo ERROR_EXIT
                 Case Else
@@ -349,9 +349,9 @@ ERROR_HANDLER:
             qbCommon.QBGetVal(pRet.tax2total, Tax2RetFromQBDbl, False, False, False)
             On Error GoTo ERROR_HANDLER
             '
-            ' add in the tax
+            ' subtotal as read from the ret; the tax is added in the amount below
             '
-            SubTotRetFromQBDbl = (TaxTotRetFromQBDbl + Tax1RetFromQBDbl + Tax2RetFromQBDbl)
+            SubTotRetFromQBDbl = CommonM.FixVal(SubTotRetFromQBStr, False, True)
             SubTotRetFromQBStr = VB6.Format(SubTotRetFromQBDbl, "0.00")
             Tax1RetFromQBStr = VB6.Format(Tax1RetFromQBDbl, "0.00")
             Tax2RetFromQBStr = VB6.Format(Tax2RetFromQBDbl, "0.00")
