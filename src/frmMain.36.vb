@@ -33,7 +33,7 @@ Partial Friend Class frmMain
             GoTo DoNoRet
         End If
         If FormSettings.optTaxLetQBCalculateCheckChange.Checked = True Or FormSettings.optTaxLetQBCalculateCheckWarning.Checked = True Then
-            If FormSettings.optTaxLetQBCalculateCheckNoWarning.Checked = True Then
+            If FormSettings.optTaxLetQBCalculateCheckNoWarning.Checked = False Then
                 TaxTotRetFromQBDbl = 0.0#
                 sTransTaxFromQB = ""
                 QBGetVal(pRet.SalesTaxTotal, sTransTaxFromQB, False, False, False)
