@@ -50,7 +50,7 @@ Partial Friend Class frmMain
                 GetIfThereEither(LineAmtStr2, 48)
             End If
             If LineAmtStr2 <> "" AndAlso chkRPChangeSign.Checked Then
-                LineAmtStr2 = (-D)
+                LineAmtStr2 = (-FixVal(LineAmtStr2))
             End If
 
             Dim AppliedtoTxnID As String
@@ -114,7 +114,7 @@ QBInvquery: '  here find the invoice transaction to get the detail apply to DoRe
                                     If OK < 0 Then OK = Cnt
                                 End If
                             Next
-                            If ListCnt = 1 Then
+                            If OK > 0 Then
                                 qbCommon.ReceivePaymentRet = ListOfPayTxns(OK)
                             End If
                         End If
@@ -183,6 +183,7 @@ ExitQ1:
                     If qbCommon.ReceivePaymentAdd Is Nothing Then
                         pOutReason = "Failed To add payment " & pOutReason & " name=" & TheName & " record#=" & InCntWorkingOn
                         LabelUpdate(lblMsg, pOutReason, True, False, 5)
+                        x = False
                         GoTo CodeExit
                     Else
                         If qbCommon.ReceivePaymentAdd IsNot Nothing Then
@@ -224,7 +225,10 @@ ExitQ1:
                         GoTo CodeExit
                     End If
                     ' retB = 7 marks the row as failed even when the call returned True.
-                    If retB = 7 Then x = False
+                    If retB = 7 Then
+                        x = False
+                        GoTo CodeExit
+                    End If
                     If x = True AndAlso qbCommon.ReceivePaymentAdd IsNot Nothing Then
                         If qbCommon.ReceivePaymentAdd.TotalAmount.GetValue = 0 Then
                             qbCommon.ReceivePaymentAdd.TotalAmount.SetValue(Math.Round(PaymentAmtDbl, 2))
