@@ -84,10 +84,10 @@ Partial Friend Class frmMain
                     UsedRowsInt = WS.UsedRange.Rows.Count + RowStart
                     UsedColsSht = WS.UsedRange.Columns.Count
                     Dim cr As String = WS.UsedRange.Address
-                    ' Takes the first letter of the used range address, e.g. "$C$2:$H$40" gives
+                    ' Takes the column letters of the used range address, e.g. "$C$2:$H$40" gives
                     ' "C". With 6 used columns that is 6 + 3 - 1 = 8, the absolute index of the
                     ' last used column.
-                    C2 = Mid(Replace(cr, "$", ""), 1, 1)
+                    C2 = Split(Replace(cr, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
                     UsedColsSht = UsedColsSht + Col2IntANew(C2) - 1
                     If UsedColsSht > UBound(ColNames) Then UsedColsSht = UBound(ColNames)
 
@@ -153,7 +153,7 @@ Partial Friend Class frmMain
 
                         InputTextStream = Nothing
                         ' Splits on a lone CR only when the text has no LF at all; otherwise on
-                        ' CRLF.
+                        ' CRLF, or on a lone LF when the text has no CR at all.
                         I = InStr(2, C, vbCrLf)
                         J = InStr(C, vbCr)
                         U = InStr(C, vbLf)
@@ -162,7 +162,7 @@ Partial Friend Class frmMain
                             RecsNdx = UBound(RecsAR)
                             RecsPtr = 0
                         Else
-                            RecsAR = Split(C, vbCrLf)
+                            RecsAR = Split(C, If(J = 0, vbLf, vbCrLf))
                             RecsNdx = UBound(RecsAR)
                             RecsPtr = 0
                         End If
@@ -327,11 +327,12 @@ Partial Friend Class frmMain
 
                         ' AndAlso binds tighter than OrElse, so this reads as (line-by-line mode
                         ' and stream at end) or (read-all mode and RecsPtr reached RecsNdx).
-                        ' RecsAR(RecsNdx), the text after the final line break, is never read. At
+                        ' RecsAR(RecsNdx), the text after the final line break, is read only when
+                        ' it is not empty. At
                         ' end of input nxtFlds becomes an empty array the size of Flds, so the row
                         ' already in Flds is still processed on this pass and bEOF ends the loop
                         ' on the next.
-                        If FormSettingsBase.chkDontReadAll.Checked AndAlso InputTextStream.AtEndOfStream OrElse Not FormSettingsBase.chkDontReadAll.Checked AndAlso RecsPtr >= RecsNdx Then
+                        If FormSettingsBase.chkDontReadAll.Checked AndAlso InputTextStream.AtEndOfStream OrElse Not FormSettingsBase.chkDontReadAll.Checked AndAlso (RecsPtr > RecsNdx OrElse RecsPtr = RecsNdx AndAlso RecsAR(RecsNdx) = "") Then
                             bEOF = True
                             nxtFlds = CType(Array.CreateInstance(GetType(System.String), UBound(Flds) + 1), String())
                         Else
@@ -375,19 +376,19 @@ Partial Friend Class frmMain
 
                     If DoingXLS Then
                         ' Hidden rows are skipped when setting 8 is on, or when Chks(16) is
-                        ' checked on version 5 or above.
+                        ' checked on version 5 or above. Flds holds row Row - 1 here.
                         If lstOptSettings.GetItemChecked(8) OrElse Chks(16).Checked AndAlso thisPV >= 5 Then
-                            B = WS.Rows(Row).Hidden
+                            B = Row > 1 AndAlso WS.Rows(Row - 1).Hidden
                             If B Then GoTo NextCnt
                         End If
                     End If
                     C = Join(Flds, vbTab)
 
-                    ' A row is blank when its joined text is under 5 characters or starts with
-                    ' five TheDlm characters. Consecutive blank rows build up in bRows; with a
-                    ' limit of 3, the fourth blank row in a row ends the loop. Any other row
-                    ' resets the count.
-                    If Len(C) < 5 OrElse Strings.Left(C, 5) = New String(CChar(TheDlm), 5) Then
+                    ' A row is blank when its joined text is under 5 characters, starts with
+                    ' five TheDlm characters, or holds only tabs (every field empty). Consecutive
+                    ' blank rows build up in bRows; with a limit of 3, the fourth blank row in a
+                    ' row ends the loop. Any other row resets the count.
+                    If Len(C) < 5 OrElse Strings.Left(C, 5) = New String(CChar(TheDlm), 5) OrElse Replace(C, vbTab, "") = "" Then
 
                         bRows += 1
 
