@@ -48,13 +48,14 @@ Partial Friend Class frmMain
             If aTransImporterM.AccumByCostPriceAR(i) <> 0 Then qbCommon.CostStr = Format(aTransImporterM.AccumByCostPriceAR(i), qbCommon.FormatPrice)
 
             qbCommon.LineAmtStr = ""
+            qbCommon.AmtStr = ""
             If Not aTransImporterM.AccumByAmtAR(i) = 0 Then
                 qbCommon.LineAmtStr = aTransImporterM.AccumByAmtAR(i)
                 qbCommon.AmtStr = qbCommon.LineAmtStr
             End If
 
             qbCommon.QtyStr = ""
-            If aTransImporterM.AccumByQtyAR(i) <> 0 Then qbCommon.QtyStr = Format(aTransImporterM.AccumByQtyAR(i), qbCommon.FormatPrice)
+            If aTransImporterM.AccumByQtyAR(i) <> 0 Then qbCommon.QtyStr = Format(aTransImporterM.AccumByQtyAR(i), qbCommon.FormatQty)
             ' A stop request is checked once per line. retB = 2 is the signal callers use to
             ' terminate.
             If aTransImporterM.bStop Then aTransImporterM.bStopIgnore = False : retB = 2 : GoTo L1
