@@ -36,7 +36,7 @@ Partial Friend Class frmMain
             Next
 
             For Each lblCtl In lblCboCols
-                I = lblCboCols.Equals(lblCtl)
+                I = GetIndex(lblCtl)
                 If I > UBound(aTransImporterM.OrigLblTipsAR) Then ReDim Preserve aTransImporterM.OrigLblTipsAR(I)
                 aTransImporterM.OrigLblTipsAR(I) = ToolTip1.GetToolTip(lblCtl)
             Next
@@ -560,12 +560,12 @@ Partial Friend Class frmMain
                 lblMsg.Text = lblMsg.Text & ", Cmd=" & MyCommand
                 ' The Import= prefix is matched without regard to case. The text after it is split
                 ' at the last backslash: "Import=C:\In\*.csv" gives path "C:\In\" and pattern
-                ' "*.csv". With no backslash, cnt is 0 and the folder becomes an empty string.
+                ' "*.csv". With no backslash, cnt is 0 and the current folder is kept.
                 If UCase(Strings.Left(MyCommand, Len("Import="))) = UCase("Import=") Then
                     lCommand = Trim(Mid(MyCommand, Len("Import=") + 1))
                     CommonM.sAR = Split(lCommand, "\")
                     cnt = UBound(CommonM.sAR)
-                    If cnt < 0 Then
+                    If cnt < 1 Then
                         lMainFN = lCommand
                     Else
                         lMainFN = CommonM.sAR(cnt)
