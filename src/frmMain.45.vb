@@ -179,8 +179,11 @@ Partial Friend Class frmMain
 
                         ' File number 1 is opened and closed here. Only the first line is read.
                         FileOpen(1, ProfileFN, OpenMode.Input)
-                        ProfileNameTemp = LineInput(1)
-                        FileClose(1)
+                        Try
+                            ProfileNameTemp = LineInput(1)
+                        Finally
+                            FileClose(1)
+                        End Try
 
                         Lines = Split(ProfileNameTemp, "=")
 
@@ -323,7 +326,6 @@ DoProfilesExit:
                 GoTo 64241
             End If
 
-            AccntBank = AccntName
             IsCreditCard = False
 
             ' With Chks(13) checked, the field is taken from the header row rather than the
@@ -337,6 +339,8 @@ DoProfilesExit:
             If AccntName = "" Then
                 AccntName = B4DLM(cboAccnt1Default.Text, "", "", Nothing)
             End If
+
+            AccntBank = AccntName
 
             If Chks(13).Checked Then
                 GetIfThereEither(AccntBankActual, 56, False, Nothing, HdrRowFlds, False, False, "", 0, True, -4, "", "")
@@ -372,7 +376,7 @@ DoProfilesExit:
                 i = Array.IndexOf(AccntBanksAR, AccntBank)
                 If i < 0 Then i = 0
                 For i = i To AccntBankNdx - 1
-                    If AccntBank = UCase(AccntBanksAR(i)) Then GoTo BankChecked
+                    If UCase(AccntBank) = UCase(AccntBanksAR(i)) Then GoTo BankChecked
                 Next
                 ' No listed bank account matched, so the forced bank is written into the
                 ' transaction's account field.
