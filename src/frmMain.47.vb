@@ -215,10 +215,9 @@ Partial Friend Class frmMain
                         End If
 
                         For n As Short = 0 To aTransImporterM.itrnNdx - 1
-                            ' This credit match is case-sensitive, unlike the bill match above.
-                            ' The credit is also not marked as used, so several lines with the
-                            ' same ref each queue the same credit TxnID.
-                            If aTransImporterM.InvNoStr = aTransImporterM.TrnsNoAR(n) Then
+                            ' The ref compare ignores case, as in the bill match above. A matched
+                            ' credit is marked as used so it is not queued again.
+                            If UCase(aTransImporterM.InvNoStr) = UCase(aTransImporterM.TrnsNoAR(n)) Then
                                 'good to go
                                 aTransImporterM.IX += 1
                                 '### here if multiple BILL payments are used with the credit the last one added will thrown an error, this
@@ -244,6 +243,8 @@ Partial Friend Class frmMain
                                 ' Cnt is not raised for credits; it counts only bill payment lines
                                 ' added.
                                 aTransImporterM.BpVcPtr += 1
+                                aTransImporterM.TrnsBalAmtAR(n) = -aTransImporterM.TrnsBalAmtAR(n)
+                                aTransImporterM.TrnsNoAR(n) = "~" & aTransImporterM.TrnsNoAR(n)
                                 ItFnd = True
                                 GoTo DBPGBFNLoopOut
                             End If
