@@ -213,6 +213,7 @@ L0:
             Else
                 If FSW.EnableRaisingEvents = False Then
                     chkFolderMonitoringActive.Checked = False
+                    MainComplete = True : pOutReason = "Time cycle is not set" : GoTo l0
                 End If
             End If
             MainComplete = True
@@ -367,7 +368,7 @@ l0:
 
 
             l3 = .FileName
-            .ShowDialog()
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
             Msg = "cmdCD_Click showopen returned " & lFileName
             fnDebug(Msg)
