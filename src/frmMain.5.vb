@@ -294,11 +294,12 @@ Partial Class frmMain
             pOutTrnsDate = Temp
         End If
 
-        ' The returned text keeps only what comes before the first space, so a value like "d/m/y
-        ' h:mm" comes back as "d/m/y". pOutTrnsDate still holds the full date and time.
+        ' The returned text keeps only what comes before the first space when that part is a date
+        ' by itself, so a value like "d/m/y h:mm" comes back as "d/m/y". pOutTrnsDate still holds
+        ' the full date and time.
         C = InStr(Temp, " ")
 
-        If C > 0 Then
+        If C > 0 AndAlso IsDate(Trim(VB.Left(Temp, C - 1))) Then
             Temp = Trim(VB.Left(Temp, C - 1))
         End If
 
