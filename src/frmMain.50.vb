@@ -213,16 +213,16 @@ J0:
                 If Microsoft.VisualBasic.Left(TemplateTypeX, 1) = "I" Or Microsoft.VisualBasic.Left(TemplateTypeX, 1) = "S" Or Microsoft.VisualBasic.Left(TemplateTypeX, 1) = "E" Then 'invoice
                     cboTemplateSales.Items.Add(ListItem & "       ~" & TemplateTypeX)
                     If Microsoft.VisualBasic.Left(TemplateTypeX, 1) = "I" Then
-                        cboDynaTemplate.Item(0).Items.Add(LegoBloc)
+                        If Not cboDynaTemplate.Item(0).Items.Contains(LegoBloc) Then cboDynaTemplate.Item(0).Items.Add(LegoBloc)
                     ElseIf Microsoft.VisualBasic.Left(TemplateTypeX, 1) = "E" Then
-                        cboDynaTemplate.Item(3).Items.Add(LegoBloc)
+                        If Not cboDynaTemplate.Item(3).Items.Contains(LegoBloc) Then cboDynaTemplate.Item(3).Items.Add(LegoBloc)
                     ElseIf Microsoft.VisualBasic.Left(TemplateTypeX, 6) = "SalesO" Then
-                        cboDynaTemplate.Item(2).Items.Add(LegoBloc)
+                        If Not cboDynaTemplate.Item(2).Items.Contains(LegoBloc) Then cboDynaTemplate.Item(2).Items.Add(LegoBloc)
                     ElseIf Microsoft.VisualBasic.Left(TemplateTypeX, 6) = "SalesR" Then
-                        cboDynaTemplate.Item(1).Items.Add(LegoBloc)
+                        If Not cboDynaTemplate.Item(1).Items.Contains(LegoBloc) Then cboDynaTemplate.Item(1).Items.Add(LegoBloc)
                     End If
                 ElseIf Microsoft.VisualBasic.Left(TemplateTypeX, 7) = "CreditM" Then
-                    cboDynaTemplate.Item(4).Items.Add(LegoBloc)
+                    If Not cboDynaTemplate.Item(4).Items.Contains(LegoBloc) Then cboDynaTemplate.Item(4).Items.Add(LegoBloc)
                     cboTemplateSales.Items.Add(ListItem & "       ~" & TemplateTypeX)
                 ElseIf Microsoft.VisualBasic.Left(TemplateTypeX, 1) = "P" Then 'purchase
                     ' Purchase entries carry the bare name without the "~type" suffix, unlike the
@@ -315,7 +315,7 @@ J0:
 
             On Error GoTo J1
             ' Controls are disabled for the item query; an error raised inside it goes to J1,
-            ' which does not call SetCtls(True).
+            ' which calls SetCtls(True).
             SetCtls(False)
             If Not GetItemsAndPopulateCBO(cboItem, True, Nothing, pOutReason) Then
                 'As needed
@@ -431,6 +431,7 @@ J1:     '#######################################################################
         End If
 
         retB = 0
+        SetCtls(True)
 
         Msg = "the program had an Error Get the lists from QuickBooks " & vbCrLf & Msg
 
