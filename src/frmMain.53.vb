@@ -174,7 +174,7 @@ SpecialInvert:
                     If JournalEntryLineAddSub(FirstAcct, -TheAmt, TheDate, "", JEAcctName, TheRefNo, "", "", jeLNdr, jeLNdn, "", "") = False Then ' only gets here if no more memory, oops
                     Else
                         JEAcctName = "" ' v23 5/17/20 acct1 already has name
-                        JournalEntryLineAddSub(SecondAcct, TheAmt, JEAcctName, "", JEAcctName, TheRefNo, "", "", jeLNdr, jeLNdn, "", "")
+                        JournalEntryLineAddSub(SecondAcct, TheAmt, TheDate, "", JEAcctName, TheRefNo, "", "", jeLNdr, jeLNdn, "", "")
                     End If
                 End If
                 If TimeToDO = "1" Then ' do the addcollection in the cvrt sr
