@@ -42,6 +42,7 @@ Partial Friend Class frmMain
 
                 Ln = 82
                 GetIfThereEither(MName, Ln, False, Nothing, pFlds, False, False, "", 0, True, -4, "", "")
+                MI = Strings.Left(Trim(MName), 1)
 
                 Ln = 76
                 GetIfThereEither(Nm, Ln, False, Nothing, pFlds, False, False, "", 0, True, -4, "", "")
@@ -119,7 +120,7 @@ Partial Friend Class frmMain
                         End If
                         Msg = "Company Name specified but it Is blank - Using name " & coa
                         WriteLogFormated(TheName, TheRefNo, InCntWorkingOn, Msg, DoingTrns, "INFO", "", "", "", False)
-                        coa = Whole
+                        If coa = "" Then coa = Whole
                     End If
                 ElseIf .lstOptsName(ThisStoreNdx).GetItemChecked(1) Or .lstOptsName(ThisStoreNdx).GetItemChecked(2) Then
                     '5/10/14 dont put , in customer name if using orig name (1 name field case)
@@ -328,7 +329,7 @@ Partial Friend Class frmMain
             p = InStr(coa, tmpVal)
             If p > 0 Then
                 'read up to the name
-                Tail = Trim(Strings.Left(pName, p - 1))
+                Tail = Trim(Strings.Left(coa, p - 1))
                 fnDebug("Make CustNm Truncated from " & coa & " to " & Tail, 5, False, True, True, False, False, False, 2000000, 0, "")
                 coa = Tail
             End If
