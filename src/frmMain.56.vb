@@ -127,7 +127,7 @@ Partial Friend Class frmMain
                 End If
             End With 'frmcustomflds
 
-            DoWriteLog(sName, , , , "Vendor", qbCommon.ListID, , "Added")
+            DoWriteLog(sName, , , , "Vendor", pListID, , "Modified")
 
         Else
             ' Without a terms value from the row, the second terms picker supplies the default.
