@@ -133,7 +133,7 @@ Partial Friend Class frmMain
                 OrderQuerySub = VendorCreditQuerySub("", pNo, "", "", False, "", pColTrns,
                                                      Nothing, "", Nothing, True, True, 500)
                 If OrderQuerySub = False Then GoTo EXITHERE
-                pOutObj = BillRet
+                pOutObj = VendorCreditRet
             End If
         ElseIf FormInternal.optTempCheck.Checked Then
             OrderQuerySub = CheckQuerySub("", pNo,
@@ -181,9 +181,8 @@ Partial Friend Class frmMain
                 QBGetVal(pOutObj.VendorRef.FullName, pOutName, False, False, False)
             End If
         Else
-            ' For checks, the name is read from the account on CheckRet rather than from a party
-            ' reference.
-            QBGetValFN(CheckRet.AccountRef, pOutName, False)
+            ' For checks, the name is read from the payee on CheckRet.
+            QBGetValFN(CheckRet.PayeeEntityRef, pOutName, False)
         End If
         pOutDate = pOutObj.TxnDate.getValue
         GrossStr = ""
