@@ -162,7 +162,7 @@ Partial Class frmMain
             If Not NameOptional AndAlso FormInternal.optTempCustomers.Checked Then
                 NameOptional = lstOptSettingsPro.GetItemChecked(4) AndAlso pInOutName = ""
                 If Not NameOptional Then
-                    lstOptSettingsPro.GetItemChecked(5)
+                    NameOptional = lstOptSettingsPro.GetItemChecked(5)
                 End If
             End If
             ' A custom-field customer lookup also makes the name optional.
