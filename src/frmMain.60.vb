@@ -330,6 +330,7 @@ ErrHandler:
                 fnDebug("Do Folder Monitor Recheck Cnt=" & CStr(filInput.SelectedItems.Count), 5, False, True, True, False, False, False, 2000000, 0, "")
                 If filInput.SelectedItems.Count = 0 Then
                     pOutReason = "No files selected "
+                    If rbSavedStopOn IsNot Nothing Then rbSavedStopOn.Checked = True
                     GoTo TheEnd
                 End If
 
@@ -458,8 +459,8 @@ TheEnd:
                 If lblMsg.Text.Contains("[Folder Monitor") Then
                     TipPos2 = lblMsg.Text.IndexOf("]", TipPos1)
                     If TipPos2 > 1 Then
-                        If TipPos1 > TipPos2 Then
-                            sCurr = sCurr & "[Folder Monitor Timer Running, To Go=" & Format(TimerRunningLng / 1000, "#,##0") & " secs]"
+                        If TipPos2 > TipPos1 Then
+                            sCurr = sCurr.Substring(0, TipPos1) & "[Folder Monitor Timer Running, To Go=" & Format(TimerRunningLng / 1000, "#,##0") & " secs]" & sCurr.Substring(TipPos2 + 1)
                         End If
                     End If
                     lblMsg.Text = sCurr
