@@ -91,7 +91,7 @@ Partial Friend Class frmMain
                 End If
                 ' The space placeholder is replaced first. Then HTML tags, brace tokens and
                 ' backslash escapes become real line breaks and tabs.
-                TempDesc = Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(TempDesc, FormInternal.txtSpaceReplace.Text, " "), "<br>", vbNewLine), "<br \>", vbNewLine), "<p>", vbCr), "{NL}", vbNewLine), "{CR}", vbCr), "{LF}", vbLf), "\n", vbNewLine), "\l", vbLf), "\r", vbCr), "\t", vbTab)
+                TempDesc = Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(TempDesc, FormInternal.txtSpaceReplace.Text, " "), "<br>", vbNewLine), "<br />", vbNewLine), "<p>", vbCr), "{NL}", vbNewLine), "{CR}", vbCr), "{LF}", vbLf), "\n", vbNewLine), "\l", vbLf), "\r", vbCr), "\t", vbTab)
                 GetDesc = Replace(TempDesc, "™", " ")
                 ' For items, the new text is appended to any existing Desc (for example one loaded
                 ' from the QBOE item arrays), separated by strDescSep. Otherwise Desc is
