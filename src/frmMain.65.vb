@@ -90,6 +90,7 @@ Partial Friend Class frmMain
                 End If
             End If ''If pDoTransAdd Then
             If qbCommon.InvoiceLineAddSub(pName, pDate, "", pItem, "", pQty, pPrice, pAmt, pDesc, "", pServiceDate, "", Nothing, "", pDoTax, pPending, pShipMethod, pGroup, pTaxCode, "", pBlankLine, pInventorySite, "", "", CStr(pRotate), CStr(pHideDesc), pOutReason) = False Then GoTo NormalExit
+            LineAdd = True
         ElseIf aTransImporterM.FormInternal.optTempCreditMemo.Checked Then
             pLine2 = qbCommon.CreditMemoAdd
             If pDoTransAdd Then
@@ -140,6 +141,7 @@ Partial Friend Class frmMain
                      CStr(pRotate), CStr(pHideDesc), pParmCreated, pShipMethod, pPONum2, pOrderPrefs, pAROut, pParmCreatedUser, pParmLastUser, pORBilling, pSalesTax, pParmSOSource, pRep, "", "", "", Nothing, pOutReason) Then GoTo NormalExit
             End If
             If qbCommon.SalesOrderLineAddSub(pName, pDate, pItem, pItemListID, pQty, pPrice, pAmt, pDesc, "", "", pDoTax, pTaxCode, pGroup, "", pBlankLine, pInventorySite, pInventorySitelocation, pOutReason) = False Then
+                GoTo NormalExit
             End If
         ElseIf aTransImporterM.FormInternal.optTempEstimate.Checked Then
             pLine2 = qbCommon.EstimateAdd
