@@ -45,7 +45,7 @@ Partial Class frmMain
         pOutNdx = -997
         If Not FormSettings.optItemLookUpDesc(1).Checked _
           AndAlso Not FormSettings.optItemLookUpDesc(2).Checked _
-          AndAlso Not FormSettings.optItemLookUpDesc(2).Checked Then GoTo ExitFunction
+          AndAlso Not FormSettings.optItemLookUpDesc(3).Checked Then GoTo ExitFunction
 
         WhereAT = "ILUB Exec "
         ' ItemXndx is the item count, so the indexes run from 0 to count-1. A count of zero skips
@@ -78,7 +78,7 @@ Partial Class frmMain
                 End If
 
 
-            ElseIf FormSettings.optItemLookUpDesc(2).Checked Then
+            ElseIf FormSettings.optItemLookUpDesc(3).Checked Then
                 If InStr(UCase(NewDesc), NewS) > 0 Then
                     pOutNdx = i
                     MatchTo = ItemXFNAR(i)
@@ -176,12 +176,12 @@ ErrorHandler:
                 UsedColsSht = WS.UsedRange.Columns.Count
                 UsedRange = WS.UsedRange.Address(, , Excel.XlReferenceStyle.xlA1)
                 ' "$B$2:$F$40" becomes "B2:F40", so the start column is "B".
-                UseRangeStart = Mid(Replace(UsedRange, "$", ""), 1, 1)
+                UseRangeStart = Split(Replace(UsedRange, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
 
                 'cols usedcolssht has already accumlated the columns for each times thru
                 UsedColsSht += (Col2IntANew(UseRangeStart, Nothing, "", "") - 1)
 
-                If UsedColsSht > ColNames.Length Then
+                If UsedColsSht >= ColNames.Length Then
                     pOutReason = "Over max columns - used cols=" & UsedColsSht & " only the max will be used. Cols " & ColNames.Length & "(" & ColNames.Last & ")"
                     DoErrorsNoReturn(pOutReason, "WARNING" & vbTab & vbTab & vbTab _
                         & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", vbYesNoCancel, 7, False, False, True, False, Nothing)
@@ -320,7 +320,7 @@ NextCbo:
                     InputTextStream = Nothing
 
                     ' Splits on CRLF. When fewer than three records result and there is no CRLF,
-                    ' the text is split on CR alone instead.
+                    ' the text is split on CR alone instead, or on LF when it has no CR.
                     RecsAR = Split(NewS, vbNewLine)
                     RecsNdx = UBound(RecsAR)
                     '
@@ -334,7 +334,7 @@ NextCbo:
                     If RecsNdx < 2 Then
                         If InStr(NewS, vbNewLine) = 0 Then
                             fnDebug("Open the file NLs not found ", 5, False, True, True, False, False, False, 2000000, 0, "")
-                            RecsAR = Split(NewS, vbCr)
+                            RecsAR = Split(NewS, If(InStr(NewS, vbCr) = 0, vbLf, vbCr))
                             RecsNdx = UBound(RecsAR)
                         End If
                     End If
