@@ -225,7 +225,7 @@ ExitFunction:
                     ' milliseconds, so 3600 seconds gives 3,600,000 ms, one hour.
                     L = DoCalcInv2SONextSecs(Now.Date, dtpInvFromSO.Value, pOutReason)
                     timerFunctionsNextMins = L / 60
-                    timerFunctionsTime = DateAdd(DateInterval.Minute, L, Now.Date)
+                    timerFunctionsTime = DateAdd(DateInterval.Second, L, Now.Date)
                     If L > Integer.MaxValue Then
                         L = Integer.MaxValue
                     End If
