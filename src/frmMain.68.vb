@@ -301,6 +301,7 @@ Partial Friend Class frmMain
     AcctNum = ""
     SetCtls(bReturn, AcctNum)
 
+    DoingFTPRun = False
     Exit Function
 
 ExitFunc:
@@ -461,7 +462,7 @@ ExitSub:
 
         ' After this loop nndx holds the matching index, the first empty slot, or the end of the
         ' searched range; a new type name is written at that position.
-        For nndx = 0 To UBound(zTransNamesAR) - 1
+        For nndx = 0 To UBound(zTransNamesAR)
           If zTransNamesAR(nndx) = "" Then Exit For
           If TransType = zTransNamesAR(nndx) Then
             zThisTransNdx = nndx
@@ -493,6 +494,7 @@ ExitSub:
         ' Reset for each response so that a failed read adds zero rather than the previous
         ' response's value.
         D = 0
+        D1 = 0
         D2 = 0
         D3 = 0
         Dim MyInvRet As IInvoiceRet = Nothing
