@@ -254,10 +254,10 @@ Partial Friend Class frmMain
                             End If
                             DateAQB = Date.FromOADate(0)
                             If IsDate(cMsg) Then DateAQB = CDate(cMsg)
-                            ' And is not short-circuiting, so CDate(TheDate) is evaluated even
-                            ' when the names differ. A TheDate that does not parse raises an error
+                            ' AndAlso short-circuits, so CDate(TheDate) is evaluated only when
+                            ' the names match. A TheDate that does not parse then raises an error
                             ' and goes to ErrorHandler.
-                            If UCase(cName) = UCase(TheName) And DateAQB = CDate(TheDate) Then
+                            If UCase(cName) = UCase(TheName) AndAlso DateAQB = CDate(TheDate) Then
                                 Msg = "Skipping Duplicate transaction # " + sRefNo + " for cust=" + TheName +
                                   ", Date=" + TheDate + ", Type=" + TxnType + ", rec#=" + CStr(InCntWorkingOn)
                                 WriteLogFormated(TheName, sRefNo, InCntWorkingOn,
