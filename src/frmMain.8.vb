@@ -132,7 +132,7 @@ Partial Friend Class frmMain
 						TheAcct = Microsoft.VisualBasic.Left(TheAcct, Len(TheAcct) - 3)
 						delType = GetENTxnDelTypeFromString(TheAcct)
 						' Delete mode needs thisPV of 7 or more. When several transactions share
-						' the reference, only Cancel (2) stops here. Any other answer goes on to
+						' the reference, Cancel (2) and No (7) stop here. Yes goes on to
 						' delete the one returned in DupType.
 						If (chkDupOrdIgnoreIfSame(3).Checked = True) AndAlso (CommonM.thisPV >= 7) Then
 							If DupTypeRetList IsNot Nothing Then
@@ -141,6 +141,8 @@ Partial Friend Class frmMain
 									DoErrorsNoReturn(pOutReason, "WARNING" & vbTab & InCntWorkingOn & vbTab & sRefNo & vbTab & pOutReason, "YES to continue,NO to TERMINATE, CANCEL to abort import ", MsgBoxStyle.YesNoCancel, -33, False, False, True, False, Nothing)
 									If (retB = 2) Then
 										lblMsg.Text = "Import Stopped (PIT3350D)"
+										GoTo EndMe
+									ElseIf (retB = 7) Then
 										GoTo EndMe
 									End If
 								End If
@@ -174,13 +176,15 @@ Partial Friend Class frmMain
 								End If
 							End If
 							DupTypeDelTxnId = DupType.txnid.getvalue
-							' If the delete fails and the answer is not Cancel, the new
+							' If the delete fails and the answer is Yes, the new
 							' transaction is still added next to the old one.
 							If (TxnDelSub(DupTypeDelTxnId, delType, pOutReason) = False) Then
 								pOutReason = "Failed to delete ttype " & pOutReason
 								DoErrorsNoReturn(pOutReason, "WARNING" & vbTab & InCntWorkingOn & vbTab & sRefNo & vbTab & pOutReason, "YES to continue,NO to TERMINATE, CANCEL to abort import ", MsgBoxStyle.YesNoCancel, -33, False, False, True, False, Nothing)
 								If (retB = 2) Then
 									lblMsg.Text = "Import Stopped (PIT3350D2)"
+									GoTo EndMe
+								ElseIf (retB = 7) Then
 									GoTo EndMe
 								End If
 							Else
@@ -280,7 +284,7 @@ SkipIt:
 								DupTypeName = DupOrderName
 								If Not (DupType Is Nothing) Then
 									If TheAcct = "Check" Then
-										QBGetValFN(DupType.AccountRef, DupTypeName, False)
+										QBGetValFN(DupType.PayeeEntityRef, DupTypeName, False)
 									Else
 										QBGetValFN(DupType.VendorRef, DupTypeName, False)
 									End If
@@ -292,7 +296,7 @@ SkipIt:
 							End If
 							TempDate = DateTime.FromOADate(0)
 							If IsDate(DupTypeDate) Then TempDate = CDate(DupTypeDate)
-							If UCase(DupTypeName) = UCase(TheName) AndAlso (TempDate = CDate(TheDate)) AndAlso (TheDate <> "") Then
+							If UCase(DupTypeName) = UCase(TheName) AndAlso (TheDate <> "") AndAlso (TempDate = CDate(TheDate)) Then
 								Msg = "Skipping Duplicate transaction # " & sRefNo & " for cust=" & TheName & ", Date=" & TheDate & ", Type=" & TheAcct & ", rec#=" & InCntWorkingOn
 								WriteLogFormated(TheName, sRefNo, InCntWorkingOn, Msg, DoingTrns, "INFO", "", "", "", False)
 								bSkipOrder = True
@@ -359,9 +363,9 @@ SkipPO:
 			End If
 			If (FormCustomFlds.cboCFCustSendMethod.Text <> "") Then
 				If qbCommon.ThisVendorNdx > -1 Then
-					If (FormCustomFlds.txtSendMethodEMail.Text <> "") AndAlso (UCase(My.Forms.frmCustomFlds.txtSendMethodEMail.Text) = UCase(qbCommon.VendorCFSendMethodAR(qbCommon.ThisCustomerNdx))) Then
+					If (FormCustomFlds.txtSendMethodEMail.Text <> "") AndAlso (UCase(My.Forms.frmCustomFlds.txtSendMethodEMail.Text) = UCase(qbCommon.VendorCFSendMethodAR(qbCommon.ThisVendorNdx))) Then
 						bSendMethod1 = True
-					ElseIf (My.Forms.frmCustomFlds.txtSendMethodPrint.Text <> "") AndAlso (UCase(My.Forms.frmCustomFlds.txtSendMethodPrint.Text) = UCase(qbCommon.VendorCFSendMethodAR(qbCommon.ThisCustomerNdx))) Then
+					ElseIf (My.Forms.frmCustomFlds.txtSendMethodPrint.Text <> "") AndAlso (UCase(My.Forms.frmCustomFlds.txtSendMethodPrint.Text) = UCase(qbCommon.VendorCFSendMethodAR(qbCommon.ThisVendorNdx))) Then
 						bSendMethod = True
 					End If
 				End If
