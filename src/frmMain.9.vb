@@ -488,7 +488,7 @@ ExitLog:
             If Chks(19).Checked Then
                 cmdFixFields.Visible = True
             Else
-                cmdFixFields.Visible = True
+                cmdFixFields.Visible = False
             End If
         End If
         If Chks(6).Checked = False And Chks(Index).Checked = False Then
