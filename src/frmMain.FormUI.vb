@@ -53,8 +53,8 @@ Partial Friend Class frmMain
                             If CommonM.MyTesting Then
                                 CommonHeadingsM.GetFldIfThere(testFld, CShort(CommonHeadingsM.pgmFBADDR1 + idx), False, 0)
                             End If
+                            CommonHeadingsM.PutFldIfThere(sVal, fldNdx, 0)
                         End If
-                        CommonHeadingsM.PutFldIfThere(sVal, fldNdx, 0)
                         If CommonM.GetIndex(CommonM.CBO) >= 10 Then
                             Exit For
                         End If
