@@ -98,12 +98,11 @@ Partial Friend Class frmMain
                     UsedRowsInt = WS.UsedRange.Rows.Count + RowStart
                     'xl
                     UsedColsSht = WS.UsedRange.Columns.Count ' unreliable but best we can do for now
-                    ' UsedRange.Columns.Count counts from the first used column. The first
-                    ' character of the address, such as "B" from "$B$1:$P$18", is used to shift
-                    ' the count so it reaches the last used column. Only one character is taken,
-                    ' so a two-letter starting column contributes only its first letter.
+                    ' UsedRange.Columns.Count counts from the first used column. The leading
+                    ' column letters of the address, such as "B" from "$B$1:$P$18", are used to shift
+                    ' the count so it reaches the last used column.
                     StrVal = WS.UsedRange.Address ' "$B$1:$P$18"
-                    tmpLastColLetter = Mid(Replace(StrVal, "$", ""), 1, 1)
+                    tmpLastColLetter = Split(Replace(StrVal, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
                     UsedColsSht = UsedColsSht +
                         Col2IntANew(tmpLastColLetter) - 1
                     ' The cap keeps ColNames(UsedColsSht) a valid index when building the ranges
