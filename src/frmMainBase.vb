@@ -33,7 +33,7 @@ Partial Friend Class frmMain
                 cboItemSubtotal.Items.Add(ItemSubTotalRet.Name.GetValue)
             Next
         End If
-        If ItemSubTotalCollection.Count = 1 Then
+        If ItemSubTotalCollection IsNot Nothing AndAlso ItemSubTotalCollection.Count = 1 Then
             L = L
         End If
         If chkBypassItemQueryLogical Then
@@ -342,12 +342,10 @@ NextItem:
 
 
             WhereAT = "Get Items CC ISTC done"
-            ' The final message shows ItemXndx + 1, so 200 stored items reads 201.
-            If ItemXndx Mod 100 = 0 Then
-                lblMsg.Text = "Processing Items complete Count=" & ItemXndx + 1
-                lblMsg.Refresh()
-                fnDebug(lblMsg.Text)
-            End If
+            ' The final message shows ItemXndx, so 200 stored items reads 200.
+            lblMsg.Text = "Processing Items complete Count=" & ItemXndx
+            lblMsg.Refresh()
+            fnDebug(lblMsg.Text)
 
 
             L = ItemSalesTaxCollection.Count + ItemSalesTaxGroupCollection.Count
