@@ -214,9 +214,9 @@ XRet:
                     Dim lAmtFF2 As Boolean = False
                     qbCommon.QBGetVal(myLineRet.Amount, lLineAmt, lAmtFF, lAmtFF2, False)
 
-                    ' The same myAmtStr, along with myRefNo and myInvoiceTxnID, is passed for
-                    ' every item line.
-                    If qbCommon.CreditMemoLineAddSubEInt("", "", "", lItem, lItemListId, "", myAmtStr, "", True, "", "", "", "", "", "", "", "", False, "", "", "", False, "", Nothing, "", "", myRefNo, myInvoiceTxnID, False, "", pOutReason) Then
+                    ' Each item line gets its own invoice line amount, along with the same
+                    ' myRefNo and myInvoiceTxnID.
+                    If qbCommon.CreditMemoLineAddSubEInt("", "", "", lItem, lItemListId, "", lLineAmt.ToString(qbCommon.FormatAmt), "", True, "", "", "", "", "", "", "", "", False, "", "", "", False, "", Nothing, "", "", myRefNo, myInvoiceTxnID, False, "", pOutReason) Then
                         Dim lTemp As String
                         ' lTemp is reused for every field below. Each value is read from the
                         ' invoice line and written onto the credit memo line just added.
@@ -224,9 +224,8 @@ XRet:
                         qbCommon.QBSetValFN(qbCommon.CreditMemoLineAdd.ClassRef, lTemp)
                         qbCommon.QBGetVal(myLineRet.Desc, lTemp, False, False, False)
                         qbCommon.QBSetVal(qbCommon.CreditMemoLineAdd.Desc, lTemp, False, False, False, "", True, "0.00", "")
-                        ' The inventory site is read from qbCommon.CreditMemoLineRet, not from
-                        ' myLineRet.
-                        qbCommon.QBGetValFN(qbCommon.CreditMemoLineRet.InventorySiteRef, lTemp, False)
+                        ' The inventory site is read from myLineRet.
+                        qbCommon.QBGetValFN(myLineRet.InventorySiteRef, lTemp, False)
                         qbCommon.QBSetVal(qbCommon.CreditMemoLineAdd.InventorySiteRef, lTemp, False, False, False, "", True, "0.00", "")
                         qbCommon.QBGetVal(myLineRet.ORRate.Rate, lTemp, False, False, False)
                         qbCommon.QBSetVal(qbCommon.CreditMemoLineAdd.ORRatePriceLevel.Rate, lTemp, False, False, False, "", True, "0.00", "")

@@ -1643,6 +1643,7 @@ Namespace Interop.QBFC16
         Public Property ClassRef As New IQBBaseRef
         Public Property DataExtRetList As New IDataExtRetList
         Public Property Desc As New IQBStringType
+        Public Property InventorySiteRef As New IQBBaseRef
         Public Property ItemRef As New IQBBaseRef
         Public Property ORRate As New IORRate
         Public Property Other1 As New IQBStringType
