@@ -32,8 +32,8 @@ Public Class frmMapping
         msg = ""
         Dim bbb = PopulateMappingGrid(msg)
 
-        ' An index of 0 is treated like no selection.
-        If FormMain.filInput.SelectedIndex < 1 Then
+        ' A negative index means no selection.
+        If FormMain.filInput.SelectedIndex < 0 Then
             lblMsg.Text = "Ready: File must be selected first. "
         Else
             lblMsg.Text = "Ready: Please drop down to select the field to be mapped to the file header row on the left"
@@ -153,7 +153,7 @@ Public Class frmMapping
                     ' The first and last characters are dropped, e.g. "|N/A|" shows as N/A.
                     dgvMapping.Item(dgvCData.Index, r).Value = Mid(Mapped, 2, Mapped.Length - 2)
                     dgvMapping.Item(dgvCTip.Index, r).Value = tempTT
-                    dgvMapping.Item(dgvCCtlName.Index, tempRowIndex).Value = pCBO.Name
+                    dgvMapping.Item(dgvCCtlName.Index, r).Value = pCBO.Name
 
                     tempRowIndex = r
                     Done = True
@@ -163,7 +163,7 @@ Public Class frmMapping
                     r = dgvMapping.Rows.Add()
                     dgvMapping.Item(dgvCData.Index, r).Value = "Cell " & Mapped & " not supported at this time"
                     dgvMapping.Item(dgvCTip.Index, r).Value = tempTT
-                    dgvMapping.Item(dgvCCtlName.Index, tempRowIndex).Value = pCBO.Name
+                    dgvMapping.Item(dgvCCtlName.Index, r).Value = pCBO.Name
 
                     tempRowIndex = r
                     Done = True
@@ -174,7 +174,7 @@ Public Class frmMapping
                     r = dgvMapping.Rows.Add()
                     dgvMapping.Item(dgvCData.Index, r).Value = "Cell " & Mapped & " not supported at this time"
                     dgvMapping.Item(dgvCTip.Index, r).Value = tempTT
-                    dgvMapping.Item(dgvCCtlName.Index, tempRowIndex).Value = pCBO.Name
+                    dgvMapping.Item(dgvCCtlName.Index, r).Value = pCBO.Name
                     If DoingXLS Then
                         Debugging = Debugging
                     End If
@@ -187,7 +187,7 @@ Public Class frmMapping
                     r = dgvMapping.Rows.Add()
                     dgvMapping.Item(dgvCData.Index, r).Value = "Column " & Mapped & " not supported at this time"
                     dgvMapping.Item(dgvCTip.Index, r).Value = tempTT
-                    dgvMapping.Item(dgvCCtlName.Index, tempRowIndex).Value = pCBO.Name
+                    dgvMapping.Item(dgvCCtlName.Index, r).Value = pCBO.Name
 
                     tempRowIndex = r
                     Done = True
@@ -500,7 +500,7 @@ L1:
                     ' row 1 of War is the header row.
                     Range = "A" & FormMain.txtRowHeader.Text & ":" & ColNames(ShowCols) & MyRowStart
                     War = MyWS.Range(Range, System.Reflection.Missing.Value).Value
-                    If CommonHeaderIIFM.TrnsFlds Is Nothing Then
+                    If CommonHeaderIIFM.TrnsFlds Is Nothing OrElse UBound(CommonHeaderIIFM.TrnsFlds) < War.getlength(1) Then
                         ReDim CommonHeaderIIFM.TrnsFlds(CInt(War.getlength(1)))
                     End If
                     ' GetLength(1) is the column count of that array. TrnsFlds uses the same
@@ -802,7 +802,7 @@ L2:     ' Do Preview 2 Order By CBO Col
                 ctlArIX = CType(Val(ctlName), Integer)
             End If
         End If
-        If ctlArIX > -1 Then
+        If ctlArIX > -1 AndAlso translateHeader = UCase(FormMain.lblCboCols(ctlArIX).Text) Then
             tt = FormMain.ToolTip1.GetToolTip(FormMain.cboCol(ctlArIX)).ToString
 
             If tt = "" Then
@@ -812,9 +812,10 @@ L2:     ' Do Preview 2 Order By CBO Col
             FormMain.cboCol(ctlArIX).Text = translatedInfo
             FormMain.cboCol(ctlArIX).Refresh()
         Else
-            ' A row without a recorded control is matched by the chosen field name, ignoring case
-            ' and skipping FREE labels. The control name and tip stored here send later edits of
-            ' that row down the direct path above.
+            ' A row without a recorded control, or whose recorded control is not the chosen field,
+            ' is matched by the chosen field name, ignoring case and skipping FREE labels. The
+            ' control name and tip stored here send later edits of that row down the direct path
+            ' above.
             For fIX As Integer = 0 To FormMain.lblCboCols.Count - 1
                 If translateHeader = UCase(FormMain.lblCboCols(fIX).Text) AndAlso
                             Not UCase(FormMain.lblCboCols(fIX).Text).StartsWith("FREE") Then
@@ -836,10 +837,10 @@ L2:     ' Do Preview 2 Order By CBO Col
 
         End If
 
-        ' IndexOf is an exact, case-sensitive match on the original header text. fr > 1 skips a
-        ' miss (-1) as well as positions 0 and 1.
+        ' IndexOf is an exact, case-sensitive match on the original header text. fr > 0 skips a
+        ' miss (-1) as well as the unused position 0.
         Dim fr As Integer = Array.IndexOf(HdrFlds, translatedInfo)
-        If fr > 1 Then
+        If fr > 0 Then
             dgvMapping.Item(dgvCData.Index, RowIX).Value = Flds(fr)
         End If
         dgvMapping.Item(dgvCTip.Index, RowIX).Value = tt
