@@ -1,7 +1,8 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' Dialog shown for each line item not found in QuickBooks. FormClosing cancels every close and
+''' Dialog shown for each line item not found in QuickBooks. FormClosing cancels every close other
+''' than a Windows shutdown or application exit and
 ''' hides the form, so one instance is reused and its fields, combos and iniRead keep their values
 ''' between items.
 ''' </summary>
@@ -167,7 +168,7 @@ ERR1:
 
 
             .chkItemIsNotTaxable.CheckState = chkItemIsNotTaxableThis.CheckState
-            .chkItemSale4Cust.Checked = .chkItemSale4Cust.Checked
+            .chkItemSale4Cust.Checked = chkItemSale4CustThis.Checked
 
             s = UCase(cboItem.Text)
             If Not s = "" Then
@@ -564,7 +565,7 @@ ERR1:
         FillCBOAccnts()
 
         ' copy settings form not found list settings
-        chkItemSale4CustThis.CheckState = FormSettings.chkItemSale4Cust.Checked
+        chkItemSale4CustThis.CheckState = FormSettings.chkItemSale4Cust.CheckState
         chkItemIsNotTaxableThis.CheckState = FormSettings.chkItemIsNotTaxable.CheckState
 
         SetAddCmds(True, False)
@@ -580,7 +581,7 @@ ERR1:
 		For i = 0 To FormSettings.cboAccntAsset.Items.Count - 1
 			cboAccntAssetThis.Items.Add(FormSettings.cboAccntAsset.Items.Item(i).ToString)
 		Next i
-		cboAccntAssetThis.SelectedIndex = FormSettings.cboAccntAsset.SelectedIndex
+		cboAccntAssetThis.SelectedIndex = FormSettings.cboAccntAsset.SelectedIndex + 1
 		
 		cboAccntCOGSThis.Items.Clear()
 		For i = 0 To FormSettings.cboAccntCOGS.Items.Count - 1
@@ -748,14 +749,14 @@ SkipChk:
 	End Sub
 	
 	''' <summary>
-	''' Cancel is always set, whatever the close reason, so the form is never destroyed here; it is
-	''' only hidden and shown again for the next item.
+	''' Cancel is set unless Windows is shutting down or the application is exiting, so otherwise the
+	''' form is not destroyed here; it is only hidden and shown again for the next item.
 	''' </summary>
 	Private Sub frmNotFoundDialog_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		
-		Cancel = True
+		If Not (UnloadMode = System.Windows.Forms.CloseReason.WindowsShutDown Or UnloadMode = System.Windows.Forms.CloseReason.ApplicationExitCall) Then Cancel = True
         eventArgs.Cancel = Cancel
 		Me.Hide()
 
