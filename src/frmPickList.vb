@@ -40,7 +40,7 @@ Public Class frmPickList
             CBO = cboPickAccnts
         End If
         Dim ctsi = CBO.SelectedIndex
-        ctss = CBO.SelectedText
+        ctss = CBO.Text
 
         If CBO.Text <> "" Then
             aTransImporterM.PickReturnValue = ctss
