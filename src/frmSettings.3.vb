@@ -44,7 +44,7 @@ Partial Friend Class frmSettings
 
 	Private Sub txtPartNoSep_Validating(eventSender As Object, eventArgs As CancelEventArgs) Handles txtPartNoSep.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		txtPartNoSep.Text = txtPartNoSep.Text & vbLf
+		txtPartNoSep.Text = txtPartNoSep.Text.TrimEnd(vbLf.ToCharArray())
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -191,13 +191,14 @@ derr:
         End If
 
         Exit Sub
-' Outside testing, errors here end the handler with no message.
+' Outside testing, errors here are reported and end the handler.
 derr:
         Ern = Err.Number
         Erd = Err.Description
         Msg = "frm Settings Load Err=" & Ern & " " & Erd
 
         If MyTesting Then Stop : Resume
+        DoErrorsNoReturn(Msg, "CRITICAL" & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
     End Sub
 	
 	Private Sub cmdReturn_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdReturn.Click
@@ -387,6 +388,7 @@ derr:
 
     Private Sub SettingsDoRestOfLoad()
         Dim PBoolu As Boolean
+        Dim TaxItemsOK As Boolean
         Dim Z As Integer = 0
         Dim Z2 As Integer = 0
         Dim S As String = ""
@@ -417,11 +419,12 @@ derr:
             On Error Resume Next
             ' UBound raises an error when the array was never dimensioned, so the error number is
             ' the test for whether sales-tax items exist. A missing item list turns the tax combos
-            ' off only outside Canada.
+            ' off outside Canada; in Canada only the item tax combos are left unfilled.
             Z = UBound(SalesTaxItemsAR)
             Ern = Err.Number
             Erd = Err.Description
             On Error GoTo derr
+            TaxItemsOK = (Ern = 0)
             If Ern <> 0 AndAlso QBCountry <> "CA" Then   'CA (or when no list)dont use codes as has no sales tax item? thats why
                 PBoolu = False
             End If
@@ -439,6 +442,7 @@ derr:
 
 
         If PBoolu Then
+            If TaxItemsOK Then
             For Each CBO In cboItemTax
                 CBO.Items.Clear()
 
@@ -451,6 +455,7 @@ derr:
                     End If
                 Next Z
             Next
+            End If
 
             cboTaxCodeNZ.Items.Clear()
             cboTaxCodeNZ.Items.Add("")
