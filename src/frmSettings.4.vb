@@ -158,7 +158,7 @@ Err_:
         ' Validation is skipped until MainComplete is set. Saved settings can then load without
         ' prompting, and a blank entry is always accepted.
         If Not MainComplete Then Exit Sub
-        Dim Cancel As Boolean = Not IsNumeric(txtPriceDecimals.Text) Or ValDecSymFun(txtPriceDecimals.Text) > 9.0
+        Dim Cancel As Boolean = Not IsNumeric(txtPriceDecimals.Text) Or ValDecSymFun(txtPriceDecimals.Text) > 9.0 Or ValDecSymFun(txtPriceDecimals.Text) < 2.0
         If Cancel Then
             MsgBox("Invalid must be numeric and between 2 and 9 ")
             ' Cancelling keeps focus in the text box until the value passes.
@@ -179,7 +179,8 @@ Err_:
             If pOutInCostStr = "" Then Exit Function
             ' The input has the form vendor:cost, for example "VendorA:12.50". Without a colon,
             ' the function exits with no reason given.
-            If UBound(Split(pOutInCostStr, ":")) < 1 Then Exit Function
+            Dim sAR() As String = Split(pOutInCostStr, ":")
+            If UBound(sAR) < 1 Then Exit Function
             VendorName = sAR(0)
             If Not IsNumeric(sAR(1)) Then pOutReason = "Price Not Numeric " & sAR(1) : Exit Function
             'Sar(1) = price
@@ -190,6 +191,8 @@ Err_:
                 pOutReason = "Vendor Name (" & VendorName & " ) not found " & pOutReason
                 Exit Function
             End If
+            pOutVendor = VendorName
+            CustomCostRule = True
         End If
         Exit Function
     End Function
