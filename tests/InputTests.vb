@@ -445,4 +445,21 @@ Public Class InputTests
                End Sub)
         Assert.Equal({Lines(0), Lines(1) & "\lblue", Lines(3)}.Select(Function(L) L.Replace(",", vbTab)), File.ReadAllLines(Fn & ".tdt"))
     End Sub
+
+    <Fact>
+    Public Sub CopyPreviousRowDataFillsEveryBlankFieldUpToTheLastColumn()
+        Dim Fn As String = NewFile("j24-copyprev.csv")
+        File.WriteAllText(Fn, "Name,Item,Qty,Memo" & vbCrLf & "Smith,Widget,3,Note" & vbCrLf & ",Gadget,5," & vbCrLf)
+        P.OnUi(Sub()
+                   PlainSettings()
+                   Dim Was As Boolean = aTransImporterM.FormMain.lstOptSettingsPro.GetItemChecked(9)
+                   aTransImporterM.FormMain.lstOptSettingsPro.SetItemChecked(9, True) ' Copy Previous Row Data
+                   Try
+                       Dim Rows = ReadRows(Fn)
+                       Assert.Equal({"Smith", "Gadget", "5", "Note"}, Rows(1).Skip(1))
+                   Finally
+                       aTransImporterM.FormMain.lstOptSettingsPro.SetItemChecked(9, Was)
+                   End Try
+               End Sub)
+    End Sub
 End Class
