@@ -462,4 +462,19 @@ Public Class InputTests
                    End Try
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ColumnParsedWithParseMultiTakesAPartPastTheFourthOfTheCell()
+        ' The fifth "|" part of column B, then its second ";" part.
+        Dim Fn As String = NewFile("j24-parsemulti.csv")
+        File.WriteAllText(Fn, "Name,Codes" & vbCrLf & "Acme,a;b|c;d|e;f|g;h|i;j" & vbCrLf)
+        P.OnUi(Sub()
+                   PlainSettings()
+                   aTransImporterM.FormMain.cboCol(3).Text = "B:ParseMulti(|,5,;,2)"
+                   Dim Value As String = ""
+                   CommonHeadingsM.GetIfThereEither(Value, 3, False, Nothing, ReadRows(Fn)(0))
+                   aTransImporterM.FormMain.cboCol(3).Text = ""
+                   Assert.Equal("j", Value)
+               End Sub)
+    End Sub
 End Class
