@@ -106,4 +106,51 @@ Public Class FtpTests
                    Assert.False(File.Exists(Path.Combine(InFolder, Name)))
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub FtpDownloadSelectsTheDownloadedFileForTheImport()
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
+                   F.optFTPDispAfterDownloadEach.Checked = True
+                   F.optFTPDispRenameFileDone.Checked = True
+
+                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
+
+                   ' Download and Import (cmdDownloadAll) imports the files the main window has selected.
+                   Assert.Contains(Name, aTransImporterM.FormMain.filInput.SelectedItems.Cast(Of String))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FtpDownloadRenamesWithThePrefixInTheFilesFolder()
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
+                   F.optFTPDispAfterDownloadEach.Checked = True
+                   F.optFTPDispRenameFileWithPrefix.Checked = True
+                   F.txtFTPDispRenameFileWithPrefix.Text = "OLD_"
+
+                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
+
+                   Assert.True(File.Exists(SrvDir & "ftp/in/OLD_" & Name))
+                   Assert.False(File.Exists(SrvDir & "ftp/in/" & Name))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SftpDownloadRenamesWithThePrefixInTheFilesFolder()
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(SftpUrl, SrvDir & "sftp/in", SrvDir & "sftp/in/", Name)
+                   F.optFTPDispAfterDownloadEach.Checked = True
+                   F.optFTPDispRenameFileWithPrefix.Checked = True
+                   F.txtFTPDispRenameFileWithPrefix.Text = "OLD_"
+
+                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
+
+                   Assert.True(File.Exists(SrvDir & "sftp/in/OLD_" & Name))
+                   Assert.False(File.Exists(SrvDir & "sftp/in/" & Name))
+               End Sub)
+    End Sub
 End Class
