@@ -446,4 +446,31 @@ Public Class PurchaseImportTests
 
         Assert.Equal("100", Named("ItemInventory", "Buoy" & Id).Element("QuantityOnHand").Value)
     End Sub
+
+    <Fact>
+    Public Sub CreditCardChargeOfAVendorInTheVendorTableGoesToTheTablesAccount()
+        ' The vendor table: the row's vendor code, the payee it stands for and that payee's account.
+        Dim Table As String = Path.Combine(OSCommon.ProdPath, "Vendor.rep")
+        File.WriteAllLines(Table, {";Find" & vbTab & "Vendor" & vbTab & "Account", "C" & Id & vbTab & "Office" & Id & vbTab & "Travel" & Id})
+        ' Ticking "Vendor" in the settings' replacement list loads the table; unticking clears it.
+        Dim Tick = Sub(pOn As Boolean)
+                       aTransImporterM.FormSettings.lstOptLookupRep.SetItemChecked(5, pOn)
+                       aTransImporterM.FormSettings.lstOptLookupRep.SelectedIndex = -1
+                       aTransImporterM.FormSettings.lstOptLookupRep.SelectedIndex = 5
+                   End Sub
+        Try
+            Assert.True(Import("Credit Card Charge", {"Trans Accnt,Name,Date,,Line Entity Name,Memo,Item Name,Cost,Quantity,Desc,Accnt1,Line Amt,Billable,Class,Vendor",
+                                                      "Card" & Id & ",Office" & Id & ",2024-01-18,,,Trip,,,,Train fare,Supplies" & Id & ",42.50,,,C" & Id},
+                               Sub()
+                                   aTransImporterM.FormMain.cboCol(55).Text = "O"
+                                   Tick(True)
+                               End Sub,
+                               Sub() Tick(False)))
+        Finally
+            File.Delete(Table)
+        End Try
+
+        Dim Line = P.Records("CreditCardCharge").Single(Function(C) Ref(C, "AccountRef") = "Card" & Id).Element("ExpenseLineRet")
+        Assert.Equal({"Travel" & Id, "42.50"}, {Ref(Line, "AccountRef"), Line.Element("Amount").Value})
+    End Sub
 End Class
