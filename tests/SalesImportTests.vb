@@ -293,4 +293,35 @@ Public Class SalesImportTests
             Assert.Single(P.Records("Invoice"), Function(I) CStr(I.Element("LinkedTxn")?.Element("RefNumber")) = SO)
         Next
     End Sub
+
+    <Fact>
+    Public Sub PaymentDepositedByItsTypeGoesToTheBankListedForThatType()
+        P.OnUi(Sub()
+                   Assert.True(qbCommon.CustomerAddSub("Smith" & Id))
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<AccountAddRq><AccountAdd><Name>Checks" & Id & "</Name><AccountType>Bank</AccountType></AccountAdd></AccountAddRq>" &
+                       "<AccountAddRq><AccountAdd><Name>Till" & Id & "</Name><AccountType>Bank</AccountType></AccountAdd></AccountAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
+               End Sub)
+        ' Auto deposit of the payments of the types listed: checks into the first bank, cash into the second.
+        Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo,Payment Method",
+                                               "Smith" & Id & ",2024-03-05,P" & Id & ",10.00,,for cash,Cash"},
+                           Sub()
+                               With aTransImporterM.FormMain
+                                   .optRPApplyAuto.Checked = True : .cboCol(69).Text = "G"
+                                   .optDepositAutoInclude.Checked = True
+                                   .cboDepositAutoPaymentPMType.Text = "Check,Cash" : .cboDepositAutoAccnt.Text = "Checks" & Id & ";Till" & Id
+                               End With
+                           End Sub,
+                           Sub()
+                               With aTransImporterM.FormMain
+                                   .optDepositAutoOff.Checked = True
+                                   .cboDepositAutoPaymentPMType.Text = "" : .cboDepositAutoAccnt.Text = ""
+                               End With
+                           End Sub))
+
+        Dim Payment = P.Txn("ReceivePayment", "P" & Id)
+        Dim Deposit = P.Records("Deposit").Single(Function(D) D.Elements("DepositLineRet").Any(Function(L) CStr(L.Element("PaymentLine")?.Element("PaymentTxnID")) = Payment.Element("TxnID").Value))
+        Assert.Equal("Till" & Id, Deposit.Element("DepositToAccountRef").Element("FullName").Value)
+    End Sub
 End Class
