@@ -324,4 +324,35 @@ Public Class SalesImportTests
         Dim Deposit = P.Records("Deposit").Single(Function(D) D.Elements("DepositLineRet").Any(Function(L) CStr(L.Element("PaymentLine")?.Element("PaymentTxnID")) = Payment.Element("TxnID").Value))
         Assert.Equal("Till" & Id, Deposit.Element("DepositToAccountRef").Element("FullName").Value)
     End Sub
+
+    <Fact>
+    Public Sub GroupExpandedOnAnInvoiceSharesTheRowsPriceAmongItsMembers()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+                       "<ItemServiceAddRq><ItemServiceAdd><Name>Tune" & Id & "</Name><SalesOrPurchase><Price>20.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+                       "<ItemGroupAddRq><ItemGroupAdd><Name>Kit" & Id & "</Name><ItemGroupLine><ItemRef><FullName>Fit" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine>" &
+                       "<ItemGroupLine><ItemRef><FullName>Tune" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine></ItemGroupAdd></ItemGroupAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(2).StatusCode)
+               End Sub)
+        ' Group expansion (Platinum) spreads the group row over one line per member.
+        Dim WasPV As Short
+        Assert.True(Import("Invoice", {InvoiceHeader, "Smith" & Id & ",,,Kit" & Id & ",Service kit,1,30.00,2024-04-01,G" & Id},
+                           Sub()
+                               WasPV = CommonM.thisPV : CommonM.thisPV = 8
+                               aTransImporterM.FormSettings.chkGroupExpand.Checked = True
+                           End Sub,
+                           Sub()
+                               aTransImporterM.FormSettings.chkGroupExpand.Checked = False
+                               CommonM.thisPV = WasPV
+                           End Sub))
+
+        Dim Inv = P.Txn("Invoice", "G" & Id)
+        Assert.Equal("30.00", Inv.Element("BalanceRemaining").Value)
+        ' Between the group's start and end wording lines, each member takes its share of 30.00.
+        Assert.Equal({"Fit" & Id & " 1 x 15.00 = 15.00", "Tune" & Id & " 1 x 15.00 = 15.00"},
+                     Inv.Elements("InvoiceLineRet").Where(Function(L) L.Element("ItemRef") IsNot Nothing).
+                         Select(Function(L) L.Element("ItemRef").Element("FullName").Value & " " & CStr(L.Element("Quantity")) & " x " & CStr(L.Element("Rate")) & " = " & CStr(L.Element("Amount"))))
+    End Sub
 End Class
