@@ -355,4 +355,50 @@ Public Class SalesImportTests
                      Inv.Elements("InvoiceLineRet").Where(Function(L) L.Element("ItemRef") IsNot Nothing).
                          Select(Function(L) L.Element("ItemRef").Element("FullName").Value & " " & CStr(L.Element("Quantity")) & " x " & CStr(L.Element("Rate")) & " = " & CStr(L.Element("Amount"))))
     End Sub
+
+    <Fact>
+    Public Sub InvoiceForAJobOfAKnownCustomerGoesToTheJob()
+        Assert.True(Import("Invoice", {InvoiceHeader, "Smith" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,K" & Id}))
+        Assert.True(Import("Invoice", {InvoiceHeader & ",Job", "Smith" & Id & ",,,Widget" & Id & ",Blue widget,2,4.50,2024-01-16,L" & Id & ",,,,,,,Kitchen"},
+                           Sub() aTransImporterM.FormMain.cboCol(58).Text = "Job",
+                           Sub() aTransImporterM.FormMain.cboCol(58).Text = ""))
+
+        Assert.Equal("Smith" & Id & ":Kitchen", P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
+    End Sub
+    <Fact>
+    Public Sub RowNamingOnlyAJobGoesToThatJobOfItsCustomerWithJobLookup()
+        Assert.True(Import("Invoice", {InvoiceHeader & ",Job", "Smith" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,K" & Id & ",,,,,,,Kitchen" & Id},
+                           Sub() aTransImporterM.FormMain.cboCol(58).Text = "Job",
+                           Sub() aTransImporterM.FormMain.cboCol(58).Text = ""))
+        Assert.True(Import("Invoice", {InvoiceHeader & ",Job", ",,,Widget" & Id & ",Blue widget,2,4.50,2024-01-16,L" & Id & ",,,,,,,Kitchen" & Id},
+                           Sub()
+                               aTransImporterM.FormMain.cboCol(58).Text = "Job"
+                               aTransImporterM.FormMain.lstOptSettingsPremier.SetItemChecked(0, True)
+                           End Sub,
+                           Sub()
+                               aTransImporterM.FormMain.cboCol(58).Text = ""
+                               aTransImporterM.FormMain.lstOptSettingsPremier.SetItemChecked(0, False)
+                           End Sub))
+
+        Assert.Equal("Smith" & Id & ":Kitchen" & Id, P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
+    End Sub
+    <Fact>
+    Public Sub WithJobLookupARowGoesToTheJobOfItsOwnCustomerNotToAnotherCustomersJobOfThatName()
+        Assert.True(Import("Invoice", {InvoiceHeader & ",Job",
+                                       "Jones" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,J" & Id & ",,,,,,,Kitchen",
+                                       "Smith" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,K" & Id & ",,,,,,,Kitchen"},
+                           Sub() aTransImporterM.FormMain.cboCol(58).Text = "Job",
+                           Sub() aTransImporterM.FormMain.cboCol(58).Text = ""))
+        Assert.True(Import("Invoice", {InvoiceHeader & ",Job", "smith" & Id & ",,,Widget" & Id & ",Blue widget,2,4.50,2024-01-16,L" & Id & ",,,,,,,Kitchen"},
+                           Sub()
+                               aTransImporterM.FormMain.cboCol(58).Text = "Job"
+                               aTransImporterM.FormMain.lstOptSettingsPremier.SetItemChecked(0, True)
+                           End Sub,
+                           Sub()
+                               aTransImporterM.FormMain.cboCol(58).Text = ""
+                               aTransImporterM.FormMain.lstOptSettingsPremier.SetItemChecked(0, False)
+                           End Sub))
+
+        Assert.Equal("Smith" & Id & ":Kitchen", P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
+    End Sub
 End Class
