@@ -75,9 +75,9 @@ Partial Module qbCommon
 
         Const MemoGetTransactionNumber As Integer = 72
         CommonHeadingsM.GetIfThereEither(ccn, MemoGetTransactionNumber, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
-        CommonHeadingsM.GetIfThereEither(G, MemoGetCCN, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
+        G = shortstr
         ' If column 72 starts with Y, T or 1, the payment is marked to be printed and no RefNumber
-        ' is set. Otherwise column 36 becomes the RefNumber when it is not empty.
+        ' is set. Otherwise column 36, as cut above, becomes the RefNumber when it is not empty.
         If ccn <> "" AndAlso (Left(ccn, 1) = "Y" _
             OrElse Left(ccn, 1) = "T" _
             OrElse Left(ccn, 1) = "1") Then
