@@ -473,4 +473,13 @@ Public Class PurchaseImportTests
         Dim Line = P.Records("CreditCardCharge").Single(Function(C) Ref(C, "AccountRef") = "Card" & Id).Element("ExpenseLineRet")
         Assert.Equal({"Travel" & Id, "42.50"}, {Ref(Line, "AccountRef"), Line.Element("Amount").Value})
     End Sub
+
+    <Fact>
+    Public Sub BillPaymentCheckRefNumberOverTwentyCharactersIsSentCutAsTheWarningSays()
+        Assert.True(Import("Bill", {BillHeader, "Parts" & Id & ",,,,Parts,,60.00,2024-02-02,B" & Id & ",,,,,,,,,,Supplies" & Id}))
+        Assert.True(Import("Bill Payment Check", {PaymentHeader, "Parts" & Id & ",2024-02-05,1" & Id & "-ABCDEFGHIJKLMNOP,60.00,B" & Id & ",for B,Bank" & Id}))
+
+        Assert.Equal("B" & Id, P.Txn("BillPaymentCheck", "1" & Id & "-ABCDEFGHIJKL").Element("AppliedToTxnRet").Element("RefNumber").Value)
+        Assert.Contains("1" & Id & "-ABCDEFGHIJKL truncated from " & vbTab & "1" & Id & "-ABCDEFGHIJKLMNOP", P.ErrLog())
+    End Sub
 End Class
