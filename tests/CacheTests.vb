@@ -92,4 +92,20 @@ Public Class CacheTests
         Assert.Equal(Loaded.Length & " records loaded cache transactions file", Click(Function(B) B.cmdCacheTransRtpLoadFromFile))
         Assert.Equal(Loaded, Cached())
     End Sub
+    <Fact>
+    Public Sub TheCacheLoadedFromItsFileIsWrittenBackWholeCycleAfterCycle()
+        Assert.True(ImportInvoice())
+        Click(Function(B) B.cmdCacheTransLoadFromQB)
+        Dim Loaded As String() = Cached()
+        Click(Function(B) B.cmdCacheTransRptWrite)
+        Click(Function(B) B.cmdCacheTransRtpLoadFromFile)
+        Dim Headings As String() = QBCacheTrans.CacheTransRptColDescAR
+
+        For Cycle As Integer = 1 To 2
+            Assert.Equal(Loaded.Length + 1 & " Cache Transaction records written", Click(Function(B) B.cmdCacheTransRptWrite))
+            Assert.Equal(Loaded.Length & " records loaded cache transactions file", Click(Function(B) B.cmdCacheTransRtpLoadFromFile))
+            Assert.Equal(Loaded, Cached())
+            Assert.Equal(Headings, QBCacheTrans.CacheTransRptColDescAR)
+        Next
+    End Sub
 End Class
