@@ -311,4 +311,23 @@ Public Class AutomationTests
         Assert.Equal("", aTransImporterM.FileToImport)
         Assert.DoesNotContain("File Not Found", P.ErrLog().Substring(Logged))
     End Sub
+
+    <Fact>
+    Public Sub FileImportedIsKnownAsImportedAfterTheNextStart()
+        Dim Fn As String = "done" & Id & ".csv"
+        WriteInvoice(Path.Combine(InFolder, Fn), "D" & Id)
+        P.OnUi(Sub()
+                   InvoiceSettings("*.csv")
+                   StartWith("Import=" & InFolder.Replace("/", "\") & "\" & Fn)
+                   Dim Imported As String = aTransImporterM.InputFFn
+                   Assert.True(Posted("D" & Id))
+
+                   ' The next start reads the files done back from the control file the import wrote.
+                   StartWith("/PROFILE=" & ProgramFixture.Profile)
+                   aTransImporterM.InputFFn = Imported
+                   Dim WasDone As Boolean
+                   Assert.True(DoneControl.DoFileDoneCheck(False, WasDone))
+                   Assert.True(WasDone)
+               End Sub)
+    End Sub
 End Class
