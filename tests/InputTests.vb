@@ -477,4 +477,26 @@ Public Class InputTests
                    Assert.Equal("j", Value)
                End Sub)
     End Sub
+
+    Public Sub MappingWizardMapsAMappedHeadingToTheOtherFieldPicked()
+        P.OnUi(Sub()
+                   ProgramFixture.LoadSample("Invoice")
+                   CommonM.DoingXLS = False ' as after reading a text file
+                   aTransImporterM.FormMain.cboCol(1).Text = "Item Name" ' the field mapped by the heading
+                   aTransImporterM.FormMain.mnuToolsMappingWiz_Click(Nothing, EventArgs.Empty)
+                   Dim F = Global.TransImporter4.My.MyProject.Forms.frmMapping
+                   Try
+                       Dim Grid = CType(F.Controls.Find("dgvMapping", True).Single, Windows.Forms.DataGridView)
+                       Dim Row = Grid.Rows.Cast(Of Windows.Forms.DataGridViewRow).Single(Function(R) CStr(R.Cells(F.dgvCHeader.Index).Value) = "Item Name")
+                       ' The user picks another field in the drop-down of that mapped row.
+                       Grid.CurrentCell = Row.Cells(F.dgvCMappedTo.Index)
+                       Grid.CurrentCell.Value = aTransImporterM.FormMain.lblCboCols(3).Text
+                       GetType(frmMapping).GetMethod("DoCellChange", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Grid, EventArgs.Empty})
+                       Assert.Equal("Item Name", aTransImporterM.FormMain.cboCol(3).Text)
+                   Finally
+                       F.cmdQuit.PerformClick()
+                       aTransImporterM.FormMain.ClearCBOCols()
+                   End Try
+               End Sub)
+    End Sub
 End Class
