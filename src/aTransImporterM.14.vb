@@ -155,6 +155,7 @@ Err_Renamed:
         End If
         If MyTesting Then Stop : Resume
         DoErrorsNoReturnStdCancel(Msg, "CRITICAL" & vbTab & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, 1, False, Nothing)
+        Return -1
     End Function
 
     Public Sub DoPayForRenewal(Optional ByRef pOutReason As String = "")
