@@ -446,4 +446,10 @@ Public Class SalesImportTests
         Assert.Equal("0.00", P.Txn("ReceivePayment", "P" & Id).Element("UnusedPayment").Value)
         Assert.Equal("10.00", P.Txn("ReceivePayment", "Q" & Id).Element("UnusedPayment").Value)
     End Sub
+
+    Public Sub InvoiceDatedInWordsGetsThatDate()
+        Assert.True(Import("Invoice", {InvoiceHeader, "Smith" & Id & ",,,Widget" & Id & ",Blue widget,2,4.50,15 Mar 2024,W" & Id}))
+
+        Assert.Equal("2024-03-15", P.Txn("Invoice", "W" & Id).Element("TxnDate").Value)
+    End Sub
 End Class
