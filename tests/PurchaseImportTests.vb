@@ -482,4 +482,22 @@ Public Class PurchaseImportTests
         Assert.Equal("B" & Id, P.Txn("BillPaymentCheck", "1" & Id & "-ABCDEFGHIJKL").Element("AppliedToTxnRet").Element("RefNumber").Value)
         Assert.Contains("1" & Id & "-ABCDEFGHIJKL truncated from " & vbTab & "1" & Id & "-ABCDEFGHIJKLMNOP", P.ErrLog())
     End Sub
+
+    Public Sub JournalEntryThePackageRefusesFromAWorkbookIsSentOnce()
+        Assert.True(Import("Journal Entry", {"Date,Ref #,Accnt1,Line Amt,Memo",
+                                             "2024-02-05,J" & Id & ",Supplies" & Id & ",100.00,Moved", "2024-02-05,J" & Id & ",Petty" & Id & ",-90.00,Moved"},
+                           Sub() aTransImporterM.FormSettingsBase.chkUseExcelForCSV.Checked = True,
+                           Sub() aTransImporterM.FormSettingsBase.chkUseExcelForCSV.Checked = False))
+
+        Assert.Matches("Complete for file=JournalEntry" & Id & ".csv Transactions added=0, .* Errs=1,", P.ErrLog())
+    End Sub
+
+    <Fact>
+    Public Sub JournalEntriesAfterABlankLineAreImportedToo()
+        Assert.True(Import("Journal Entry", {"Date,Ref #,Accnt1,Line Amt,Memo",
+                                             "2024-02-06,J" & Id & ",Supplies" & Id & ",10.00,Moved", "2024-02-06,J" & Id & ",Petty" & Id & ",-10.00,Moved", "",
+                                             "2024-02-06,K" & Id & ",Supplies" & Id & ",20.00,Moved", "2024-02-06,K" & Id & ",Petty" & Id & ",-20.00,Moved"}))
+
+        Assert.Equal("20.00", P.Txn("JournalEntry", "K" & Id).Element("JournalDebitLine").Element("Amount").Value)
+    End Sub
 End Class
