@@ -500,4 +500,12 @@ Public Class PurchaseImportTests
 
         Assert.Equal("20.00", P.Txn("JournalEntry", "K" & Id).Element("JournalDebitLine").Element("Amount").Value)
     End Sub
+
+    <Fact>
+    Public Sub TimeTrackingOfNegativeWholeHoursStaysNegative()
+        Assert.True(Import("Time Tracking", {"Name,Date,Quantity,Item Name,Payroll Item,Billable,Desc,Price,Line Entity Name,Class",
+                                             "Pat" & Id & ",2024-01-18,-3,Consult" & Id & ",,N,Correction,,,"}))
+
+        Assert.Equal("-PT3H0M0S", P.Records("TimeTracking").Single(Function(T) Ref(T, "EntityRef") = "Pat" & Id).Element("Duration").Value)
+    End Sub
 End Class
