@@ -508,4 +508,13 @@ Public Class PurchaseImportTests
 
         Assert.Equal("-PT3H0M0S", P.Records("TimeTracking").Single(Function(T) Ref(T, "EntityRef") = "Pat" & Id).Element("Duration").Value)
     End Sub
+
+    <Fact>
+    Public Sub JournalEntryFileIsSplitByTheDelimiterChosenInTheSettings()
+        Assert.True(Import("Journal Entry", {"Date;Ref #;Accnt1;Line Amt;Memo",
+                                             "2024-02-06;J" & Id & ";Supplies" & Id & ";10.00;Moved", "2024-02-06;J" & Id & ";Petty" & Id & ";-10.00;Moved"},
+                           Sub() aTransImporterM.FormSettings.cboDLM.Text = ";", Sub() aTransImporterM.FormSettings.cboDLM.Text = ""))
+
+        Assert.Equal("10.00", P.Txn("JournalEntry", "J" & Id).Element("JournalDebitLine").Element("Amount").Value)
+    End Sub
 End Class
