@@ -104,9 +104,9 @@ Partial Friend Class frmMain
                     ExcelStuffM.UsedRowsInt = ExcelStuffM.WS.UsedRange.Rows.Count + ExcelStuffM.RowStart
                     ExcelStuffM.UsedColsSht = ExcelStuffM.WS.UsedRange.Columns.Count
                     t = ExcelStuffM.WS.UsedRange.Address
-                    ' The first letter of the address with "$" removed is the first used column.
+                    ' The column letters of the address with "$" removed are the first used column.
                     ' For "$C$1:$F$20", x = "C" and UsedColsSht = 4 + 3 - 1 = 6, the column F.
-                    x = VB.Mid(Replace(t, "$", ""), 1, 1)
+                    x = Split(Replace(t, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
                     ExcelStuffM.UsedColsSht = ExcelStuffM.UsedColsSht + ExcelStuffM.Col2IntANew(x, Nothing, "", "") - 1
                     ' Clamped so ColNames(UsedColsSht) below stays in range.
                     If ExcelStuffM.UsedColsSht > UBound(ExcelStuffM.ColNames) Then ExcelStuffM.UsedColsSht = UBound(ExcelStuffM.ColNames)
