@@ -517,4 +517,14 @@ Public Class PurchaseImportTests
 
         Assert.Equal("10.00", P.Txn("JournalEntry", "J" & Id).Element("JournalDebitLine").Element("Amount").Value)
     End Sub
+
+    Public Sub CreditCardRowsAfterABlankLineAreStillCharged()
+        Assert.True(Import("Credit Card Charge", {"Trans Accnt,Name,Date,,Line Entity Name,Memo,Item Name,Cost,Quantity,Desc,Accnt1,Line Amt,Billable,Class",
+                                                  "Card" & Id & ",Office" & Id & ",2024-01-18,,,Office supplies,,,,Printer paper,Supplies" & Id & ",42.50,,",
+                                                  "",
+                                                  "Card" & Id & ",Parts" & Id & ",2024-01-19,,,Parts,,,,Toner,Supplies" & Id & ",30.00,,"}))
+
+        Dim Charges = P.Records("CreditCardCharge").Where(Function(C) Ref(C, "AccountRef") = "Card" & Id).ToArray
+        Assert.Equal({"Office" & Id, "Parts" & Id}, Charges.Select(Function(C) Ref(C, "PayeeEntityRef")))
+    End Sub
 End Class
