@@ -527,4 +527,12 @@ Public Class PurchaseImportTests
         Dim Charges = P.Records("CreditCardCharge").Where(Function(C) Ref(C, "AccountRef") = "Card" & Id).ToArray
         Assert.Equal({"Office" & Id, "Parts" & Id}, Charges.Select(Function(C) Ref(C, "PayeeEntityRef")))
     End Sub
+
+    <Fact>
+    Public Sub BillRowOfOnlyDelimitersIsABlankRowNotABill()
+        Assert.True(Import("Bill", {BillHeader, "Parts" & Id & ",,,Widget" & Id & ",Blue widget,4,2.25,2024-01-21,B" & Id, New String(","c, 18)}))
+
+        Assert.Equal({"Widget" & Id & " 4 x 2.25 = 9.00"}, Lines(P.Txn("Bill", "B" & Id)))
+        Assert.Matches("Complete for file=Bill" & Id & ".csv Transactions added=1, .* Errs=0,", P.ErrLog())
+    End Sub
 End Class
