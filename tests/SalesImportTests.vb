@@ -452,4 +452,18 @@ Public Class SalesImportTests
 
         Assert.Equal("2024-03-15", P.Txn("Invoice", "W" & Id).Element("TxnDate").Value)
     End Sub
+
+    Public Sub InvoicePaymentIsRecordedUnderTheCheckNumberOfItsRow()
+        Assert.True(Import("Invoice", {InvoiceHeader & ",,,,,,,,,,Payment Amt,Check No",
+                                       "Smith" & Id & ",,,Widget" & Id & ",First,2,10.00,2024-03-01,A" & Id & ",,,,,,,,,,,,,,,,20.00,C" & Id},
+                           Sub()
+                               aTransImporterM.FormMain.optInvoicePayment.Checked = True
+                               aTransImporterM.FormMain.cboCol(54).Text = "Y" : aTransImporterM.FormMain.cboCol(60).Text = "Z"
+                           End Sub,
+                           Sub() aTransImporterM.FormMain.optInvoice.Checked = True))
+
+        Dim Payment = P.Records("ReceivePayment").Single(Function(R) CStr(R.Element("AppliedToTxnRet")?.Element("RefNumber")) = "A" & Id)
+        Assert.Equal("C" & Id, Payment.Element("RefNumber").Value)
+        Assert.Equal("20.00", Payment.Element("TotalAmount").Value)
+    End Sub
 End Class
