@@ -92,6 +92,7 @@ Public Class CacheTests
         Assert.Equal(Loaded.Length & " records loaded cache transactions file", Click(Function(B) B.cmdCacheTransRtpLoadFromFile))
         Assert.Equal(Loaded, Cached())
     End Sub
+
     <Fact>
     Public Sub TheCacheLoadedFromItsFileIsWrittenBackWholeCycleAfterCycle()
         Assert.True(ImportInvoice())

@@ -478,6 +478,7 @@ Public Class InputTests
                End Sub)
     End Sub
 
+    <Fact>
     Public Sub MappingWizardMapsAMappedHeadingToTheOtherFieldPicked()
         P.OnUi(Sub()
                    ProgramFixture.LoadSample("Invoice")

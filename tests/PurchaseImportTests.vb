@@ -483,6 +483,7 @@ Public Class PurchaseImportTests
         Assert.Contains("1" & Id & "-ABCDEFGHIJKL truncated from " & vbTab & "1" & Id & "-ABCDEFGHIJKLMNOP", P.ErrLog())
     End Sub
 
+    <Fact>
     Public Sub JournalEntryThePackageRefusesFromAWorkbookIsSentOnce()
         Assert.True(Import("Journal Entry", {"Date,Ref #,Accnt1,Line Amt,Memo",
                                              "2024-02-05,J" & Id & ",Supplies" & Id & ",100.00,Moved", "2024-02-05,J" & Id & ",Petty" & Id & ",-90.00,Moved"},
@@ -518,6 +519,7 @@ Public Class PurchaseImportTests
         Assert.Equal("10.00", P.Txn("JournalEntry", "J" & Id).Element("JournalDebitLine").Element("Amount").Value)
     End Sub
 
+    <Fact>
     Public Sub CreditCardRowsAfterABlankLineAreStillCharged()
         Assert.True(Import("Credit Card Charge", {"Trans Accnt,Name,Date,,Line Entity Name,Memo,Item Name,Cost,Quantity,Desc,Accnt1,Line Amt,Billable,Class",
                                                   "Card" & Id & ",Office" & Id & ",2024-01-18,,,Office supplies,,,,Printer paper,Supplies" & Id & ",42.50,,",

@@ -365,6 +365,7 @@ Public Class SalesImportTests
 
         Assert.Equal("Smith" & Id & ":Kitchen", P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
     End Sub
+
     <Fact>
     Public Sub RowNamingOnlyAJobGoesToThatJobOfItsCustomerWithJobLookup()
         Assert.True(Import("Invoice", {InvoiceHeader & ",Job", "Smith" & Id & ",,,Widget" & Id & ",Blue widget,1,4.50,2024-01-15,K" & Id & ",,,,,,,Kitchen" & Id},
@@ -382,6 +383,7 @@ Public Class SalesImportTests
 
         Assert.Equal("Smith" & Id & ":Kitchen" & Id, P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
     End Sub
+
     <Fact>
     Public Sub WithJobLookupARowGoesToTheJobOfItsOwnCustomerNotToAnotherCustomersJobOfThatName()
         Assert.True(Import("Invoice", {InvoiceHeader & ",Job",
@@ -401,6 +403,7 @@ Public Class SalesImportTests
 
         Assert.Equal("Smith" & Id & ":Kitchen", P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
     End Sub
+
     <Fact>
     Public Sub InvoiceAutoApplyExactOnlyTakesThePaymentOfTheInvoiceAmount()
         ' Two payments kept as credit; the invoice takes the one whose unused amount is its total.
@@ -424,6 +427,7 @@ Public Class SalesImportTests
         Assert.Equal("0.00", P.Txn("ReceivePayment", "Q" & Id).Element("UnusedPayment").Value)
         Assert.Equal("30.00", P.Txn("ReceivePayment", "P" & Id).Element("UnusedPayment").Value)
     End Sub
+
     <Fact>
     Public Sub InvoiceAutoApplyWithoutAnExactPaymentTakesTheOldestPaymentsInTurn()
         P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id)))
@@ -447,12 +451,14 @@ Public Class SalesImportTests
         Assert.Equal("10.00", P.Txn("ReceivePayment", "Q" & Id).Element("UnusedPayment").Value)
     End Sub
 
+    <Fact>
     Public Sub InvoiceDatedInWordsGetsThatDate()
         Assert.True(Import("Invoice", {InvoiceHeader, "Smith" & Id & ",,,Widget" & Id & ",Blue widget,2,4.50,15 Mar 2024,W" & Id}))
 
         Assert.Equal("2024-03-15", P.Txn("Invoice", "W" & Id).Element("TxnDate").Value)
     End Sub
 
+    <Fact>
     Public Sub InvoicePaymentIsRecordedUnderTheCheckNumberOfItsRow()
         Assert.True(Import("Invoice", {InvoiceHeader & ",,,,,,,,,,Payment Amt,Check No",
                                        "Smith" & Id & ",,,Widget" & Id & ",First,2,10.00,2024-03-01,A" & Id & ",,,,,,,,,,,,,,,,20.00,C" & Id},
