@@ -122,35 +122,21 @@ Public Class FtpTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub FtpDownloadRenamesWithThePrefixInTheFilesFolder()
+    <Theory>
+    <InlineData(FtpUrl, "/in", "ftp/in/")>
+    <InlineData(SftpUrl, SrvDir & "sftp/in", "sftp/in/")>
+    Public Sub DownloadRenamesWithThePrefixInTheFilesFolder(pUrl As String, pFolder As String, pServed As String)
         P.OnUi(Sub()
                    Dim Name As String = Nothing, Reason As String = Nothing
-                   Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
+                   Dim F = SettingsFor(pUrl, pFolder, SrvDir & pServed, Name)
                    F.optFTPDispAfterDownloadEach.Checked = True
                    F.optFTPDispRenameFileWithPrefix.Checked = True
                    F.txtFTPDispRenameFileWithPrefix.Text = "OLD_"
 
                    Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
 
-                   Assert.True(File.Exists(SrvDir & "ftp/in/OLD_" & Name))
-                   Assert.False(File.Exists(SrvDir & "ftp/in/" & Name))
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub SftpDownloadRenamesWithThePrefixInTheFilesFolder()
-        P.OnUi(Sub()
-                   Dim Name As String = Nothing, Reason As String = Nothing
-                   Dim F = SettingsFor(SftpUrl, SrvDir & "sftp/in", SrvDir & "sftp/in/", Name)
-                   F.optFTPDispAfterDownloadEach.Checked = True
-                   F.optFTPDispRenameFileWithPrefix.Checked = True
-                   F.txtFTPDispRenameFileWithPrefix.Text = "OLD_"
-
-                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
-
-                   Assert.True(File.Exists(SrvDir & "sftp/in/OLD_" & Name))
-                   Assert.False(File.Exists(SrvDir & "sftp/in/" & Name))
+                   Assert.True(File.Exists(SrvDir & pServed & "OLD_" & Name))
+                   Assert.False(File.Exists(SrvDir & pServed & Name))
                End Sub)
     End Sub
 End Class

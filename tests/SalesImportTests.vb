@@ -404,49 +404,41 @@ Public Class SalesImportTests
         Assert.Equal("Smith" & Id & ":Kitchen", P.Txn("Invoice", "L" & Id).Element("CustomerRef").Element("FullName").Value)
     End Sub
 
-    <Fact>
-    Public Sub InvoiceAutoApplyExactOnlyTakesThePaymentOfTheInvoiceAmount()
-        ' Two payments kept as credit; the invoice takes the one whose unused amount is its total.
+    ' Two payments of Smith kept as credit, then an invoice of 50.00 auto-applied by the rule given.
+    Private Sub ImportPaymentsThenAutoAppliedInvoice(pPayments As String(), pRule As String)
         P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id)))
-        Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo",
-                                               "Smith" & Id & ",2024-03-01,P" & Id & ",30.00,Z" & Id & ",",
-                                               "Smith" & Id & ",2024-03-02,Q" & Id & ",50.00,Z" & Id & ","},
+        Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo"}.Concat(pPayments).ToArray(),
                            Sub() aTransImporterM.FormMain.optRPApplyByTrans.Checked = True,
                            Sub() aTransImporterM.FormMain.optRPApplyAuto.Checked = True))
         Assert.True(Import("Invoice", {InvoiceHeader, "Smith" & Id & ",,,Widget" & Id & ",Blue widget,10,5.00,2024-03-05,I" & Id},
                            Sub()
                                aTransImporterM.FormMain.chkInvoiceAutoApply.Checked = True
-                               aTransImporterM.FormMain.cboInvoiceAutoApply.Text = "Oldest Exact matching open ONLY"
+                               aTransImporterM.FormMain.cboInvoiceAutoApply.Text = pRule
                            End Sub,
                            Sub()
                                aTransImporterM.FormMain.chkInvoiceAutoApply.Checked = False
                                aTransImporterM.FormMain.cboInvoiceAutoApply.Text = "None"
                            End Sub))
-
         Assert.Equal("0.00", P.Txn("Invoice", "I" & Id).Element("BalanceRemaining").Value)
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceAutoApplyExactOnlyTakesThePaymentOfTheInvoiceAmount()
+        ' The invoice takes the payment whose unused amount is its total.
+        ImportPaymentsThenAutoAppliedInvoice({"Smith" & Id & ",2024-03-01,P" & Id & ",30.00,Z" & Id & ",",
+                                              "Smith" & Id & ",2024-03-02,Q" & Id & ",50.00,Z" & Id & ","},
+                                             "Oldest Exact matching open ONLY")
+
         Assert.Equal("0.00", P.Txn("ReceivePayment", "Q" & Id).Element("UnusedPayment").Value)
         Assert.Equal("30.00", P.Txn("ReceivePayment", "P" & Id).Element("UnusedPayment").Value)
     End Sub
 
     <Fact>
     Public Sub InvoiceAutoApplyWithoutAnExactPaymentTakesTheOldestPaymentsInTurn()
-        P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id)))
-        Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo",
-                                               "Smith" & Id & ",2024-03-02,Q" & Id & ",30.00,Z" & Id & ",",
-                                               "Smith" & Id & ",2024-03-01,P" & Id & ",30.00,Z" & Id & ","},
-                           Sub() aTransImporterM.FormMain.optRPApplyByTrans.Checked = True,
-                           Sub() aTransImporterM.FormMain.optRPApplyAuto.Checked = True))
-        Assert.True(Import("Invoice", {InvoiceHeader, "Smith" & Id & ",,,Widget" & Id & ",Blue widget,10,5.00,2024-03-05,I" & Id},
-                           Sub()
-                               aTransImporterM.FormMain.chkInvoiceAutoApply.Checked = True
-                               aTransImporterM.FormMain.cboInvoiceAutoApply.Text = "Oldest Exact matching open amount then oldest"
-                           End Sub,
-                           Sub()
-                               aTransImporterM.FormMain.chkInvoiceAutoApply.Checked = False
-                               aTransImporterM.FormMain.cboInvoiceAutoApply.Text = "None"
-                           End Sub))
+        ImportPaymentsThenAutoAppliedInvoice({"Smith" & Id & ",2024-03-02,Q" & Id & ",30.00,Z" & Id & ",",
+                                              "Smith" & Id & ",2024-03-01,P" & Id & ",30.00,Z" & Id & ","},
+                                             "Oldest Exact matching open amount then oldest")
 
-        Assert.Equal("0.00", P.Txn("Invoice", "I" & Id).Element("BalanceRemaining").Value)
         Assert.Equal("0.00", P.Txn("ReceivePayment", "P" & Id).Element("UnusedPayment").Value)
         Assert.Equal("10.00", P.Txn("ReceivePayment", "Q" & Id).Element("UnusedPayment").Value)
     End Sub
