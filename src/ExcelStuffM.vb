@@ -741,6 +741,11 @@ L2:     'not found err 340
         Exit Function
     End Function
 
+    ' The column letters a range address starts with: "$AB$3:$H$50" gives "AB".
+    Function FirstColLetters(ByVal pAddress As String) As String
+        Return Split(Replace(pAddress, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
+    End Function
+
     Function Col2IntANew(ByRef pCol As String _
             , Optional ByRef pLblCBOCOl As Object = Nothing _
             , Optional ByRef pUseColHeadingStr As String = "" _

@@ -99,7 +99,7 @@ Partial Friend Class frmMain
             ' The leading letters of the used-range address are the first used column, so the count is
             ' shifted to give the last used column index. "$C$2:$H$40" gives 6 columns + 3 - 1 =
             ' 8.
-            sCboCol = Split(Replace(TotalStr, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
+            sCboCol = FirstColLetters(TotalStr)
             UsedColsSht = UsedColsSht + Col2IntANew(sCboCol, Nothing, "", "") - 1
             ' UsedColsSht indexes ColNames when each row's range address is built, so it is capped
             ' to that array.

@@ -113,7 +113,7 @@ Partial Friend Class frmMain
 			WholeRange = WS.UsedRange.Address
 			' These are the leading letters of the used-range address with "$" removed, e.g.
 			' "$C$3:$H$50" gives "C".
-			t = VB.Split(VB.Replace(WholeRange, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray()) 'gets first column letters
+			t = FirstColLetters(WholeRange) 'gets first column letters
 			
 			' Turns the column count into the last used column number: 6 columns starting at C (3)
 			' give 6 + 3 - 1 = 8.

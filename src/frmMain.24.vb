@@ -106,7 +106,7 @@ Partial Friend Class frmMain
                     t = ExcelStuffM.WS.UsedRange.Address
                     ' The column letters of the address with "$" removed are the first used column.
                     ' For "$C$1:$F$20", x = "C" and UsedColsSht = 4 + 3 - 1 = 6, the column F.
-                    x = Split(Replace(t, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
+                    x = FirstColLetters(t)
                     ExcelStuffM.UsedColsSht = ExcelStuffM.UsedColsSht + ExcelStuffM.Col2IntANew(x, Nothing, "", "") - 1
                     ' Clamped so ColNames(UsedColsSht) below stays in range.
                     If ExcelStuffM.UsedColsSht > UBound(ExcelStuffM.ColNames) Then ExcelStuffM.UsedColsSht = UBound(ExcelStuffM.ColNames)

@@ -81,7 +81,7 @@ Partial Friend Class frmMain
 			' The column letters of the used range address are taken as the first used
 			' column. For example, $C$1:$F$20 with 4 columns gives 4 + 3 - 1 = 6, so the count
 			' starts from column A.
-			UsedLastColStr = Split(Replace(s, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
+			UsedLastColStr = FirstColLetters(s)
 			UsedColsSht = UsedColsSht + Col2IntANew(UsedLastColStr, Nothing, "", "") - 1
 			' ColNames is indexed by UsedColsSht below, so the count must stay within its bounds.
 			If UsedColsSht > UBound(ColNames) Then UsedColsSht = CShort(UBound(ColNames))

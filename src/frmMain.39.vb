@@ -87,7 +87,7 @@ Partial Friend Class frmMain
                     ' Takes the column letters of the used range address, e.g. "$C$2:$H$40" gives
                     ' "C". With 6 used columns that is 6 + 3 - 1 = 8, the absolute index of the
                     ' last used column.
-                    C2 = Split(Replace(cr, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
+                    C2 = FirstColLetters(cr)
                     UsedColsSht = UsedColsSht + Col2IntANew(C2) - 1
                     If UsedColsSht > UBound(ColNames) Then UsedColsSht = UBound(ColNames)
 

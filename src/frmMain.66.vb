@@ -176,7 +176,7 @@ ErrorHandler:
                 UsedColsSht = WS.UsedRange.Columns.Count
                 UsedRange = WS.UsedRange.Address(, , Excel.XlReferenceStyle.xlA1)
                 ' "$B$2:$F$40" becomes "B2:F40", so the start column is "B".
-                UseRangeStart = Split(Replace(UsedRange, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
+                UseRangeStart = FirstColLetters(UsedRange)
 
                 'cols usedcolssht has already accumlated the columns for each times thru
                 UsedColsSht += (Col2IntANew(UseRangeStart, Nothing, "", "") - 1)

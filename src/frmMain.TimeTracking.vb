@@ -102,7 +102,7 @@ Partial Friend Class frmMain
                     ' column letters of the address, such as "B" from "$B$1:$P$18", are used to shift
                     ' the count so it reaches the last used column.
                     StrVal = WS.UsedRange.Address ' "$B$1:$P$18"
-                    tmpLastColLetter = Split(Replace(StrVal, "$", ""), ":")(0).TrimEnd("0123456789".ToCharArray())
+                    tmpLastColLetter = FirstColLetters(StrVal)
                     UsedColsSht = UsedColsSht +
                         Col2IntANew(tmpLastColLetter) - 1
                     ' The cap keeps ColNames(UsedColsSht) a valid index when building the ranges
