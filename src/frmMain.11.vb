@@ -31,11 +31,8 @@ Partial Friend Class frmMain
 			olds = CommonM.TheErrFn
 			If Not My.Computer.FileSystem.FileExists(CommonM.TheErrFFN) Then
 				MsgBox("Log file not found " & vbCrLf & CommonM.TheErrFFN)
-				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
-				Exit Sub
 			ElseIf FormSettings.optViewLogExcel.Checked Then
 				Call openSS(olds, WB, WS, "1", True, "O", Nothing, True, "")
-				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
 			ElseIf FormSettings.optViewLogNotePad.Checked Then
 				ef = "Notepad " & CommonM.TheErrFFN
 				Shell(ef, vbNormalFocus)
@@ -43,16 +40,14 @@ Partial Friend Class frmMain
 				' The one-second pause gives Notepad time to open the file before the log is
 				' reopened in APPEND mode.
 				Sleep(1000)
-				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
 			Else
 				' When neither viewer option is checked, the file opens with whatever program
 				' Windows associates with it.
 				retB = ShellExecute(0, vbNullString, TheErrFFN, Nothing, AaaTeXEXEPath, 1)
 				DoEvents()
 				Sleep(1000)
-				If ErrOpened Then OpenErrLog("APPEND", True, True, "")
-				Exit Sub
 			End If
+			If ErrOpened Then OpenErrLog("APPEND", True, True, "")
 			Exit Sub
 		End If
 		Exit Sub
