@@ -8,13 +8,16 @@ Partial Friend Class frmSettings
 
     ''' <summary>
     ''' Unlike most loaders, this calls GetReplFile every time item 20 is checked, even if the table
-    ''' is already filled. Its return value is not tested, so a failed load shows no message here.
+    ''' is already filled. A False result shows a message unless retB is 2 after the call.
     ''' </summary>
     Private Sub RepCouponCode()
         If lstOptLookupRep.GetItemChecked(20) = True Then
 
-            aTransImporterM.GetReplFile("CouponCode", aTransImporterM.RepCouponCodeFndAR, aTransImporterM.RepCouponCodeAR,
-                aTransImporterM.RepCouponCodeNdx, , aTransImporterM.RepCouponCodeItemAR, , TabName)
+            If Not aTransImporterM.GetReplFile("CouponCode", aTransImporterM.RepCouponCodeFndAR, aTransImporterM.RepCouponCodeAR,
+                aTransImporterM.RepCouponCodeNdx, , aTransImporterM.RepCouponCodeItemAR, , TabName) AndAlso retB <> 2 Then
+                MsgBox("Failed to load table")
+                Exit Sub
+            End If
         ElseIf lstOptLookupRep.GetItemChecked(20) = False Then
             ' Clearing only happens when something was loaded. With the count already 0, the
             ' arrays are left as they are.
@@ -93,9 +96,10 @@ Partial Friend Class frmSettings
                     ' A retB of 2 leaves without a message and without setting TabName.
                     If retB = 2 Then Exit Sub
                     MsgBox("Failed to load table")
+                    Exit Sub
                 End If
-                ' This runs even after the "Failed to load table" message, because there is no
-                ' Exit Sub on that path. TabName then takes whatever RepItemFFN holds.
+                ' This runs only after a successful load. TabName then takes whatever RepItemFFN
+                ' holds.
                 TabName = aTransImporterM.RepItemFFN
             Else
                 L = L
@@ -330,7 +334,7 @@ ErrHandler:
     End Sub
     Private Sub RepReps()
         If lstOptLookupRep.GetItemChecked(14) = True Then
-            If aTransImporterM.RepCLNdx = 0 Then
+            If aTransImporterM.RepRepNdx = 0 Then
                 If Not aTransImporterM.GetReplFile("Rep", aTransImporterM.RepFndAR, aTransImporterM.RepRepAR,
                     aTransImporterM.RepRepNdx, , , , TabName) AndAlso retB <> 2 Then
                     MsgBox("Failed to load table")
@@ -340,7 +344,7 @@ ErrHandler:
         ElseIf lstOptLookupRep.GetItemChecked(14) = False Then
             If aTransImporterM.RepRepNdx > 0 Then
                 aTransImporterM.RepRepNdx = 0
-                ReDim aTransImporterM.RepFndAR(0 To aTransImporterM.RepCLNdx)
+                ReDim aTransImporterM.RepFndAR(0 To aTransImporterM.RepRepNdx)
                 ReDim aTransImporterM.RepRepAR(0 To aTransImporterM.RepRepNdx)
                 ReDim ar(0 To aTransImporterM.RepRepNdx)
                 ReDim ar2(0 To aTransImporterM.RepRepNdx)
@@ -366,12 +370,15 @@ ErrHandler:
     End Sub
     ''' <summary>
     ''' Like coupon codes, income accounts are fetched on every pass while item 9 is checked, and a
-    ''' failure is not reported.
+    ''' failure is reported.
     ''' </summary>
     Private Sub RepAccntIncome()
         If lstOptLookupRep.GetItemChecked(9) = True Then
-            aTransImporterM.GetReplFile("AccntIncome", aTransImporterM.RepAccntIncomeFndAR,
-            aTransImporterM.RepAccntIncomeAR, aTransImporterM.RepAccntIncomeNdx, , , , TabName)
+            If Not aTransImporterM.GetReplFile("AccntIncome", aTransImporterM.RepAccntIncomeFndAR,
+            aTransImporterM.RepAccntIncomeAR, aTransImporterM.RepAccntIncomeNdx, , , , TabName) AndAlso retB <> 2 Then
+                MsgBox("Failed to load table")
+                Exit Sub
+            End If
         ElseIf lstOptLookupRep.GetItemChecked(9) = False Then
             If aTransImporterM.RepAccntIncomeNdx > 0 Then
                 aTransImporterM.RepAccntIncomeNdx = 0
@@ -381,11 +388,14 @@ ErrHandler:
         End If
     End Sub
     Private Sub RepJobStatus()
-        ' Loading is driven by item 25, but clearing depends on item 24 being unchecked.
+        ' Loading and clearing are both driven by item 25.
         If lstOptLookupRep.GetItemChecked(25) = True Then
-            aTransImporterM.GetReplFile("JobStatus", aTransImporterM.RepJobStatusFndAR,
-                aTransImporterM.RepJobStatusAR, aTransImporterM.RepJobStatusNdx, , , , TabName)
-        ElseIf lstOptLookupRep.GetItemChecked(24) = False Then
+            If Not aTransImporterM.GetReplFile("JobStatus", aTransImporterM.RepJobStatusFndAR,
+                aTransImporterM.RepJobStatusAR, aTransImporterM.RepJobStatusNdx, , , , TabName) AndAlso retB <> 2 Then
+                MsgBox("Failed to load table")
+                Exit Sub
+            End If
+        ElseIf lstOptLookupRep.GetItemChecked(25) = False Then
             If aTransImporterM.RepJobStatusNdx > 0 Then
                 aTransImporterM.RepJobStatusNdx = 0
                 ReDim aTransImporterM.RepJobStatusFndAR(0 To aTransImporterM.RepJobStatusNdx)
@@ -395,12 +405,15 @@ ErrHandler:
     End Sub
 
     Private Sub RepJobType()
-        ' Loading is driven by item 26, but clearing depends on item 24, as in RepJobStatus. The
-        ' load is repeated on every pass with no result check.
+        ' Loading and clearing are both driven by item 26, as in RepJobStatus. The
+        ' load is repeated on every pass.
         If lstOptLookupRep.GetItemChecked(26) = True Then
-            aTransImporterM.GetReplFile("JobType", aTransImporterM.RepJobTypeFndAR,
-                 aTransImporterM.RepJobTypeAR, aTransImporterM.RepJobTypeNdx, , , , TabName)
-        ElseIf lstOptLookupRep.GetItemChecked(24) = False Then
+            If Not aTransImporterM.GetReplFile("JobType", aTransImporterM.RepJobTypeFndAR,
+                 aTransImporterM.RepJobTypeAR, aTransImporterM.RepJobTypeNdx, , , , TabName) AndAlso retB <> 2 Then
+                MsgBox("Failed to load table")
+                Exit Sub
+            End If
+        ElseIf lstOptLookupRep.GetItemChecked(26) = False Then
             If aTransImporterM.RepJobTypeNdx > 0 Then
                 aTransImporterM.RepJobTypeNdx = 0
                 ReDim aTransImporterM.RepJobTypeFndAR(0 To aTransImporterM.RepJobTypeNdx)
