@@ -81,7 +81,7 @@ Partial Friend Class frmSettingsBase
 			txtQBFFn.Text = Trim(txtQBFFn.Text)
 			If txtQBFFn.Text <> "" Then
 				If My.Computer.FileSystem.FileExists(txtQBFFn.Text) = False Then 
-					retB = MsgBox("QuickBooks File Name cannot be found " & ControlChars.CrLf & txtQBFFn.Text)
+					retB = MsgBox("QuickBooks File Name cannot be found " & ControlChars.CrLf & txtQBFFn.Text, MsgBoxStyle.OkCancel)
 					' Focus is kept only when the message box returns Cancel.
 					If retB = MsgBoxResult.Cancel Then
 						Cancel = True
@@ -116,7 +116,7 @@ Partial Friend Class frmSettingsBase
 					MsgBox("Conflicting Settings: Customer Lookups via Account Number, jobs or custom fields, etc. require NOT checking this checkbox " & chkBypassCustomerQuery.Text & ControlChars.CrLf & " or unchecking the appropriate checkboxes on the main form, Settings Tab")
 				End If
 			Else
-				If sender.checked Then
+				If Not sender.checked Then
 					lblMsg.Text = "Save Settings and TheProgram Restart Required to load customers "
 					MsgBox(lblMsg.Text)
 				End If
