@@ -83,28 +83,28 @@ Partial Module qbCommon
         Ern = Err.Number : Erd = Err.Description 'save the error
         V = InvoiceLineAdd.ORRatePriceLevel.RatePercent   'try setting
         Ern = Err.Number : Erd = Err.Description 'save the error
-        QBSetVal(pObj.ORRatePriceLevel.RatePercent, pDat, pBlanksOK, pAsString, pAmtFormat) 'Importing 3.4.4 to 4.0
+        QBSetVal(pObj.ORRatePriceLevel.RatePercent, pDat, pAmtFormat, pBlanksOK) 'Importing 3.4.4 to 4.0
         ' This overwrites the two errors saved above, so only the price-level attempt decides the
         ' fallback.
         Ern = Err.Number : Erd = Err.Description 'save the error
         On Error GoTo 0
         ' Returns False when the older ORRate location had to be used.
         If Not (Ern = 0) Then  'try setting an alternative location
-            QBSetVal(pObj.ORRate.RatePercent, pDat, pBlanksOK, pAsString, pAmtFormat) 'Importing 4.0 to 4.0
+            QBSetVal(pObj.ORRate.RatePercent, pDat, pAmtFormat, pBlanksOK) 'Importing 4.0 to 4.0
             QBSetValRatePC = False
         End If
 
     End Function
     Public Function QBSetValRate(pObj As Object, pDat As Object, Optional ByVal pBlanksOK As Boolean = False, Optional ByVal pAsString As Boolean = False, Optional pAmtFormat As Boolean = False) As Boolean  'Set the data
-        On Error Resume Next 'try setting an alternative location
         On Error GoTo J0
+        On Error Resume Next 'try setting an alternative location
         QBSetValRate = True
-        QBSetVal(pObj.ORRatePriceLevel.Rate, pDat, pBlanksOK, pAsString, pAmtFormat) 'Importing 4.0 to 4.0
+        QBSetVal(pObj.ORRatePriceLevel.Rate, pDat, pAmtFormat, pBlanksOK) 'Importing 4.0 to 4.0
         Ern = Err.Number : Erd = Err.Description 'save the error
         On Error GoTo 0
         ' A False result means the older ORRate location was used.
         If Not (Ern = 0) Then
-            QBSetVal(pObj.ORRate.Rate, pDat, pBlanksOK, pAsString, pAmtFormat) 'Importing 3.4.4 to 4.0
+            QBSetVal(pObj.ORRate.Rate, pDat, pAmtFormat, pBlanksOK) 'Importing 3.4.4 to 4.0
             QBSetValRate = False
         End If
         Exit Function
