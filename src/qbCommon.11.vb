@@ -28,13 +28,13 @@ Partial Module qbCommon
             QBEdition = 4
         End If
         On Error Resume Next
-        QBmaxLen = pObj.GetMaxLengthByEdition(QBEdition)
+        QBmaxLen = pObj.FullName.GetMaxLengthByEdition(QBEdition)
         Ern = Err.Number
         Erd = Err.Description
         ' Older QuickBooks lacks the by-edition lookup, so fall back to the plain maximum length.
         If Not Ern = 0 Then
             'older QB before 2016 does not have Editions
-            QBmaxLen = pObj.GetMaxLength
+            QBmaxLen = pObj.FullName.GetMaxLength
             Ern = Err.Number
             Erd = Err.Description
             ' -3 marks that no limit could be read.
