@@ -102,8 +102,8 @@ Again:
                         ' Cleared before the send so that a failed or empty send leaves Nothing
                         ' for the caller rather than a previous response.
                         pResponseMsgSet = Nothing
-                        fnDebug("QuickBooks Do Request XML " & vbCrLf & aRequestMsgSet.ToXMLString, 7, False, True, True, False, False, False, 2000000, 0, "")
                         If IsNothing(aRequestMsgSet) = False Then
+                            fnDebug("QuickBooks Do Request XML " & vbCrLf & aRequestMsgSet.ToXMLString, 7, False, True, True, False, False, False, 2000000, 0, "")
                             fnDebug("QuickBooks Do Request XML " & vbCrLf & aRequestMsgSet.ToXMLString, 5, False, True, True, False, False, False, 2000000, 0, "")
                         End If
                         ' A non-empty pXML is sent in place of the message set. The not-found-item
@@ -152,10 +152,10 @@ Again:
                                 Msg = pOutReason
                                 StatusMessage = "Check that employees have the checkbox 'Use time data to create paychecks' checked" & " QuickBooks StatusCode =" & StatusCode
                             Else
-                                ' Every other message gets this prefix. Ern is 0 at this point,
+                                ' A message that could not be read gets this prefix. Ern is 0 at this point,
                                 ' and the later checks use Contains or InStr, so the prefix does
                                 ' not stop them matching.
-                                StatusMessage = "Status Message unavailable Error=" & Ern & " " & StatusMessage
+                                If StatusMessage = "" Then StatusMessage = "Status Message unavailable Error=" & Ern & " " & StatusMessage
                             End If
 
                             Try
@@ -184,12 +184,12 @@ Again:
                                     errIndx1 = StatusMessage.IndexOf("Object """)
                                     Try
                                         If errIndx1 > 0 Then
-                                            jj = StatusMessage.IndexOf("""", errIndx1)
+                                            jj = StatusMessage.IndexOf("""", errIndx1 + 8)
                                             If jj > 0 Then
                                                 ' IndexOf is zero-based and Mid$ is one-based, hence
                                                 ' the +1. The +8 skips the text Object and its
                                                 ' opening quote.
-                                                BiUID = Mid$(StatusMessage, errIndx1 + 1 + 8, jj - 1)
+                                                BiUID = Mid$(StatusMessage, errIndx1 + 1 + 8, jj - errIndx1 - 8)
                                                 ResponseMsgSetXML = pResponseMsgSet.ToXMLString
                                                 errIndx1 = ResponseMsgSetXML.IndexOf(BiUID)
                                                 If errIndx1 > 0 Then
@@ -214,7 +214,7 @@ Again:
                                                             ' 123.45. Lengths of 20 or more are ignored.
                                                             errLen = kkk - jj + 1
                                                             If errLen > 0 AndAlso errLen < 20 Then
-                                                                tOrig_Payee = Mid$(ResponseMsgSetXML, jj, errLen)
+                                                                sB = Mid$(ResponseMsgSetXML, jj, errLen)
                                                                 For errIndx1 = 0 To aRecs.Length - 1
                                                                     If aRecs(errIndx1).IndexOf(BiUID) > 0 Then
                                                                         ApxLine = "Apx Payment Line=" & errIndx1
@@ -380,9 +380,9 @@ Again:
                                             End If
                                         End If
                                         ' Only the first letter is tested. A failed OtherName,
-                                        ' Employee or Vendor add still resends unless the user
-                                        ' cancelled, so it repeats until the add works, the user
-                                        ' cancels, or iRetryCount reaches the cap.
+                                        ' Employee or Vendor add is not resent: unless the user
+                                        ' cancelled, it falls through to the checks below, which
+                                        ' report the error.
                                         If vbErrDesc.StartsWith("O") Then
                                             If OtherNameAddSub(vbErrDesc2, Nothing, Nothing, "", "", "", "", "", "", "", "", "", "", "", "", pOutReason) Then
                                                 GoTo Again
@@ -390,7 +390,6 @@ Again:
                                                 If retB = 2 Then
                                                     GoTo ErrExit
                                                 End If
-                                                GoTo Again
                                             End If
                                         ElseIf vbErrDesc.StartsWith("E") Then
                                             If EmployeeAddSub(vbErrDesc2, Nothing, Nothing, "", "", "", "", "", "", "", "", pOutReason) Then
@@ -399,7 +398,6 @@ Again:
                                                 If retB = 2 Then
                                                     GoTo ErrExit
                                                 End If
-                                                GoTo Again
                                             End If
                                         ElseIf vbErrDesc.StartsWith("V") Then
                                             If VendorAddSub(vbErrDesc2, Nothing, Nothing, "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", Nothing, "", "", "", "", "", "", "", "", True, pOutReason) Then
@@ -408,7 +406,6 @@ Again:
                                                 If retB = 2 Then
                                                     GoTo ErrExit
                                                 End If
-                                                GoTo Again
                                             End If
                                         Else
                                             vbErrDesc = "Customer"
@@ -430,9 +427,8 @@ Again:
                                             If Len(Trim(vbErrDesc2)) = 0 Or vbErrDesc2 = Chr(34) & Chr(34) Then vbErrDesc2 = "-name is blank-"
                                             If Not .lstOptSettings.GetItemChecked(25) Then 'automatically add customer
                                                 ' A failed customer add asks the user. Cancel
-                                                ' returns False. Yes continues to the remaining
-                                                ' checks below instead of resending. Any other
-                                                ' answer goes to ErrExit2.
+                                                ' returns False. Yes resends the request. Any
+                                                ' other answer goes to ErrExit2.
                                                 If Not .AddModTheCustomer(False, "", "", vbErrDesc2, tOrig_Payee, True, pOutReason) Then
                                                     If retB = 2 Then GoTo ErrExit
                                                     Msg = "Add Customer Function for " & vbErrDesc2 & " did not work - Hit YES after it is fixed in QuickBooks or NO to contintue, CANCEL to abort Rec#=" & InCnt
@@ -442,6 +438,7 @@ Again:
                                                         .lblMsg.Text = "Operation aborted (32123)"
                                                         GoTo ErrExit
                                                     ElseIf retB = 6 Then
+                                                        GoTo Again
                                                     Else
                                                         GoTo ErrExit2
                                                     End If
@@ -701,8 +698,8 @@ Again:
                                                 GoTo ErrExit2
                                             End If
                                         ElseIf FormSettings.chkDynaAddShipMethod.Checked = True Then
-                                            ' When the add fails, only Cancel ends the call. Yes
-                                            ' and No fall through to the checks below.
+                                            ' When the add fails, Yes resends, Cancel ends the call
+                                            ' and No falls through to the checks below.
                                             If ShipMethodAddSub(vbErrDesc2) = False Then
                                                 Msg = "Add Function for ShipMetod of (" & vbErrDesc2 & ") did not work - Hit YES after it is fixed in QuickBooksmanually or NO to contintue, CANCEL to abort "
                                                 DoErrorsNoReturn(Msg, "ERROR" & vbTab & InCnt & vbTab & vbTab & Msg & vbTab & vbErrDesc2, "", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
@@ -710,10 +707,12 @@ Again:
                                                     .SetCtls(True, "")
                                                     .lblMsg.Text = "Operation aborted (32123)"
                                                     GoTo ErrExit
+                                                ElseIf retB = 6 Then
+                                                    GoTo Again
                                                 End If
                                             Else
                                                 sTmp = ShipMethodRet.ListID.GetValue
-                                                FormMain.DoWriteLog(vbErrDesc2, "", "", "", "ShipMethod", ListID, Nothing, "Added", "")
+                                                FormMain.DoWriteLog(vbErrDesc2, "", "", "", "ShipMethod", sTmp, Nothing, "Added", "")
                                                 GoTo Again
                                             End If
 
@@ -757,8 +756,8 @@ Again:
                                                 GoTo ErrExit2
                                             End If
                                         Else
-                                            ' When the add fails, only Cancel ends the call. Yes
-                                            ' and No fall through to the checks below.
+                                            ' When the add fails, Yes resends, Cancel ends the call
+                                            ' and No falls through to the checks below.
                                             If PaymentMethodAddSub(vbErrDesc2, True) = False Then
                                                 Msg = "Add Function for PaymentMetod of (" & vbErrDesc2 & ") did not work - Hit YES after it is fixed in QuickBooksmanually or NO to contintue, CANCEL to abort "
                                                 DoErrorsNoReturn(Msg, "ERROR" & vbTab & InCnt & vbTab & vbTab & Msg & vbTab & vbErrDesc2, "", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
@@ -766,6 +765,8 @@ Again:
                                                     .SetCtls(True, "")
                                                     .lblMsg.Text = "Operation aborted (32123)"
                                                     GoTo ErrExit
+                                                ElseIf retB = 6 Then
+                                                    GoTo Again
                                                 End If
                                             Else
                                                 sTmp = PaymentMethodRet.ListID.GetValue
@@ -801,6 +802,7 @@ Again:
                                         If InStr(StatusMessage, "lock") > 0 Then
                                             Msg = "Looks like the transactions is held by another user. Retry?" & vbCrLf & vbCrLf & Msg
                                             DoErrorsNoReturn(Msg, "WARNING" & vbTab & InCnt & vbTab & vbTab & Msg, "Hit Yes to Retry, No to Skip or Cancel to terminate", MsgBoxStyle.YesNoCancel, 99, False, False, True, False, Nothing)
+                                            If retB = 6 Then GoTo Again
                                         End If
                                     End If
 
@@ -829,8 +831,10 @@ Again:
                                                         jj = jj + 1
                                                         kkk = InStr(jj, sTmp, Chr(34))
                                                         RestOfStatusMessage2 = Trim(Mid$(StatusMessage, jj, kkk - jj))
-                                                        My.Computer.Clipboard.Clear()
-                                                        My.Computer.Clipboard.SetText(RestOfStatusMessage2)
+                                                        If bClipBoardDisabled = False Then
+                                                            My.Computer.Clipboard.Clear()
+                                                            My.Computer.Clipboard.SetText(RestOfStatusMessage2)
+                                                        End If
                                                     End If
                                                 End If
                                             End If
@@ -1050,8 +1054,8 @@ ExitHere:
                                 End If
                             End If
                             ' The numeric type code decides which Ret object is read. The lines of
-                            ' the first branch go into InvoiceLineCollection whatever pCollection
-                            ' holds; the other branches fill pCollection only.
+                            ' the first branch go into pCollection, or into InvoiceLineCollection when
+                            ' none is passed; the other branches fill pCollection only.
                             If Response.Type.GetValue = 1088 Then
                                 InvoiceRet = Response.Detail
                                 TxnID = InvoiceRet.TxnID.GetValue
@@ -1060,7 +1064,11 @@ ExitHere:
                                 If pGetLines Then
                                     For jj = 0 To InvoiceRet.ORInvoiceLineRetList.Count - 1
                                         orInvoiceLineRet = InvoiceRet.ORInvoiceLineRetList.GetAt(jj)
-                                        InvoiceLineCollection.Add(orInvoiceLineRet.InvoiceLineRet)
+                                        If pCollection IsNot Nothing Then
+                                            pCollection.Add(orInvoiceLineRet.InvoiceLineRet)
+                                        Else
+                                            InvoiceLineCollection.Add(orInvoiceLineRet.InvoiceLineRet)
+                                        End If
                                     Next
                                 End If
                             ElseIf Response.Type.GetValue = 1155 Then
