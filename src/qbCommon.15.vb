@@ -32,11 +32,11 @@ Partial Module qbCommon
                 DataExtAddSub = False
                 Exit Function
             End If
-            If pDoModIfFails Then
-                DataExtAddSub = False
-                Exit Function
-            End If
             rDone = True
+        Else
+            If pDoModIfFails And retB <> 2 Then
+                rDone = DataExtModTxnSub(pField, pData, pTxnID, pLineTxnID, pTxnType, pOwner, False)
+            End If
         End If
         Response = rR
         DataExtAddSub = rDone
@@ -191,7 +191,7 @@ DataExtModError:
                                   Optional ByRef pOutReason As String = "") As Boolean
         On Error GoTo InvoiceModSubErr
 
-        fnDebug("Invoice Mod Sub " & TxnID & " " & pSetCredit & " now=" & pDoNow & " clear=" & pClear, 5, False, True, True, False, False, False, 2000000, 0, "")
+        fnDebug("Invoice Mod Sub " & pTxnID & " " & pSetCredit & " now=" & pDoNow & " clear=" & pClear, 5, False, True, True, False, False, False, 2000000, 0, "")
         QBOpen("", Interop.QBFC16.ENOpenMode.omDontCare, "", False, "")
         ' Without both a TxnID and an EditSequence no request is built, and the function returns
         ' False.
