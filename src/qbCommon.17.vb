@@ -108,6 +108,8 @@ Partial Module qbCommon
                         DoErrorsNoReturnCancel(Msg, "ERROR" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, Nothing)
                         If retB = vbCancel Then
                             FormMain.lblMsg.Text = "Cancelled (IQS03887):exit function"
+                            InvoiceQuerySub = False
+                            GoTo ExitIt
                         End If
                         pToTxnDate = pFromTxnDate
                     End If
@@ -241,7 +243,7 @@ GoodList:
                     End If
                     If Len(pShipMeth) > 0 Then
                         QBGetValFN(InvoiceRet.ShipMethodRef, sVal, False)
-                        If UCase(sVal) = UCase(pShipMeth) Then
+                        If UCase(sVal) <> UCase(pShipMeth) Then
                             GoTo NextInvoice
                         End If
                     End If
@@ -322,12 +324,14 @@ GoodList:
                             End If
                             TheLine += 1
                             ' TheLine counts lines across a whole batch and is reset per batch.
-                            ' Past 30000 lines, the message is shown and the application ends.
+                            ' Past 30000 lines, the message is shown and the function returns False.
                             If TheLine > 30000 Then
                                 Msg = "Invoice Query Sub Next Line Loop encountered"
                                 fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
                                 retB = MsgBox(Msg, vbCritical, "TransImporter4")
-                                End
+                                pOutReason = Msg
+                                InvoiceQuerySub = False
+                                GoTo ExitIt
                             End If
                         Next
                     End If
