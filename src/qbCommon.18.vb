@@ -32,8 +32,6 @@ Partial Module qbCommon
         If Not IsNothing(pColTrns) Then CommonM.CollectionClear(pColTrns, "")
         If Not IsNothing(pColLines) Then CommonM.CollectionClear(pColLines, "")
         If Not IsNothing(pColLinked) Then CommonM.CollectionClear(pColLinked, "")
-        ' Because the value is set to Nothing here, the check at 126 can only see Nothing
-        ' afterwards.
         If Not IsNothing(pOutRetObj) Then pOutRetObj = Nothing
         ' The module collections are cleared here only when pDoCollection is set, but a date-range
         ' query also clears them at 72.
@@ -115,11 +113,9 @@ HaveList:
             db = "invndx=" & invndx
             CommonM.fnDebug(db, 5, False, True, True, False, False, False, 2000000, 0, "")
             ChargeRet = ChargeList.GetAt(invndx)
-            ' When the object is set, it ends up holding the last charge in the list, whether or
-            ' not that charge is skipped below.
-            If Not IsNothing(pOutRetObj) Then
-                pOutRetObj = ChargeRet
-            End If
+            ' This ends up holding the last charge in the list, whether or not that charge is
+            ' skipped below.
+            pOutRetObj = ChargeRet
             TxnID = ChargeRet.TxnID.GetValue()
             EditSequence = ChargeRet.EditSequence.GetValue()
             ' Charges are keyed by TxnID and added before the pending and ship-method checks, so
