@@ -49,7 +49,7 @@ Partial Module qbCommon
         Dim s As Object
         Dim IterFlag As Boolean
         Dim iteratorID As String
-        Dim iteratorRemainingCount As Short
+        Dim iteratorRemainingCount As Integer
         Dim j As Short
 
         Dim DA2 As Boolean
@@ -118,6 +118,8 @@ Partial Module qbCommon
                 If Len(s) = 0 Then
                     If Len(pName) > 0 Then
                         BillQuery.ORBillQuery.BillFilter.EntityFilter.OREntityFilter.FullNameList.Add(pName)
+                    ElseIf Len(pListID) > 0 Then
+                        BillQuery.ORBillQuery.BillFilter.EntityFilter.OREntityFilter.ListIDList.Add(pListID)
                     End If
 
                     If pFromDate <> "" OrElse pToDate <> "" Then
@@ -160,7 +162,7 @@ Partial Module qbCommon
 
                 If Ern = 0 Then
                     ' Start a brand new iterator that gets bills.
-                    BillQuery.iteratorID.SetEmpty()
+                    BillQuery.iterator.SetValue(Interop.QBFC16.ENiterator.itStart)
 
                     If Ern = 0 Then
                         ' While iterating, this overrides any MaxReturned set from pMaxNum, so
@@ -223,7 +225,7 @@ Partial Module qbCommon
                 ' Assume warning or EOF.
                 ' Warning could be that they are not found 500 or "Partial success (530)"
 
-                BillQuerySubFromIIF = False
+                If Not IterFlag Then BillQuerySubFromIIF = False
 
                 BillRetList = Response.Detail
 
@@ -345,8 +347,9 @@ Partial Module qbCommon
 
                 BillQuery = RequestMsgSetI.AppendBillQueryRq()
 
+                BillQuery.iterator.SetValue(Interop.QBFC16.ENiterator.itContinue)
                 BillQuery.iteratorID.SetValue(iteratorID)
-                BillQuery.ORBillListQuery.BillListFilter.MaxReturned.setValue(pIterationMax)
+                BillQuery.ORBillQuery.BillFilter.MaxReturned.SetValue(pIterationMax)
 
             Loop
 

@@ -415,6 +415,7 @@ Namespace Interop.QBFC16
         Inherits QBObject
         Public Property IncludeLineItems As New IQBBoolType
         Public Property IncludeLinkedTxns As New IQBBoolType
+        Public Property iterator As New IQBENiteratorType
         Public Property iteratorID As New IQBIDType
         Public Property ORBillListQuery As New IORBillListQuery
         Public Property ORBillQuery As New IORBillQuery
