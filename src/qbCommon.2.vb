@@ -203,7 +203,7 @@ L1:
 		' This is true only for pVal above 0, so the default of -33 uses PaymentMethodNdx.
 		If pVal > -1 AndAlso pVal <> 0 Then n = pVal 'Was 0
 		If pNew Or PaymentMethodAR Is Nothing Then
-			ItemXndx = 0 : i = pInitVal
+			PaymentMethodNdx = 0 : PaymentMethodTypesOnlyNdx = 0 : i = pInitVal
 			ReDim PaymentMethodAR(i)
 			ReDim PaymentMethodTypeAR(i)
 			ReDim PaymentMethodListIDAR(i)
@@ -245,10 +245,10 @@ L0:
 		CommonM.retB = 0
 		pOutReason = ""
 		pOutRet = Nothing
-		' AndAlso binds tighter than OrElse, so a name match needs a cached index of 0 or more,
-		' but a repeated non-empty ListID reuses the last result even when it was negative.
-		If LastFound > -1 AndAlso pName = LastAcctName AndAlso pName <> "" OrElse
-				pListID = LastLstID AndAlso pListID <> "" Then
+		' A repeated non-empty name or ListID reuses the last result only when the cached index
+		' is 0 or more.
+		If LastFound > -1 AndAlso (pName = LastAcctName AndAlso pName <> "" OrElse
+				pListID = LastLstID AndAlso pListID <> "") Then
 			s = LastFound
 		ElseIf pName = "" Then
 			pOutReason = "No Account "
@@ -283,6 +283,7 @@ L0:
 					s = ThisAccntNdxNotInQB
 				Else
 					thisRet = CopyOfOutRet
+					pOutRet = CopyOfOutRet
 					If (s < 0) Then
 						CommonM.B = AddAccountToARandCollection(pName, thisRet, AccntType, s, False, Nothing, "")
 						' If the add did not return an index, the last used slot is taken, which
@@ -294,8 +295,8 @@ L0:
 			End If
 		End If
 L1:
-		' Failures are cached too. A later call with the same name queries again because the name
-		' check needs a non-negative index.
+		' Failures are cached too. A later call with the same name or ListID looks again because the
+		' cache check needs a non-negative index.
 		LastAcctName = pName : LastLstID = pListID : LastFound = s
 		fnDebug("Get This Account Ndx exit " & s & " " & pOutReason & " Account=" & pName, 5, False, True, True, False, False, False, 2000000, 0, "")
 		Return s
