@@ -71,6 +71,7 @@ Partial Module qbCommon
                 ' them.
                 If pTxnIDAR <> "" Then
                     QBAddVal(BillQuery.ORBillQuery.TxnIDList, pTxnIDAR, False) 'TxnID
+                    pUseIterationMustInit = False
                 ElseIf pListID <> "" Then
                     QBAddVal(BillFilter.EntityFilter.OREntityFilter.ListIDList, pListID, False)
                 ElseIf Len(pRefNo) = 0 Then
@@ -83,6 +84,7 @@ Partial Module qbCommon
                 End If
 
                 If pName <> "" Then BillQuery.ORBillQuery.BillFilter.EntityFilter.OREntityFilter.FullNameList.Add(pName)
+                If pPaidStatus <> 0 AndAlso pTxnIDAR = "" Then BillQuery.ORBillQuery.BillFilter.PaidStatus.SetValue(pPaidStatus)
                 ' The job match is done here against each line's CustomerRef, so line items have
                 ' to be requested.
                 If pJob <> "" Then GetLineItems = True
@@ -109,6 +111,7 @@ Partial Module qbCommon
                 If Ern = 0 Then
                     'this is first/init call
                     BillQuery.iteratorID.SetEmpty()
+                    BillQuery.iterator.SetValue(ENiterator.itStart)
                     If Ern = 0 Then
                         'success
                         'set Max Iteration amount if specified or leave at default
@@ -235,9 +238,10 @@ JobFound:
                 RequestMsgSetI.ClearRequests()
                 RequestMsgSetI.Attributes.OnError = ENRqOnError.roeContinue
                 BillQuery = RequestMsgSetI.AppendBillQueryRq
+                BillQuery.iterator.SetValue(ENiterator.itContinue)
                 BillQuery.iteratorID.SetValue(iteratorID)
 
-                BillQuery.ORBillListQuery.BillListFilter.MaxReturned.SetValue(pIterationMax)
+                BillQuery.ORBillQuery.BillFilter.MaxReturned.SetValue(pIterationMax)
             End While
 
             BillQuerySub = True
