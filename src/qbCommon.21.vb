@@ -193,7 +193,7 @@ Partial Module qbCommon
         QBSetVal(ChargeAdd.UnitOfMeasure, pUOM)
         QBSetValFN(ChargeAdd.ItemRef, pItem)
         QBSetValFN(ChargeAdd.OverrideItemAccountRef, pAccnt)
-        QBSetVal(ChargeAdd.BilledDate, pBilledDate)
+        QBSetVal(ChargeAdd.BilledDate, sDate)
 
         ' Returns True without sending, so the caller must send the batch later.
         If Not pDoNow Then
