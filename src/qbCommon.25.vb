@@ -140,10 +140,13 @@ DoNormal1:
         If Len(pIsTaxable) > 0 Then
             xFullName = UCase(Left(pIsTaxable, 1))
             If xFullName = "T" Or xFullName = "Y" Then
-                xI = DefaultNonTaxableSalesTaxCodeRef
-            ElseIf xFullName = "F" Or xFullName = "N" Then
                 xI = DefaultTaxableSalesTaxCode
+            ElseIf xFullName = "F" Or xFullName = "N" Then
+                xI = DefaultNonTaxableSalesTaxCodeRef
             End If
+        End If
+        If xI <> "" Then
+            QBSetVal(ItemVal.SalesTaxCodeRef.FullName, xI, , , , , True)
         End If
         ' Inventory site and location apply only to inventory and assembly items, and only when
         ' sites are supported.
