@@ -137,7 +137,7 @@ CATCH_EXCEPTION:
         If pAddToORCol = True Then ' remove it, if the collection already exists, then re-add it at the end o the collection
             bRemove = False
             If pNdx > -1 Then If Not (AccntCollection Is Nothing) Then If pNdx + 1 < AccntCollection.Count Then bRemove = True
-            If pNdx > -1 Then
+            If bRemove Then
                 If AccntCollection Is Nothing Then
                 Else
                     If pCol Is Nothing Then
@@ -151,8 +151,10 @@ CATCH_EXCEPTION:
             If AccntCollection Is Nothing Then
                 If pCol Is Nothing Then
                     AccntCollection = New Collection
+                    AccntCollection.Add(pAccntObj)
                 Else
                     CollectionClear(pCol)
+                    If Not pAccntObj Is Nothing Then pCol.Add(pAccntObj)
                 End If
             Else
                 Dim f As String
@@ -182,15 +184,19 @@ CATCH_EXCEPTION:
                             ' A match at the first item is not replaced. It is only logged, and
                             ' the arrays are still filled.
                             If lC > 0 Then
-                                If lC <= AccntCollection.Count Then
+                                If lC <= collectionbeingworkedon.Count Then
                                     WhereAT = "AA2AR, 333333A " & lC
-                                    AccntCollection.Remove(lC + 1)
+                                    collectionbeingworkedon.Remove(lC + 1)
                                     On Error GoTo CATCH_EXCEPTION
                                     WhereAT = "AA2AR, 333333B" & lC
                                     ' The third argument is Before, so the new object takes the
                                     ' place of the removed one. For example, with lC 2, item 3 is
                                     ' removed and the new object becomes item 3.
-                                    AccntCollection.Add(pAccntObj, , lC + 1)
+                                    If lC + 1 > collectionbeingworkedon.Count Then
+                                        collectionbeingworkedon.Add(pAccntObj)
+                                    Else
+                                        collectionbeingworkedon.Add(pAccntObj, , lC + 1)
+                                    End If
                                     GoTo FINISH_THIS_OFF
                                 End If
                             End If
@@ -218,6 +224,7 @@ CATCH_EXCEPTION:
         End If 'pAddToORCol = True 
 
 Finish_This_Off:
+        On Error GoTo CATCH_EXCEPTION
         WhereAT = "AA2TAR, after Check Accnt XBounds  "
 
         ' Slot priority is an explicit pNdx, then ThisAccntNdx, then AccntNdx.
@@ -248,12 +255,12 @@ Finish_This_Off:
         ' the last read that succeeds wins, and "" stays when none do.
         AccntDescAR(lNdx) = ""
 
-        AccntTypeAR(lNdx) = pAccntObj.AccountType.GetValue()
+        If pAccntType < 0 Then AccntTypeAR(lNdx) = pAccntObj.AccountType.GetValue()
         AccntDescAR(lNdx) = CObj(pAccntObj).SalesDesc.getValue()
         AccntDescAR(lNdx) = CObj(pAccntObj).ORSalesPurchase.SalesAndPurchase.SalesDesc.getValue
         AccntDescAR(lNdx) = CObj(pAccntObj).ORSalesPurchase.SalesOrPurchase.Desc.getValue
 
-        ' AccntNdx ends one past the slot just written. For example, writing slot 7 sets
+        ' AccntNdx ends at least one past the slot just written. For example, writing slot 7 sets
         ' ThisAccntNdx to 7 and AccntNdx to 8.
         If pNdx < 0 Then
             If ThisAccntNdx < 0 Then
@@ -265,7 +272,8 @@ Finish_This_Off:
                 AccntNdx = lNdx + 1
             End If
         Else
-            AccntNdx = lNdx + 1 : ThisAccntNdx = pNdx
+            If lNdx + 1 > AccntNdx Then AccntNdx = lNdx + 1
+            ThisAccntNdx = pNdx
         End If
 
 Finish_It_UP:

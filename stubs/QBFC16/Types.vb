@@ -186,8 +186,6 @@ Namespace Interop.QBFC16
         Public Property IsActive As New IQBBoolType
         Public Property ListID As New IQBIDType
         Public Property Name As New IQBStringType
-        Public Property ORSalesPurchase As New IORSalesPurchase
-        Public Property SalesDesc As New IQBStringType
     End Class
 
     Public Class IAccountRetList
