@@ -82,9 +82,9 @@ ByRef Optional pOutReason As String = "") As Boolean
         If Len(pIsTaxable) > 0 Then
             tmp = UCase(Left(pIsTaxable, 1))
             If tmp = "T" Or tmp = "Y" Then
-                NewTaxCode = DefaultNonTaxableSalesTaxCodeRef
-            ElseIf tmp = "F" Or tmp = "N" Then
                 NewTaxCode = DefaultTaxableSalesTaxCode
+            ElseIf tmp = "F" Or tmp = "N" Then
+                NewTaxCode = DefaultNonTaxableSalesTaxCodeRef
             End If
         End If
         ' The line is appended once here, before the branch, so each call adds exactly one
