@@ -233,7 +233,8 @@ ErrHand:
                     ' TRUE lets the accounting software pick the invoices. False sends the payment
                     ' unapplied.
                     QBSetVal(ReceivePaymentAdd.ORApplyPayment.IsAutoApply, (pAutoApply = AutoApplyTrue))
-                    ReceivePaymentAdd.TotalAmount.SetValue(System.Math.Round(FixVal(Amt), 2))
+                    ' A later row of the same payment takes the running total of its rows.
+                    If Not pContinueSameReq Then ReceivePaymentAdd.TotalAmount.SetValue(System.Math.Round(FixVal(Amt), 2)) Else ReceivePaymentAdd.TotalAmount.SetValue(System.Math.Round(RPTotalSoFarDbl, 2))
                 End If
             End If
 
