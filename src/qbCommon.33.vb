@@ -236,17 +236,18 @@ Partial Module qbCommon
                         pCustNdx += 1
                     Else
                         ' Grows the local arrays by 100 slots at a time. ReDim pAR(0) starts with
-                        ' one slot, so at I = 1 pAR becomes pAR(101), which is 102 slots.
-                        If I >= pAR.Length Then
+                        ' one slot, so at the second row pAR becomes pAR(101), which is 102 slots.
+                        If RetCnt - 1 >= pAR.Length Then
                             ReDim Preserve pAR(pAR.Length + 100)
                             ReDim Preserve pListIDar(pListIDar.Length + 100)
+                            ReDim Preserve pAcctNoAR(pAcctNoAR.Length + 100)
                         End If
-                        pAR(I) = CustomerRet.FullName.GetValue()
-                        pListIDar(I) = CustomerRet.ListID.GetValue()
+                        pAR(RetCnt - 1) = CustomerRet.FullName.GetValue()
+                        pListIDar(RetCnt - 1) = CustomerRet.ListID.GetValue()
 
                         QBGetVal(CustomerRet.AccountNumber, FetchedName, False, False, False)
-                        If pUseCustArray = True Then
-                            pAcctNoAR(I) = FetchedName
+                        If pAcctNoAR IsNot Nothing Then
+                            pAcctNoAR(RetCnt - 1) = FetchedName
                         End If
 
                         If CustomerRetList.Count = 1 Then
@@ -392,8 +393,9 @@ Partial Module qbCommon
                 QBGetVal(PaymentMethodRet.Type, Value)
                 X = PaymentMethodRet.Name.GetValue()
                 ' For a name or list id lookup, the record comes back only through the ListID and
-                ' EditSequence globals, and res is not set on this path.
+                ' EditSequence globals, and res is set to show it was found.
                 If Len(pName) > 0 Or Len(pListID) > 0 Then
+                    res = True
                     Continue For
                 End If
                 PaymentMethodCollection.Add(PaymentMethodRet)
