@@ -159,7 +159,7 @@ ErrorHandler:
                     ' The per-item entry is keyed by the price level's ListID, so a level appears
                     ' at most once here. Both collections are cleared above, so a repeated key
                     ' within one response raises an error and goes to ErrorHandler.
-                    PriceLevelItemCollection.Add(PriceLevelPerItemRet, ListID)
+                    PriceLevelItemCollection.Add(pOutRetObj.ORPriceLevelRet.PriceLevelPerItemRetCurrency.PriceLevelPerItemRetList, ListID)
                     ctPL = pOutRetObj.ORPriceLevelRet.PriceLevelPerItemRetCurrency.PriceLevelPerItemRetList.Count
                     ' The out ListID and EditSequence are filled only for levels that have
                     ' per-item prices. A fixed-percentage level leaves them blank even though the
@@ -233,6 +233,7 @@ ErrorHandler:
         ' rest of the mod is still built.
         If Ern = qbErrNotInVer Then Resume Next
         On Error GoTo 0
+        pOutReason = CommonM.Msg
         Call DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & InCntWorkingOn & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
         If MyTesting Then Stop : Resume
         Resume GoodE
@@ -287,6 +288,7 @@ ErrorHandler:
         CommonM.fnDebug(CommonM.Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
         If Ern = qbErrNotInVer Then Resume Next
         On Error GoTo 0
+        pOutReason = CommonM.Msg
         If MyTesting Then Stop : Resume
         Call DoErrorsNoReturn(CommonM.Msg, "CRITICAL" & vbTab & CommonM.Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
         Resume GoodE
