@@ -56,6 +56,8 @@ Partial Module qbCommon
                 End If
             End If
 
+            If pAddToCol AndAlso pCol Is Nothing Then pCol = New List(Of IEmployeeRet)
+
             ' pAR is always rebuilt from one element, whatever the caller passed in.
             ReDim pAR(0) ' GetQBEntries appends ONLY therefore FirstEntrys ReDimmed there
             More = False
