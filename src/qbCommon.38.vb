@@ -230,7 +230,9 @@ DoErr:
       '
       WhereAT = "CMSCH - Init"
       fnDebug("Customer mod Sub " & pName & ",")
-      QBOpen()
+      If Not QBOpen() Then
+        Exit Function
+      End If
       '
       If pName = "" Then
         Cnt = Cnt
@@ -495,7 +497,7 @@ DoErr:
       Resume
     End If
 
-    Msg = "Unable to get cc info" & vbNewLine & Msg
+    Msg = "Unable to get cc info" & vbNewLine & "Err=" & Ern & " " & Erd
     DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False)
 
   End Function
