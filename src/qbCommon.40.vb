@@ -187,7 +187,7 @@ Partial Module qbCommon
                 QBSetVal(pCustomerAddModObj.JobProjectedEndDate, pJobProjectedEndDate, False, False, False, "", True, CurrencyPurchaseFormat, "")
                 If pJobStatus <> "" Then
                     If IsNumeric(pJobStatus) Then
-                        CustomerMod.JobStatus.SetAsString(pJobStatus)
+                        pCustomerAddModObj.JobStatus.SetAsString(pJobStatus)
                     Else
                         ' Status names are matched after upper-casing, so "pending" and "PENDING"
                         ' both work. "INPROCESS" maps to jsInProgress. An unrecognised name leaves
@@ -221,7 +221,7 @@ Partial Module qbCommon
             ' Tax code and tax item are set by full name.
             QBSetValFN(pCustomerAddModObj.SalesTaxCodeRef, pTaxCode)
             QBSetValFN(pCustomerAddModObj.ItemSalesTaxRef, pTaxItem)
-            QBSetValFN(CustomerAdd.PriceLevelRef, pPriceLevel)
+            QBSetValFN(pCustomerAddModObj.PriceLevelRef, pPriceLevel)
 
 
             WhereAT = "CAMSCH - add it"

@@ -1012,6 +1012,7 @@ Namespace Interop.QBFC16
         Public Property ParentRef As New IQBBaseRef
         Public Property Phone As New IQBStringType
         Public Property PreferredPaymentMethodRef As New IQBBaseRef
+        Public Property PriceLevelRef As New IQBBaseRef
         Public Property ResaleNumber As New IQBStringType
         Public Property SalesRepRef As New IQBBaseRef
         Public Property SalesTaxCodeRef As New IQBBaseRef
