@@ -160,12 +160,12 @@ Partial Module qbCommon
 
                 AddModObj = CustomerAdd
                 If Ptr2 > 0 Then
-                    ' FNUbound is the last index of the full name. The last segment becomes the
+                    ' Ptr2 is the last index of the trimmed path. The last segment becomes the
                     ' new name and every segment before it becomes the parent, e.g. "A:B" gives
                     ' name "B" and parent "A".
-                    AAdd = FullNamesAR(FNUbound)
+                    AAdd = FullNamesAR(Ptr2)
 
-                    ReDim Preserve FullNamesAR(FNUbound - 1)
+                    ReDim Preserve FullNamesAR(Ptr2 - 1)
                     FullName = Join(FullNamesAR, ":")
                 End If
             End If
