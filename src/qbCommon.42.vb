@@ -99,7 +99,10 @@ AddSubExit:
             DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & InCntWorkingOn & vbTab & TheName & vbTab & pOutReason, "YES to continue, NO to terminate", vbYesNo, 7, False, False, True, False, Nothing)
         End Try
 
-        B = CreditMemoAdd.IsToBeEmailed.GetValue()
+        B = False
+        If Not CreditMemoAdd Is Nothing AndAlso CreditMemoAdd.IsToBeEmailed.IsSet() Then
+            B = CreditMemoAdd.IsToBeEmailed.GetValue()
+        End If
 
         ' Logs "Nothing" rather than failing when there is no request set to serialise.
         XML = "Nothing"
