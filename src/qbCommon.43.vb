@@ -175,7 +175,7 @@ ErrorHandler:
                 pDate, pRefNo, pClass, s, "", "", _
                 "", pShipMethod, "", pPending, pTemplate, Nothing, Nothing, pPONum, "", _
                 "", "", "", pRep, pAllowBlankRefNO, pClassListID, _
-                pListID, "", Nothing, pOutReason) Then GoTo ExitFunction
+                pListID, "", Nothing, pOutReason) Then Exit Function
         End If
 
         fnDebug("CreditMemo Line Add Sub  2 entered " & pName & "," & pDate & "," & pItem, 5, False, True, True, False, False, False, 2000000, 0, "")
@@ -269,7 +269,13 @@ SkipSetQ:
         ' Custom fields are added only when the file supports line data extensions and a field
         ' list was passed.
         If Not bQBLineDEsNotSupported Then
-            If Not IsNothing(pCFAR) Then DEAddSub(CreditMemoLineAdd, pCFAR, "")
+            If Not IsNothing(pCFAR) Then
+                If pGroup Then
+                    DEAddSub(CreditMemoLineGroupAdd, pCFAR, "")
+                Else
+                    DEAddSub(CreditMemoLineAdd, pCFAR, "")
+                End If
+            End If
         End If
 
 
