@@ -80,7 +80,7 @@ Bye:
 L2:
         Ern = Err().Number
         Erd = Err().Description
-        Msg = "JEAS Err=" & Erd & " " & Erd
+        Msg = "JEAS Err=" & Ern & " " & Erd
         If MyTesting Then     'debug while running
             ' Under MyTesting, Resume re-runs the failing statement in the debugger.
             Stop : Resume
@@ -178,6 +178,7 @@ L3:
         End If
         If Err().Number = qbErrNotInVer Then Resume Next
         Msg = "Unable to process JE Debit Line row#=" & Row & " " & Msg
+        pOutReason = Msg
         DoErrorsNoReturn(Msg, "ERROR" & vbTab & vbTab & Msg, "YES to continue, NO to terminate", vbYesNo, _
                         7, False, False, True, False, Nothing)
         Resume Bye
