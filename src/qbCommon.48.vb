@@ -156,6 +156,7 @@ MEMOerror:
             Ern = Err.Number
             Erd = Err.Description
             If Ern Then
+                Err.Clear()
                 i = CheckAdd.Memo.GetMaxLength()
                 Ern = Err.Number
                 Erd = Err.Description
@@ -215,7 +216,7 @@ ErrorHandler:
     Public Function AccountQuerySub(Optional ByRef pName As String = "", Optional ByRef pType As String = "",
     Optional ByRef pIncludedElements As String = "FullName,Name,Desc,AccountType,IsActive,ParentRef,ListID,EditSequence,AccountNumber,",
     Optional ByRef pUseIncludedElements As Boolean = True, Optional pReportErr As Boolean = True, Optional pListID As String = "", Optional pGetThisAccntNdx As Boolean = False,
-    Optional pOutType As ENAccountType = Nothing, Optional pOutRet As IAccountRet = Nothing, Optional ByRef pOutReason As String = "") As Boolean
+    Optional ByRef pOutType As ENAccountType = Nothing, Optional ByRef pOutRet As IAccountRet = Nothing, Optional ByRef pOutReason As String = "") As Boolean
 
         On Error GoTo ErrorHandler
         retB = 0
@@ -358,6 +359,10 @@ ColClrDone:
                             End If
                             '
                             If Len(pType) > 0 Then
+                                AccntType = ""
+                                On Error Resume Next
+                                AccntType = AccountRet.AccountType.GetAsString
+                                On Error GoTo ErrorHandler
                                 If AccntType <> pType Then Continue For
                             End If
                             ' The result becomes True as soon as one account passes the type
@@ -377,6 +382,7 @@ ColClrDone:
                             Else
                                 If AccntCollection Is Nothing Then AccntCollection = New Collection
                                 AccntCollection.Add(Item:=AccountRet)
+                                pOutRet = AccountRet
                                 WhereAT = "AQD, looking good  and done " & y & " " & AccntName
                                 Continue For
                             End If
