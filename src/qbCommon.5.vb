@@ -92,7 +92,7 @@ OpenTryAgain:
             With FormMain
                 CommonM.LabelUpdate(.lblMsg, "Opening QuickBooks", True, False, 5)
             End With
-            QBSessionManager.BeginSession(QBCompFile, ENOpenMode.omDontCare)
+            QBSessionManager.BeginSession(QBCompFile, pHow)
 
             ' If the file name cannot be read, both names keep their previous values. The .TLG
             ' name is the transaction log beside the company file.
@@ -326,6 +326,8 @@ qbVersionsDone:
                 ResponseMsgSet = QBSessionManager.DoRequests(RequestMsgSet)
                 GetDataExtentions(ResponseMsgSet)
 qbEmailTrackingMS:
+                On Error GoTo -1
+                On Error GoTo AhError
                 ' This probe is never sent and is cleared below. SetValue raises when Other is not
                 ' part of the negotiated version, and that sets bQBOthersNotSupported.
                 InvoiceAdd = RequestMsgSet.AppendInvoiceAddRq
@@ -353,7 +355,7 @@ qbEmailTrackingMS:
                 bQBLineDEsNotSupported = True
                 CommonM.fnDebug("QuickBooks Open Line Data Extent test  " & CStr(CommonM.Ern) & " " & CommonM.Erd, 5, False, True, True, False, False, False, 2000000, 0, "")
                 If CommonM.Ern <> 0 Then
-                    bQBLineDEsNotSupported = False
+                    bQBLineDEsNotSupported = True
                     If CommonM.Ern = qbErrNotInVer Then
                     Else
                         CommonM.Msg = "Line Custom Fields not supported " & CStr(CommonM.Ern) & " " & CommonM.Erd
@@ -439,9 +441,11 @@ qbEmailTrackingMS:
                 End If
                 CommonM.fnDebug("QuickBooks Open Exit PaySalesTax=" & CStr(PaySalesTax) & " " & QBCountry & " " & QBCountry, 5, False, True, True, False, False, False, 2000000, 0, "")
                 If PreferencesRet IsNot Nothing Then
+                    On Error Resume Next
                     If PreferencesRet.MultiLocationInventoryPreferences IsNot Nothing Then
                         IsInventorySitesSupported = PreferencesRet.MultiLocationInventoryPreferences.IsMultiLocationInventoryEnabled.GetValue
                     End If
+                    On Error GoTo AhError
                 End If
             End If
         End If
@@ -471,10 +475,12 @@ qbEmailTrackingMS:
         ItemServiceAddReqGm = RequestMsgSet.AppendItemServiceAddRq
         CommonM.L = CommonM.ValDecSymFun(ItemServiceAddReqGm.Name.GetMaxLengthByEdition(QBEdition), "")
         If Err.Number <> 0 Then
+            Err.Clear()
             CommonM.L = CommonM.ValDecSymFun(ItemServiceAddReqGm.Name.GetMaxLength(), "")
             CommonM.Ern = Err.Number : CommonM.Erd = Err.Description
             If CommonM.Ern <> 0 Then
                 CommonM.L = -3
+                Err.Clear()
             End If
         End If
         ItemMaxLen = CommonM.L
@@ -490,10 +496,12 @@ qbEmailTrackingMS:
         CustomerAdd = RequestMsgSet.AppendCustomerAddRq
         CommonM.L = CommonM.ValDecSymFun(CustomerAdd.Name.GetMaxLengthByEdition(QBEdition), "")
         If Err.Number <> 0 Then
+            Err.Clear()
             CommonM.L = CommonM.ValDecSymFun(CustomerAdd.Name.GetMaxLength(), "")
             CommonM.Ern = Err.Number : CommonM.Erd = Err.Description
             If CommonM.Ern <> 0 Then
                 CommonM.L = -3
+                Err.Clear()
             End If
         End If
 
@@ -686,7 +694,7 @@ AhError:
             ' retried.
             If CommonM.Erd.Contains("A modal dialog box is showing") Then
                 CommonM.Msg = " Please close the QuickBooks screens - one or more is a must complete (Modal) screen " & vbCrLf & vbCrLf & CommonM.Msg & vbCrLf & vbCrLf & "Yes to retry after you close the modal screen, No to terminate, Cancel to continue without QuickBooks"
-                CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & vbTab & vbTab & CommonM.Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & vbTab & vbTab & CommonM.Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
                 If CommonM.retB = MsgBoxResult.Cancel Then
                     GoTo ExitSub
                 End If
