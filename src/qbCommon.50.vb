@@ -188,7 +188,7 @@ ErrorHandler:
                 retval = "ItemSalesTaxRet"
                 pOutTypeCode = "ItemSalesTaxRet"
             Case 10 ' sales tax group
-                retval = "ItemSalesGroupTaxRet"
+                retval = "ItemSalesTaxGroupRet"
                 pOutTypeCode = retval
             Case 8 ' payment method
                 retval = "ItemPaymentRet"
