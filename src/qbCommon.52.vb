@@ -349,10 +349,10 @@ Partial Module qbCommon
 
         End Try
 
-' Every path reaches here, including the Catch, so the depth counter is lowered once per call.
+' Every path reaches here, including the Catch, so the depth counter is lowered once per call, never below zero.
 ItemNonInventoryAddSubExit:
         fnDebug("Item Non Inventory Add Sub Exit " & ItemNonInventoryAddSub & " " & pOutReason & " pre-1 ItemNonInventorAddSub_Level=" & ItemNonInventorAddSub_Level)
-        ItemNonInventorAddSub_Level -= 1
+        If ItemNonInventorAddSub_Level > 0 Then ItemNonInventorAddSub_Level -= 1
 
     End Function
 
