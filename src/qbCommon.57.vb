@@ -50,11 +50,11 @@ Partial Module qbCommon
         ' Owner ID 0 asks QuickBooks to return the public custom fields with each item.
         ItemDiscountQuery.OwnerIDList.Add("0")
 
-        ' A full name wins; the active-status filter is set only when neither a name nor a single
+        ' A full name wins; the active-status filter is set only when neither a name nor any
         ' list ID is given.
         If Len(pItem) > 0 Then
             ItemDiscountQuery.ORListQueryWithOwnerIDAndClass.FullNameList.Add(pItem)
-        ElseIf Len(pListID) = 0 Then
+        ElseIf Len(pListID) = 0 AndAlso (pListIdAR Is Nothing OrElse pListIdAR.Length = 0) Then
             QBSetVal(ItemDiscountQuery.ORListQueryWithOwnerIDAndClass.ListWithClassFilter.ActiveStatus,
                         pActive, False, False, False, "", True, CurrencyPurchaseFormat, "")
         End If
@@ -223,12 +223,12 @@ L3:
 
         If Len(pName) > 0 Then
             ItemSubTotalQuery.ORListQuery.FullNameList.Add(pName)
-        ElseIf Len(pListID) = 0 And Not DoingQBOE Then
+        ElseIf Len(pListID) = 0 And Not DoingQBOE And Not (TypeOf pListIDar Is Array AndAlso DirectCast(pListIDar, Array).Length > 0) Then
             QBSetVal(ItemSubTotalQuery.ORListQuery.ListFilter.ActiveStatus,
                         pActive, False, False, False, "", True, CurrencyPurchaseFormat, "")
         End If
-        ' With the default "" the length is 0, so the single pListID path is used.
-        If Len(pListIDar) Then
+        ' With the default "" (not an array), the single pListID path is used.
+        If TypeOf pListIDar Is Array AndAlso DirectCast(pListIDar, Array).Length > 0 Then
             For X = 0 To UBound(pListIDar)
                 ItemSubTotalQuery.ORListQuery.ListIDList.Add(pListIDar(X))
             Next
