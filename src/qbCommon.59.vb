@@ -134,6 +134,7 @@ On Error GoTo TheErrorHandler
         ' Clearing drops any request still queued in the shared message set, so only this credit
         ' transaction is sent with its lines.
         RequestMsgSet.ClearRequests()
+        CreditCardChargeAdd = Nothing
         ' With roeStop, processing halts at the first failing request instead of going on with
         ' later ones.
         RequestMsgSet.Attributes.OnError = ENRqOnError.roeStop
