@@ -332,7 +332,7 @@ cerr:
 			CBO.Items.Add("")
 			LookupTo = GetIndex(CBO)
 			For i = 0 To cf4Vndx - 1
-				If CustFld4CustOwnerAR(i) = "0" Then
+				If CustFld4VendOwnerAR(i) = "0" Then
 					CBO.Items.Add(CustFld4VendAR(i))
 				End If
 			Next i

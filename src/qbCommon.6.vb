@@ -12,6 +12,7 @@ Partial Module qbCommon
 #Region "QuickBooks"
 
     Public QBFileMode As Object
+    Public CustFld4VendOwnerAR() As String
 
     Function GetQBPreferences(Optional ByRef pOutReason As String = "") As Boolean
         GetQBPreferences = False
@@ -271,6 +272,7 @@ ErrHandler:
         ReDim CustFld4CustAR(CntNdx) ' cust fields
         ReDim CustFld4VendAR(CntNdx)
         ReDim CustFld4CustOwnerAR(CntNdx)
+        ReDim CustFld4VendOwnerAR(CntNdx)
 
         If pResponseMsgSet Is Nothing Then
             'Nothing to do
@@ -342,6 +344,7 @@ ErrHandler:
                 ReDim CustFld4CustAR(CntNdx) ' cust fields
                 ReDim CustFld4VendAR(CntNdx)
                 ReDim CustFld4CustOwnerAR(CntNdx)
+                ReDim CustFld4VendOwnerAR(CntNdx)
 
 
                 For Indx = 0 To (FieldCnt - 1)
@@ -403,7 +406,7 @@ ErrHandler:
                             End If
                             If InStr(CustFldUserAR(cfNdx - 1), "Vend") > 0 Then
                                 CustFld4VendAR(cf4Vndx) = CustFldAR(cfNdx - 1)
-                                CustFld4CustOwnerAR(cf4Cndx) = CustFldOwnerAR(cfNdx - 1)
+                                CustFld4VendOwnerAR(cf4Vndx) = CustFldOwnerAR(cfNdx - 1)
                                 cf4Vndx += 1
                             End If
 
