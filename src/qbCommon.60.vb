@@ -133,7 +133,7 @@ On Error GoTo ErrorHandler
 					JournalEntryRet = JournalEntryRetList.GetAt((i))
 					If Len(pShipMeth) > 0 Then
 						QBGetValFN((CObj(JournalEntryRet).ShipMethodRef), MyShipMeth, False)
-						If UCase(MyShipMeth) = UCase(pShipMeth) Then
+						If UCase(MyShipMeth) <> UCase(pShipMeth) Then
 							GoTo NextJE
 						End If
 					End If
