@@ -126,11 +126,11 @@ Partial Module qbCommon
                     JustDate = pFromModDateTime.ToString("MM/dd/yyyy HH:mm:ss").Replace(" 00:00:00", "")
                     B = Not JustDate.Contains(" ")
                     BillPaymentCheckQuery.ORTxnQuery.TxnFilter.ORDateRangeFilter.ModifiedDateRangeFilter.FromModifiedDate.SetValue(pFromModDateTime, B)
-                    If pToModDateTime > #1/1/1900# Then
-                        JustDate = pToModDateTime.ToString("MM/dd/yyyy HH:mm:ss").Replace(" 00:00:00", "")
-                        B = Not JustDate.Contains(" ")
-                        BillPaymentCheckQuery.ORTxnQuery.TxnFilter.ORDateRangeFilter.ModifiedDateRangeFilter.ToModifiedDate.SetValue(pToModDateTime, B)
-                    End If
+                End If
+                If pToModDateTime > #1/1/1900# Then
+                    JustDate = pToModDateTime.ToString("MM/dd/yyyy HH:mm:ss").Replace(" 00:00:00", "")
+                    B = Not JustDate.Contains(" ")
+                    BillPaymentCheckQuery.ORTxnQuery.TxnFilter.ORDateRangeFilter.ModifiedDateRangeFilter.ToModifiedDate.SetValue(pToModDateTime, B)
                 End If
 
                 ' CDate raises on a string that is not a date, which ends in the Catch.
@@ -251,10 +251,10 @@ Partial Module qbCommon
                     ' method and creation date checks, so it can be a record those checks skip.
                     pOutRetObj = BillPaymentCheckRet
 
-                    ' Checks whose ship method equals pShipMeth, ignoring case, are skipped.
+                    ' Only checks whose ship method equals pShipMeth, ignoring case, are kept.
                     If Len(pShipMeth) > 0 Then
                         QBGetValFN(CObj(BillPaymentCheckRet).ShipMethodRef, JustDate, False)
-                        If UCase(JustDate) = UCase(pShipMeth) Then
+                        If UCase(JustDate) <> UCase(pShipMeth) Then
                             GoTo GetNextBillPaymentCheckRet
                         End If
                     End If
@@ -266,8 +266,8 @@ Partial Module qbCommon
                         WKOBJ = BillPaymentCheckRet.TimeCreated.GetValue()
 
                         ' The creation range is filtered here, after fetching. CDate of a
-                        ' date-only string is midnight, so a check created at 09:15 on the To day
-                        ' is later than that midnight and is skipped.
+                        ' date-only string is midnight, so a date-only To date takes in the
+                        ' whole of that day.
                         If pToCreateDate = "" Then pToCreateDate = "2199-12-31"
                         If pFromCreateDate <> "" Then
                             If WKOBJ < CDate(pFromCreateDate) Then
@@ -275,7 +275,11 @@ Partial Module qbCommon
                             End If
                         End If
                         If pToCreateDate <> "" Then
-                            If WKOBJ > CDate(pToCreateDate) Then
+                            If CDate(pToCreateDate).TimeOfDay = TimeSpan.Zero Then
+                                If WKOBJ >= CDate(pToCreateDate).AddDays(1) Then
+                                    GoTo GetNextBillPaymentCheckRet
+                                End If
+                            ElseIf WKOBJ > CDate(pToCreateDate) Then
                                 GoTo GetNextBillPaymentCheckRet
                             End If
                         End If
