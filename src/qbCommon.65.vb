@@ -32,10 +32,6 @@ Partial Module qbCommon
         End If
 
 
-        ' Marks the deposit header as open so DepositLineAddSub does not start a second one.
-        If pDoDoing Then Doing = "L"
-
-
         QBOpen("", ENOpenMode.omDontCare, "", False, "")
 
 
@@ -59,6 +55,8 @@ Partial Module qbCommon
             pDepositAdd = DepositAddX
         End If
         ' Nothing is sent here. The request stays in the message set until the caller runs it.
+        ' Marks the deposit header as open so DepositLineAddSub does not start a second one.
+        If pDoDoing Then Doing = "L"
         RtnVal = True
         CommonM.fnDebug("Deposit Add Sub Exit " & RtnVal & " " & pOutReason, 5, False, True, True, False, False, False, 2000000, 0, "")
         Return RtnVal
@@ -83,15 +81,15 @@ Err_:
 
         CommonM.fnDebug("Deposit Line Add Sub Entered AccntTo" & pAccntTo & " From=" & pAccntFrom & " Amt=" & pAmt & " CheckNo=" & pCheckNo, 5, False, True, True, False, False, False, 2000000, 0, "")
 
-        ' A header is created only when Doing is not "L". Each header call sets "L", so later
+        ' A header is created only when Doing is not "L". Each successful header call sets "L", so later
         ' lines join the same deposit until Doing is changed elsewhere.
         If pDoDoing AndAlso (Doing <> "L") AndAlso Not DepositAddSub(pAccntTo, CStr(pDate), pMainMemo, pDepositAdd, pRequestMsgSet, True, "") Then
             pOutReason = "Deposit add failed "
             GoTo Exit_
         End If
 
-        ' The line always goes on the module-level DepositAdd, not on pDepositAdd.
-        DepositLineAdd = DepositAdd.DepositLineAddList.Append()
+        ' The line goes on pDepositAdd when supplied, otherwise on the module-level DepositAdd.
+        DepositLineAdd = If(pDepositAdd, DepositAdd).DepositLineAddList.Append()
 
         QBSetVal(DepositLineAdd.ORDepositLineAdd.DepositInfo.AccountRef.FullName, pAccntFrom, False, False, False, "", True, CurrencyPurchaseFormat, "")
         QBSetVal(DepositLineAdd.ORDepositLineAdd.DepositInfo.Amount, pAmt, True, False, False, "", True, CurrencyPurchaseFormat, "")
@@ -138,6 +136,7 @@ Err_:
     End Function
 
     Public Function DoClearedStatus(ByRef pTxnID As String, ByRef pRetObj As Object, Optional ByRef pLineTxnID As String = "", Optional ByRef pStatus As ENClearedStatus = ENClearedStatus.csCleared) As Boolean
+        On Error GoTo Err_
         Dim TxnIDX As String = pTxnID
 
         ' An empty ID is read late-bound from pRetObj, which must expose TxnID.getValue().
