@@ -41,9 +41,9 @@ Partial Module qbCommon
         If pId <> "" Then
             If EmployeeNameAR Is Nothing Then CheckEmployeeBounds(True, 10, 100, -9)
             WantedIndex = Array.IndexOf(EmployeeListIDAR, pId)
-            ' From here on pName holds the value from EmployeeFNameAR at the matched slot, so the
+            ' From here on pName holds the value from EmployeeNameAR at the matched slot, so the
             ' name steps below use that value.
-            If WantedIndex >= 0 Then pName = EmployeeFNameAR(WantedIndex)
+            If WantedIndex >= 0 Then pName = EmployeeNameAR(WantedIndex)
         Else
             'see if searching based on unique account number
             '   each Employee must have unique number
@@ -83,6 +83,7 @@ Partial Module qbCommon
                 If pName = UCase(EmployeeNameAR(tempIndex)) Then
                     WantedIndex = tempIndex
                     If pDoQueryAlways Then Exit For
+                    pOutId = EmployeeListIDAR(tempIndex) : pOutEditSequence = EmployeeEditSequenceAR(tempIndex) : pOutName = EmployeeNameAR(tempIndex)
                     GoTo ExitTheFunction
                 End If
             Next
