@@ -175,8 +175,8 @@ NormalReturn:
             myTimeTrackingQuery.ORTimeTrackingTxnQuery.TxnIDList.Add(pTxnID)
 
             wmsg = "Time Tracking Query"
-            ' An empty string goes in as the reason, so a failed query leaves pOutReason empty.
-            If Not qbDoRequest(wmsg, wtb, RequestMsgSetTT, ResponseMsgSetTT, True, True, Nothing, False, Nothing, Nothing, Nothing, False, "", "") Then
+            ' pOutReason goes in as the reason, so a failed query reports why to the caller.
+            If Not qbDoRequest(wmsg, wtb, RequestMsgSetTT, ResponseMsgSetTT, True, True, Nothing, False, Nothing, Nothing, Nothing, False, "", pOutReason) Then
                 GoTo NormalReturn
             End If
 
