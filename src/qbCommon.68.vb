@@ -43,7 +43,7 @@ Partial Module qbCommon
 
 NoLogic1:
         If bStop Then
-            bStopIgnore = False
+            bStop = False
             retB = vbCancel
             GoTo FinishNow
         End If
