@@ -26,6 +26,7 @@ Partial Module qbCommon
 		Dim thisIndex As Short
 		Dim myDebug As String
 		Dim myValue As String
+		Dim myProvince As Object
 		
 		myDebug = "Parse Company Ret Entered "
 		Call fnDebug(myDebug, 5, False, True, True, False, False, False, 2000000, 0, "")
@@ -103,8 +104,10 @@ Partial Module qbCommon
 				End If
 				' Province is reached through late binding. If the address object lacks it, the
 				' error handler skips to the next statement.
-				If Not CObj(pCompanyRet.Address).Province Is Nothing Then
-					CompanyProvince = CObj(pCompanyRet.Address).Province.getValue()
+				myProvince = Nothing
+				myProvince = CObj(pCompanyRet.Address).Province
+				If Not myProvince Is Nothing Then
+					CompanyProvince = myProvince.getValue()
 					' Province is copied into CompanyState first. State is read after it, so when
 					' both are present State wins.
 					CompanyState = CompanyProvince
