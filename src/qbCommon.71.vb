@@ -51,8 +51,8 @@ NOERROR:
             ' piece before the first comma is the last name, so "Doe,Jane" gives Jane Doe and any
             ' middle pieces in "A,B,C" are dropped.
             If sarCnt > 0 Then
-                EmployeeAddX.FirstName.SetValue(sAR(sarCnt))
-                EmployeeAddX.LastName.SetValue(sAR(0))
+                EmployeeAddX.FirstName.SetValue(Trim(sAR(sarCnt)))
+                EmployeeAddX.LastName.SetValue(Trim(sAR(0)))
             Else
                 ' With no comma the first word is the first name and the rest is the last name, so
                 ' "John Q Smith" gives John / "Q Smith"; a single word leaves the last name empty.
