@@ -407,12 +407,12 @@ ErrHandler:
             If pListID <> "" Then
                 TypeANdX = Array.IndexOf(ItemXListIDAR, pListID)
             Else
-                TypeANdX = Array.IndexOf(ItemXFNAR, Item)
+                TypeANdX = Array.IndexOf(ItemXFNAR, pItem)
             End If
             If TypeANdX < 0 Then
                 ' Option 16 also allows matching on the short names in ItemXNameAR.
                 If FormMain.lstOptSettings.GetItemChecked(16) Then
-                    TypeANdX = Array.IndexOf(ItemXNameAR, Item)
+                    TypeANdX = Array.IndexOf(ItemXNameAR, pItem)
                 End If
             End If
             If TypeANdX > -1 Then
@@ -466,7 +466,7 @@ ErrHandler:
             ' checkbox is ticked; (MatchCrit >= 0) is passed on as the flag for that mode.
             Dim MatchCrit As Interop.QBFC16.ENMatchCriterion = -3 'SET TRYING IDV THEN CONTAINS
             Dim LocGOFN As Integer = 0
-            If pDoItemQuery OrElse (pDoQueryIfNotRecent AndAlso OK <> False) Then
+            If pDoItemQuery OrElse (pDoQueryIfNotRecent AndAlso Not OK) Then
                 ' Get Item from QuickBooks
                 If thisPV >= 7 Then ' PV 7 Has ItemSubMatchNames
                     If pMatchSubItem Then
