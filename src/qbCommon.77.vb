@@ -12,7 +12,7 @@ Partial Module qbCommon
         Dim RespNdx, j, k, r As Short
         Dim OK As Boolean
         ' Static, so it survives between calls. Once error 91 has been hit, every later call stops
-        ' right after DoRequests and returns False without reading any response.
+        ' right before DoRequests and returns False without sending any request.
         Static NoMoreQueries As Boolean
 
         On Error GoTo ErrHandler
@@ -52,9 +52,9 @@ Partial Module qbCommon
         End If
 
         CommonM.WhereAT = "UOM Do Request "
+        If NoMoreQueries Then Exit Function
         ResponseMsgSetQ = QBSessionManager.DoRequests(RequestMsgSetQ)
         rsList = ResponseMsgSetQ.ResponseList
-        If NoMoreQueries Then Exit Function
         CommonM.WhereAT = "UOM start  "
         With aTransImporterM.FormMain
             For RespNdx = 0 To rsList.Count - 1
@@ -158,8 +158,8 @@ Partial Module qbCommon
 
                     CommonM.WhereAT = "UOM  Related " & j & " Name=" & UOMSetNameAR(UOMNdx) & " d ndx=" & k
                     ' This flag is overwritten for every set, so after the loop it reflects only
-                    ' the last set read. UOMFind uses it to choose between matching related-unit
-                    ' columns and base-unit columns.
+                    ' the last set read. UOMFind uses it only to choose how the set name limits a
+                    ' match; each row is matched on its own related-unit or base-unit columns.
                     If UnitOfMeasureSetRet.RelatedUnitList IsNot Nothing Then
                         UOMIsUsingItemSets = True
                         For r = 0 To UnitOfMeasureSetRet.RelatedUnitList.Count - 1
@@ -188,6 +188,9 @@ Partial Module qbCommon
                                 UOMListIDAR(UOMNdx) = UOMListIDAR(UOMNdx - 1)
                                 UOMBaseAbvAR(UOMNdx) = UOMBaseAbvAR(UOMNdx - 1)
                                 UOMBaseNameAR(UOMNdx) = UOMBaseNameAR(UOMNdx - 1)
+                                UOMTypeStrAR(UOMNdx) = UOMTypeStrAR(UOMNdx - 1)
+                                UOMTypeCodeAR(UOMNdx) = UOMTypeCodeAR(UOMNdx - 1)
+                                UOMUsedForStrAR(UOMNdx) = UOMUsedForStrAR(UOMNdx - 1)
                                 UOMSetNameAR(UOMNdx) = UOMSetNameAR(UOMNdx - 1)
                             End If
                             UOMRelNameAR(UOMNdx) = sRelName
@@ -200,9 +203,9 @@ Partial Module qbCommon
                         UOMIsUsingItemSets = False
                     End If
                     ' A set without related units takes exactly one row, for its base unit. Blank
-                    ' fields are filled from the previous row.
+                    ' fields are filled from the previous row when that row holds the same set.
                     If Not UOMIsUsingItemSets Then
-                        If UOMNdx > 0 Then
+                        If UOMNdx > 0 AndAlso UOMListIDAR(UOMNdx) = UOMListIDAR(UOMNdx - 1) Then
                             If UOMDefaultStrAR(UOMNdx) = "" Then
                                 UOMDefaultStrAR(UOMNdx) = UOMDefaultStrAR(UOMNdx - 1)
                             End If
@@ -236,7 +239,7 @@ GetOut:
             sab = UnitOfMeasureSetCollection.Count
         End If
         CommonM.fnDebug("Unit Of Measure Query Sub Exit " & OK & " " & pOutReason & " sets=" & sab & " UOMs=" & UOMNdx, 5, False, True, True, False, False, False, 2000000, 0, "")
-        RequestMsgSetQ.ClearRequests()
+        If RequestMsgSetQ IsNot Nothing Then RequestMsgSetQ.ClearRequests()
         Return OK
 
 ErrHandler:
@@ -293,7 +296,7 @@ ErrHandler:
             If UOMIsUsingItemSets Then
                 For i = 0 To UOMNdx - 1
                     If UCase(UOMSetNameAR(i)) Like s2 Then
-                        If UCase(UOMRelNameAR(i)) Like s1 OrElse UCase(UOMRelAbvAR(i)) Like s1 Then
+                        If If(UOMRelNameAR(i) <> "", UCase(UOMRelNameAR(i)) Like s1 OrElse UCase(UOMRelAbvAR(i)) Like s1, UCase(UOMBaseNameAR(i)) Like s1 OrElse UCase(UOMBaseAbvAR(i)) Like s1) Then
                             UOMFind = i
                             Exit For
                         End If
@@ -302,9 +305,9 @@ ErrHandler:
             Else
 
                 For i = 0 To UOMNdx - 1
-                    ' fOk stays True, so in this branch the set name does not restrict the match.
-                    ' Only the base name or abbreviation decides.
-                    If (fOk Or UCase(UOMSetNameAR(i)) Like s2) And (UCase(UOMBaseNameAR(i)) Like s1 Or UCase(UOMBaseAbvAR(i)) Like s1) Then
+                    ' fOk stays True, so in this branch the set name does not restrict a base-unit
+                    ' match. A related unit matches only within its own set, as in the branch above.
+                    If (fOk Or UCase(UOMSetNameAR(i)) Like s2) And If(UOMRelNameAR(i) <> "", UCase(UOMSetNameAR(i)) Like s2 And (UCase(UOMRelNameAR(i)) Like s1 Or UCase(UOMRelAbvAR(i)) Like s1), UCase(UOMBaseNameAR(i)) Like s1 Or UCase(UOMBaseAbvAR(i)) Like s1) Then
                         UOMFind = i
                         Exit For
                     End If

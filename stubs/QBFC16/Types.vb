@@ -2110,6 +2110,7 @@ Namespace Interop.QBFC16
 
     Public Class IItemServiceRet
         Inherits SalesOrPurchaseItemRetBase
+        Public Property UnitOfMeasureSetRef As New IQBBaseRef
     End Class
 
     Public Class IItemSiteFilter
