@@ -193,7 +193,7 @@ Err_:
     Public Function ReceivePaymentModSubDo(ByVal pTxnID As String, ByVal pEditSequence As String,
                                          Optional ByRef pOutReason As String = "") As Boolean
         ' When ReceivePaymentModSub fails, no request is sent and the result stays False.
-        If ReceivePaymentModSub(pTxnID, pEditSequence) = True Then
+        If ReceivePaymentModSub(pTxnID, pEditSequence, pDoNow:=False) = True Then
             ReceivePaymentModSubDo = qbDoRequest("Receive Payment MOD",
                        , Nothing, Nothing)
         End If
