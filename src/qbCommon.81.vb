@@ -254,7 +254,7 @@ GetQBFCErr:
             Response = ResponseMsgSetC.ResponseList.GetAt(i)
             Msg = "Customer Msg Add  Status: Code = " & Response.StatusCode & ", Message = " & Response.StatusMessage & ", Severity = " & Response.StatusSeverity &
                 vbCrLf & "Rec#=" & InCnt
-            WhereAT = "CMAS, responses=" & ResponseMsgSet.ResponseList.Count
+            WhereAT = "CMAS, responses=" & ResponseMsgSetC.ResponseList.Count
             ' Status 0, status 530, or "Info" severity all count as success.
             If Response.StatusCode <> 0 And
             Response.StatusCode <> 530 And
