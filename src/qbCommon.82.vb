@@ -19,6 +19,8 @@ Partial Module qbCommon
         ' handler.
         retB = 0
         pOutReason = ""
+        ' nTabs counts recursion depth and is shown as the level in the exit log.
+        nTabs += 1
         If pName = "" Then
             pOutReason = "Class name is blank"
             GoTo EarlyExit
@@ -26,8 +28,6 @@ Partial Module qbCommon
         QBOpen("", ENOpenMode.omDontCare, "", False, "")
         pOutRetObj = Nothing
         pOutListID = ""
-        ' nTabs counts recursion depth and is shown as the level in the exit log.
-        nTabs += 1
         'Get or add ParentClass
         sParent = pParent
         sName = Trim(pName)
@@ -107,7 +107,6 @@ ErrHandler:
         pOutReason = Msg
         DoErrorsNoReturnStd(Msg, "ERROR", "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, 1, False, Nothing)
         If retB = 2 Then aTransImporterM.FormMain.lblMsg.Text = "Operation Canceled (CAS1231)"
-        nTabs = -991
         Resume EarlyExit
     End Function
 
@@ -119,7 +118,7 @@ ErrHandler:
         If aTransImporterM.FormMain.lstOptSettingsPremier.GetItemChecked(4) Then
             retB = vbYes
         Else
-            DoErrorsNoReturnCancelStop(s1, "ERROR" & vbTab & vbTab & s1, "Hit Yes to retry the Transaction without the Set To Email flag, " & vbCrLf & "No to not turn it the email flag off but you will fix in QuickBooks or to skip transaction - will ask later, " & vbCrLf & "Cancel to cancel import", MsgBoxStyle.YesNo, -3, False, False, True, False, Nothing)
+            DoErrorsNoReturnCancelStop(pOutMsg, "ERROR" & vbTab & vbTab & pOutMsg, "Hit Yes to retry the Transaction without the Set To Email flag, " & vbCrLf & "No to not turn it the email flag off but you will fix in QuickBooks or to skip transaction - will ask later, " & vbCrLf & "Cancel to cancel import", MsgBoxStyle.YesNoCancel, -3, False, False, True, False, Nothing)
         End If
         If retB = vbYes Then
             ' Only the literal text "<IsToBeEmailed>1" is replaced. Any other spelling of the flag
@@ -140,10 +139,11 @@ ErrHandler:
                 retB = vbYes
             End If
             DoEmailFixRetry = True
+            GoTo EarlyExit
         ElseIf retB = vbCancel Then
             GoTo EarlyExit
         End If
-        ' Both Yes and No reach this second prompt. Only Cancel skips it.
+        ' Only No reaches this second prompt. Yes and Cancel skip it.
         pOutMsg = pMsg
         s1 = "Hit YES after you fix the email address in QuickBooks, No to SKIP this transaction, Cancel to Cancel Import" & vbCrLf
         DoErrorsNoReturnCancelStop(pOutMsg, "ERROR" & vbTab & pOutMsg, s1, MsgBoxStyle.YesNo, -4, False, False, True, False, Nothing)
@@ -224,7 +224,7 @@ EarlyExit:
             End If
         End If
 
-        If Not qbDoRequest("VehicleMileage Add Add", False, RequestMsgSetVM, ResponseMsgSetVM, True, True, Nothing, False, Nothing, Nothing, Nothing, False, "", "") Then
+        If Not qbDoRequest("VehicleMileage Add Add", False, RequestMsgSetVM, ResponseMsgSetVM, True, True, Nothing, False, Nothing, Nothing, Nothing, False, "", pOutReason) Then
             If retB = vbCancel Then GoTo ExitTrue
         Else
             VehicleMileageAddSub = True
@@ -265,16 +265,16 @@ ErrHandler:
             Response = ResponseMsgSetC.ResponseList.GetAt(i)
             Msg = "Customer Msg Add  Status: Code = " & Response.StatusCode & ", Message = " & Response.StatusMessage & ", Severity = " & Response.StatusSeverity & vbCrLf & "Rec#=" & InCnt
 
-            WhereAT = "CMAS, responses=" & ResponseMsgSet.ResponseList.Count
+            WhereAT = "CMAS, responses=" & ResponseMsgSetC.ResponseList.Count
             ' A response counts as success when its code is 0 or 530, or its severity is Info.
             If Response.StatusCode <> 0 And Response.StatusCode <> 530 And Response.StatusSeverity <> "Info" Then  'warning but OK
                 DoErrorsNoReturn(Msg, "ERROR" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                 GoTo EarlyExit
             Else
-                ' Although pAR and pCol are optional, both must be passed. pAR records pName as
+                ' pAR and pCol are filled only when passed. pAR records pName as
                 ' given, not the dash-replaced name.
-                pAR(UBound(pAR)) = pName : ReDim Preserve pAR(UBound(pAR) + 1)
-                pCol.Add(Response.Detail)
+                If Not IsNothing(pAR) Then pAR(UBound(pAR)) = pName : ReDim Preserve pAR(UBound(pAR) + 1)
+                If pCol IsNot Nothing Then pCol.Add(Response.Detail)
             End If
         Next i
 
@@ -285,7 +285,7 @@ EarlyExit:
 ErrHandler:
         Ern = Err.Number : Erd = Err.Description : Msg = "Customer Msg Add Err=" & Ern & " " & Erd
         If MyTesting Then Stop : Resume
-        pOutReason = ""
+        pOutReason = Msg
         DoErrorsNoReturn(Msg, "ERROR" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
         Resume EarlyExit
     End Function
