@@ -49,7 +49,7 @@ Partial Module qbCommon
                 & "Message = " & Response.StatusMessage & ", " _
                 & "Severity = " & Response.StatusSeverity & vbCrLf _
                 & "Rec#=" & InCnt - 1 & vbCrLf
-                DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
+                If pReportErr Then DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
                 ' retB keeps 6 unless a warning status replaces it with that code.
                 retB = Response.StatusCode
                 fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
@@ -81,11 +81,11 @@ SubErr:
         End If
 
         ' Under MyTesting the debugger stops and Resume retries the failing statement. Otherwise
-        ' the error is shown and the function returns False.
+        ' the error is shown if pReportErr is set, and the function returns False.
         If MyTesting Then Stop : Resume
 
         pOutReason = Msg
-        DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
+        If pReportErr Then DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
         Resume SubEnd
 
     End Function
@@ -219,7 +219,7 @@ SubErr:
                 & "Message = " & Response.StatusMessage & ", " _
                 & "Severity = " & Response.StatusSeverity & vbCrLf _
                 & "Rec#=" & InCnt - 1 & vbCrLf
-                DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
+                If pReportErr Then DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
                 retB = Response.StatusCode
                 fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
                 GoTo SubEnd
@@ -248,7 +248,7 @@ SubErr:
         If MyTesting Then Stop : Resume
 
         pOutReason = Msg
-        DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
+        If pReportErr Then DoErrorsNoReturnStd(Msg, "WARNING", "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, 1, False, Nothing)
         Resume SubEnd
 
     End Function
