@@ -216,7 +216,9 @@ L2:
                 RetVal = Array.IndexOf(VendorAccntNOAR, pAccntNo.ToUpper)
             End If
 
-            pOutLastIndex = Array.LastIndexOf(OtherNameAccntNoAR, pAccntNo.ToUpper)
+            pOutLastIndex = Array.LastIndexOf(VendorAccntNOAR, pAccntNo.ToUpper)
+            If RetVal > -1 Then pOutName = VendorNameAR(RetVal)
+            GoTo TheEnd
         End If
 
         ' pDoQueryAlways refreshes from the company file before the lookup and needs a name.
