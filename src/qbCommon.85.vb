@@ -74,7 +74,8 @@ Partial Module qbCommon
                 lInd = Array.IndexOf(OtherNameAccntNoAR, pAccntNo.ToUpper)
             End If
             pOutLastIndex = Array.LastIndexOf(OtherNameAccntNoAR, pAccntNo.ToUpper)
-
+            If lInd > -1 Then pOutName = OtherNameNameAR(lInd)
+            GoTo Exit_
         End If
 
         If pDoQueryAlways = True AndAlso Not pName = "" Then
@@ -382,6 +383,7 @@ Err_:
         If Ern = 438 Or Ern = qbErrNotInVer Then CurrencyNdx = -33 : Resume Next
         DoErrorsNoReturn(Msg, "CRITICAL" & vbTab & Msg, "YES to continue, NO to terminate",
                 MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+        Return dNt
 
     End Function
 
@@ -458,8 +460,8 @@ Err_:
                             End If
 
                             If InventorySiteRet.IsDefaultSite.GetValue = True Then
-                                InventorySiteDefaultName = InventorySiteName
                                 InventorySiteDefaultName = InventorySiteRet.ListID.GetValue
+                                InventorySiteDefaultName = InventorySiteName
                             End If
                             ' Sites are collected only for an unfiltered query. A lookup by name
                             ' only sets the result and InventorySiteName.
