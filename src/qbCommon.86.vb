@@ -264,7 +264,7 @@ PROC_ERR:
 
         ' The account is recorded in AccntCollection only when the add succeeded. Otherwise resp
         ' stays False.
-        If AccountAddSub(pName, pType, pAccNum, pDesc, , , , msgStr, pOutReason) Then ' 06/11/10
+        If AccountAddSub(pName, pType, pAccNum, pDesc, pBankNum, pOBamount, , msgStr, pOutReason) Then ' 06/11/10
             resp = AddAccountToARandCollection(pName, AccountRet, , , True, AccntCollection, pOutReason)
         End If
 
@@ -341,6 +341,10 @@ PROC_ERR:
         ' colon is added as a top-level account with no ParentRef.
         FirstColonINT = InStr(FullAcct, ":")        ' discover if there are multiple levels
         If FirstColonINT = 0 Then ' not having those sub parts we are going to add it
+            If pTypeStr <> "" Then
+                AcctTypeStr = pTypeStr
+                AcctType = -3
+            End If
         Else
             AccountParentFN = Left(FullAcct, FirstColonINT - 1)
 
@@ -482,7 +486,7 @@ PROC_ERR:
         Next
 
 PROC_EXIT:
-        Level = Level - 1
+        If Level > 0 Then Level = Level - 1
 
         DebugStr = "Account Add Sub Exit " & AccountAddSub & " " & pOutReason & " Level=" & Level
         fnDebug(DebugStr)

@@ -47,6 +47,9 @@ Partial Module qbCommon
                     AccountTypeFromStr = ENAccountType.atEquity
                 ' Unknown codes warn the user, who may terminate, and then fall back to pDefType.
                 Case Else
+                    ' The form's type texts with the spaces removed, such as "OtherCurrentAsset",
+                    ' are the SDK's own type names.
+                    If [Enum].TryParse("at" & pTypeStr, True, AccountTypeFromStr) Then Exit Function
                     Msg = "Unknown Accnt Type " & pTypeStr & " using BANK"
                     DoErrorsNoReturn(Msg, "WARNING" & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                     AccountTypeFromStr = pDefType
