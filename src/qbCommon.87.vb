@@ -153,8 +153,8 @@ Partial Module qbCommon
                 pOutRetObj = ItemOtherChargeRet
             Next
         Else
-            fnDebug(RequestMsgSet.ToXMLString(), 5, False, True, True, False, False, False, 2000000, 0, "")
-            fnDebug(ResponseMsgSet.ToXMLString(), 5, False, True, True, False, False, False, 2000000, 0, "")
+            fnDebug(RequestMsgSetD.ToXMLString(), 5, False, True, True, False, False, False, 2000000, 0, "")
+            fnDebug(ResponseMsgSetD.ToXMLString(), 5, False, True, True, False, False, False, 2000000, 0, "")
             If Len(pItem) > 0 And pReportErr Then
                 Msg = "Item (OtherCharge) " & pItem & " could not be retried from QuickBooks" & vbNewLine &
                         "Error = " & StatusCode & " " & StatusMessage
@@ -179,6 +179,7 @@ ErrHandler:
         fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
         MyMsgBox(Msg, MsgBoxStyle.Critical, "TransImporter4", Nothing, Nothing)
         DoErrorsNoReturn(Msg, "CRITICAL" & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+        ItemOtherChargeQuerySub = False
 
     End Function
     Public Function OrderAddSub(ByRef pOrderAdd As Object,
