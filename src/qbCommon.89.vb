@@ -174,7 +174,11 @@ GotCollection:
                         If SOLineItemName <> SOItemFullName Then Continue For
 
                         pLineAddObj.LinkToTxn.TxnID.SetValue(pTxnID)
-                        pLineAddObj.LinkToTxn.TxnLineID.SetValue(SalesOrderLineRet.TxnLineID.GetValue)
+                        If SalesOrderLineRet IsNot Nothing Then
+                            pLineAddObj.LinkToTxn.TxnLineID.SetValue(SalesOrderLineRet.TxnLineID.GetValue)
+                        Else
+                            pLineAddObj.LinkToTxn.TxnLineID.SetValue(SalesOrderLineGroupRet.TxnLineID.GetValue)
+                        End If
 
 
                         If SalesOrderLineRet IsNot Nothing Then
@@ -339,9 +343,10 @@ add_err:
             ' kept parallel to the lookup over ItemCollection.
             ItemNextLineNdx = GetThisItemNdx("", ListID, True, True, Nothing, False, "", True, ItemCollection, pOutReason)
             ' A missing component stops the loop. The totals gathered so far are kept, and the
-            ' result is True if any earlier component was added.
+            ' result is False.
             If ItemNextLineNdx < 0 Then
                 pOutReason = "Get Group Price Cost Total = Should not occur - Could not find group component " & ItemNextLineNdx & " " & pOutReason
+                ReturnStatus = False
                 Exit For
             End If
 

@@ -3460,6 +3460,7 @@ Namespace Interop.QBFC16
         Public Property IsManuallyClosed As New IQBBoolType
         Public Property ItemRef As New IQBBaseRef
         Public Property Quantity As New IQBQuanType
+        Public Property TxnLineID As New IQBIDType
     End Class
 
     Public Class ISalesOrderLineRet
