@@ -66,10 +66,11 @@ Partial Module qbCommon
         Dim SName As String, sItemFN As String
         Dim ItemInventoryQoH As String, sDesc As String
         Dim saveMe As Int16
+        Dim reopenTries As Integer
         pOutCnt = 0
         ' Paging is used only on the desktop path and only for list-wide queries. A lookup by name
         ' or ListID is a single request.
-        If pUseIteration And Not DoingQBOE And pName = "" And pListID = "" Then
+        If pUseIteration And Not DoingQBOE And pName = "" And pListID = "" And Len(pListIDAR) = 0 Then
             iterationOn = True
         End If
         Call fnDebug("Item Query Sub entered " & pName & " FmModDt=" & pFromModDate & " FmModTm=" & pFromModTime &
@@ -90,11 +91,11 @@ Partial Module qbCommon
         End If
 
         ' The shared per-type collections are reset only for a full-list load or when asked, and
-        ' only when results go to them rather than to pCol. A single-item lookup therefore adds to
-        ' what is already there.
+        ' ItemCollection only when results go to it rather than to pCol. A single-item lookup
+        ' therefore adds to what is already there.
         If pClearBaseCols OrElse (pName = "" AndAlso pListID = "" AndAlso pWriteXML = False) Then
-            If pCol Is Nothing And doCols Then
-                Call CollectionClear(ItemCollection, "")
+            If doCols Then
+                If pCol Is Nothing Then Call CollectionClear(ItemCollection, "")
                 Call CollectionClear(ItemInventoryAssemblyCollection, "")
                 Call CollectionClear(ItemInventoryCollection, "")
                 Call CollectionClear(ItemNonInventoryCollection, "")
@@ -671,8 +672,9 @@ ItemQuerySubEINTErr:
             Else : Call fnDebug(ResponseMsgSetI.ToXMLString(), 5, False, True, True, False, False, False, 2000000, 0, "")
             End If
         End If
-        ' For this code the session is closed, reopened, and the failing statement is run again.
-        If Ern = -2147220735 Then
+        ' For this code the session is closed, reopened, and the failing statement is run again once.
+        If Ern = -2147220735 AndAlso reopenTries = 0 Then
+            reopenTries += 1
             Call QBClose("")
             Call QBOpen("", ENOpenMode.omDontCare, "", True, "")
             Resume
