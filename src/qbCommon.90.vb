@@ -27,11 +27,11 @@ Partial Module qbCommon
             pOutLinkedTxnList = pRet.LinkedTxnList
         ElseIf sType.StartsWith("Check") Then
             sNothing = sNothing
+        ElseIf sType.StartsWith("BillPaymentCheck") Then
+        ElseIf sType.StartsWith("BillPaymentCreditCard") Then
         ElseIf sType.StartsWith("Bill") Then
             bFound = pRet.LinkedTxnList IsNot Nothing
             pOutLinkedTxnList = pRet.LinkedTxnList
-        ElseIf sType.StartsWith("BillPaymentCheck") Then
-        ElseIf sType.StartsWith("BillPaymentCreditCard") Then
         ElseIf sType.StartsWith("ItemReceipt") Then
             bFound = pRet.LinkedTxnList IsNot Nothing
             pOutLinkedTxnList = pRet.LinkedTxnList
@@ -43,10 +43,10 @@ Partial Module qbCommon
             pOutLinkedTxnList = pRet.LinkedTxnList
         ElseIf sType.StartsWith("SalesReceipt") Then
             bFound = pRet.LinkedTxnList IsNot Nothing
-            pOutLinkedTxnList = pRet.AppliedToTxnRetList
+            pOutLinkedTxnList = pRet.LinkedTxnList
         ElseIf sType.StartsWith("SalesOrder") Then
-            bFound = SalesOrderRet.LinkedTxnList IsNot Nothing
-            pOutLinkedTxnList = pRet.AppliedToTxnRetList
+            bFound = pRet.LinkedTxnList IsNot Nothing
+            pOutLinkedTxnList = pRet.LinkedTxnList
         ElseIf sType.StartsWith("Estimate") Then
             pOutLinkedTxnList = pRet.LinkedTxnList
             bFound = pOutLinkedTxnList IsNot Nothing
@@ -318,34 +318,33 @@ L1:
     Public Function GetEntityTypeFromAccntNoNdxNotUsed(ByVal pAccntNo As String, Optional ByRef pOutRetObj As Object = Nothing, Optional ByRef pOutName As String = "", Optional ByVal pDoCust As Boolean = True, Optional ByVal pDoEmp As Boolean = True, Optional ByVal pDoVend As Boolean = True, Optional ByVal pDoOthr As Boolean = True, Optional ByRef pOutReason As String = "") As Integer
         Dim iNdx As Integer = -9
         pOutReason = ""
-        ' Cleared first because each step's exit test reads retB, which the lookup calls are
-        ' expected to set.
+        ' Cleared first so no value from an earlier call remains.
         CommonM.retB = 0
         pOutName = ""
         pOutRetObj = Nothing
-        If Not pDoCust Then
+        If pDoCust Then
             iNdx = GetCustomerNdx("", False, False, False, "", False, pOutRetObj, pOutName, pAccntNo, pOutReason)
             ' When this test passes, the later lookups are skipped; otherwise they run and
             ' overwrite iNdx, pOutRetObj and pOutName.
-            If Not iNdx AndAlso CommonM.retB = CommonM.retB <> False = 2 Then
+            If iNdx > -1 Then
                 GoTo L0
             End If
         End If
-        If Not pDoEmp Then
+        If pDoEmp Then
             iNdx = GetEmployeeNdx("", False, True, pOutRetObj, "", "", "", pOutName, pAccntNo, -3, pOutReason)
-            If Not iNdx AndAlso CommonM.retB = CommonM.retB <> False = 2 Then
+            If iNdx > -1 Then
                 GoTo L0
             End If
         End If
-        If Not pDoVend Then
+        If pDoVend Then
             iNdx = GetVendorNdx("", False, True, "", pAccntNo, pOutRetObj, pOutName, -3, pOutReason)
-            If Not iNdx AndAlso CommonM.retB = CommonM.retB <> False = 2 Then
+            If iNdx > -1 Then
                 GoTo L0
             End If
         End If
-        If Not pDoOthr Then
+        If pDoOthr Then
             iNdx = GetOtherNameNdx("", False, True, "", pAccntNo, pOutRetObj, pOutName, -3, pOutReason)
-            If Not iNdx AndAlso CommonM.retB = CommonM.retB <> False = 2 Then
+            If iNdx > -1 Then
                 GoTo L0
             End If
         End If
