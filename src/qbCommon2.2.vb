@@ -193,7 +193,7 @@ Partial Module qbCommon
 					If pAddToCol Then
 						pCol.Add(VendorRet)
 					End If
-					pAR(Ndx) = Fnx
+					pAR(cntp - 1) = Fnx
 					'
 					If pAddToAR Then
 						' VendorNameAR must already be allocated; Array.IndexOf raises on Nothing.
@@ -315,7 +315,7 @@ ERRHAND:
 
 			Case Interop.QBFC16.ENORItemRet.ortItemSubtotalRet
 
-				QBItemOrTypeToString = "ItemItemSubtotalRet"
+				QBItemOrTypeToString = "ItemSubtotalRet"
 
 		End Select
 		If pUCase Then
