@@ -209,8 +209,8 @@ Partial Module qbCommon
 
           If Len(pShipMeth) > 0 Then        'only check if user passes it
             QBGetValFN(SalesOrderRet.ShipMethodRef, Name, False)
-            If UCase(Name) = UCase(pShipMeth) Then
-              GoTo NextPt
+            If UCase(Name) <> UCase(pShipMeth) Then
+              Continue For
             End If
           End If
           '_____________________________________________________________________________
@@ -239,10 +239,6 @@ Partial Module qbCommon
             If Bool <> ContinueIterating Then Continue For
           End If
 
-          ' This is set before the line checks, so the result can be True even if this order is
-          ' later rejected.
-          SalesOrderQuerySub = True
-
           WhereAT = "After on error stopit SOQS "
           If Not SalesOrderRet.LinkedTxnList Is Nothing Then
             For LinkNdx As Short = 0 To SalesOrderRet.LinkedTxnList.Count - 1
@@ -265,7 +261,7 @@ Partial Module qbCommon
               SalesOrderLineRet = OrSalesOrderLineRet.SalesOrderLineRet
               ' Under Option Strict Off the Boolean becomes "True" or "False", so pClosedStr must
               ' match that exact case to select lines.
-              If pClosedStr = "" OrElse SalesOrderLineRet.IsManuallyClosed.GetValue = pClosedStr Then
+              If Not SalesOrderLineRet Is Nothing AndAlso (pClosedStr = "" OrElse SalesOrderLineRet.IsManuallyClosed.GetValue = pClosedStr) Then
 
                 If Not ExistsOK Then
                   If pLineDescMustHave <> "" Then
@@ -306,7 +302,7 @@ Partial Module qbCommon
             End If
           End If
           '_________________________________________________________________' Unpack Data Ext for Ord line
-          If Not SalesOrderRet.ORSalesOrderLineRetList Is Nothing AndAlso Not SalesOrderLineRet.DataExtRetList Is Nothing Then
+          If Not SalesOrderRet.ORSalesOrderLineRetList Is Nothing AndAlso Not SalesOrderLineRet Is Nothing AndAlso Not SalesOrderLineRet.DataExtRetList Is Nothing Then
             For ExtNdx As Short = 0 To OrSalesOrderLineRet.SalesOrderLineRet.DataExtRetList.Count - 1
               DataExtRet = SalesOrderLineRet.DataExtRetList.GetAt(ExtNdx)
               If Not DataExtRet.OwnerID Is Nothing Then
