@@ -22,9 +22,8 @@ Partial Friend Module qbCommon
         Dim i, j, k As Integer
         Dim ColType As String
         Dim ColTitleCnt, Col, ColIntCnt, ColSubCnt, RowStatus As Integer
-        ' These counters are Short, so a report with more than 32767 entries overflows the loop
-        ' index and ends in the Catch block with partly filled arrays.
-        Dim RowCnt, ColCnt, ii, jj, kk, ColTitleRowCnt As Short
+        ' These counters are Integer, so they cover every row, column and entry index of the report.
+        Dim RowCnt, ColCnt, ii, jj, kk, ColTitleRowCnt As Integer
         Dim RequestID As String
         Dim DC As Object
         Dim AName As String
