@@ -159,12 +159,14 @@ Partial Friend Class frmMain
                         End If
                         lpCount = lpCount + 1
                         ' lpCount is never reset per estimate. More than 30000 lines in total
-                        ' across all estimates ends the program.
+                        ' across all estimates shows the message and returns False.
                         If lpCount > 30000 Then
                             Msg = "Estimate Query Sub Next Line Loop encountered"
                             fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
                             retB = MyMsgBox(Msg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "TransImporter4", Nothing, Nothing)
-                            End
+                            pOutReason = Msg
+                            EstimateQuerySub = False
+                            GoTo EXITH
                         End If
                     Next
                 End If
