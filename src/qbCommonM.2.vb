@@ -285,14 +285,16 @@ Partial Module qbCommon
                 End If
               End If
               LineLoopCount = LineLoopCount + 1
-              ' The count resets for each batch. More than 30000 lines in one batch ends the whole
-              ' program.
+              ' The count resets for each batch. More than 30000 lines in one batch shows the message
+              ' and returns False.
               If LineLoopCount > 30000 Then
                 'this has to stop here
                 Msg = "SalesOrder Query Sub Next Line Loop encountered"
                 fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
                 retB = MyMsgBox(Msg, MsgBoxStyle.Critical, "TransImporter4", Nothing, Nothing)
-                End
+                pOutReason = Msg
+                SalesOrderQuerySub = False
+                GoTo ExitPt
               End If
 
 
