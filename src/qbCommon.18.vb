@@ -129,9 +129,8 @@ HaveList:
             If Len(pPending) > 0 And pEnding <> pPending Then GoTo NextCharge
             If Len(pShipMeth) > 0 Then
                 QBGetValFN(ChargeRet.ShipMethodRef, RefName, False)
-                ' A charge whose ship method matches pShipMeth, ignoring case, is skipped. This
-                ' excludes that method rather than selecting it.
-                If UCase(RefName) = UCase(pShipMeth) Then GoTo NextCharge
+                ' A charge whose ship method differs from pShipMeth, ignoring case, is skipped.
+                If UCase(RefName) <> UCase(pShipMeth) Then GoTo NextCharge
             End If
 
             ' Set on the first charge that passes both checks and stays True for the rest of the
