@@ -133,11 +133,11 @@ AllDone:
             fnDebug("invndx=" & invNdx)
 
             TransactionRet = RetList.GetAt(invNdx)
-            ' Transactions whose ship method matches pShipMeth, compared case-insensitively, are
-            ' skipped and never collected.
+            ' Transactions whose ship method differs from pShipMeth, compared case-insensitively,
+            ' are skipped and never collected.
             If Len(pShipMeth) > 0 Then
                 QBGetValFN(CObj(TransactionRet).ShipMethodRef, xShipMeth, False)
-                If UCase(xShipMeth) = UCase(pShipMeth) Then
+                If UCase(xShipMeth) <> UCase(pShipMeth) Then
                     GoTo NextInvLoop
                 End If
             End If
