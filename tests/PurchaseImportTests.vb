@@ -494,6 +494,14 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub RefusedJournalEntryIsReportedWithThePackagesOwnMessage()
+        Assert.True(Import("Journal Entry", {"Date,Ref #,Accnt1,Line Amt,Memo",
+                                             "2024-02-07,J" & Id & ",Supplies" & Id & ",100.00,Moved", "2024-02-07,J" & Id & ",Petty" & Id & ",-90.00,Moved"}))
+
+        Assert.Contains(", Message = There was an error when saving a ", P.ErrLog())
+    End Sub
+
+    <Fact>
     Public Sub JournalEntriesAfterABlankLineAreImportedToo()
         Assert.True(Import("Journal Entry", {"Date,Ref #,Accnt1,Line Amt,Memo",
                                              "2024-02-06,J" & Id & ",Supplies" & Id & ",10.00,Moved", "2024-02-06,J" & Id & ",Petty" & Id & ",-10.00,Moved", "",
