@@ -213,11 +213,12 @@ Partial Module qbCommon
             If Len(pIsTaxable) > 0 Then
                 tmpStr = UCase(Left(pIsTaxable, 1))
                 If tmpStr = "T" Or tmpStr = "Y" Then
-                    LineAmtStr1 = DefaultNonTaxableSalesTaxCodeRef
-                ElseIf tmpStr = "F" Or tmpStr = "N" Then
                     LineAmtStr1 = DefaultTaxableSalesTaxCode
+                ElseIf tmpStr = "F" Or tmpStr = "N" Then
+                    LineAmtStr1 = DefaultNonTaxableSalesTaxCodeRef
                 End If
             End If
+            If LineAmtStr1 <> "" AndAlso objToUse Is InvoiceLineAdd Then Call QBSetValFN(InvoiceLineAdd.SalesTaxCodeRef, LineAmtStr1)
             ' An inventory site is set only for inventory and assembly items, and only when sites
             ' are supported.
             If ThisItemNdx > -1 Then
