@@ -151,14 +151,15 @@ Partial Module qbCommon
             If Len(pIsTaxable) > 0 Then
                 IsTaxable = UCase(Left(pIsTaxable, 1))
                 If IsTaxable = "T" OrElse IsTaxable = "Y" Then
-                    Temp = DefaultNonTaxableSalesTaxCodeRef
+                    Temp = DefaultTaxableSalesTaxCode
 
                 ElseIf IsTaxable = "F" OrElse IsTaxable = "N" Then
-                    Temp = DefaultTaxableSalesTaxCode
+                    Temp = DefaultNonTaxableSalesTaxCodeRef
                 End If
             End If
+            If Temp <> "" AndAlso LineObj Is SalesReceiptLineAdd Then QBSetValFN(SalesReceiptLineAdd.SalesTaxCodeRef, Temp)
 
-            ' Tax codes are applied only when the caller asks for tax, whatever pIsTaxable holds.
+            ' The tax settings are applied only when the caller asks for tax.
             If pDoTax Then
                 TransLineSetTax(LineObj, False, SalesReceiptAdd, pTaxCode, "")    '8.6.16 bug - added false didn't do tax!!!!
             End If

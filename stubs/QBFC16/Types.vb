@@ -3559,6 +3559,7 @@ Namespace Interop.QBFC16
         Public Property Other2 As New IQBStringType
         Public Property OverrideItemAccountRef As New IQBBaseRef
         Public Property Quantity As New IQBQuanType
+        Public Property SalesTaxCodeRef As New IQBBaseRef
         Public Property ServiceDate As New IQBDateType
         Public Property UnitOfMeasure As New IQBStringType
     End Class
