@@ -218,6 +218,21 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub RowsCombinedIntoOnePaymentAddUpToItsTotal()
+        P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id)))
+        Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo",
+                                               "Smith" & Id & ",2024-03-05,P" & Id & ",1.00,,",
+                                               "Smith" & Id & ",2024-03-05,P" & Id & ",0.50,,"},
+                           Sub()
+                               aTransImporterM.FormMain.optRPApplyAuto.Checked = True
+                               aTransImporterM.FormMain.chkRPCombineRowsInto1.Checked = True
+                           End Sub,
+                           Sub() aTransImporterM.FormMain.chkRPCombineRowsInto1.Checked = False))
+
+        Assert.Equal("1.50", P.Txn("ReceivePayment", "P" & Id).Element("TotalAmount").Value)
+    End Sub
+
+    <Fact>
     Public Sub InvoiceNamingASalesOrderIsLinkedToItAndTheOrderEndsFullyInvoiced()
         Assert.True(Import("Sales Order", {InvoiceHeader,
                                            "Smith" & Id & ",,,Widget" & Id & ",Blue widget,20,4.50,2024-02-01,O" & Id,
