@@ -277,6 +277,17 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub SubItemIsAddedUnderItsNewParentAfterAnItemThatCouldNotBeAdded()
+        ' The first row's item has a blank parent and is not added; the next row's still is.
+        Assert.True(Import("Bill", {BillHeader,
+                                    "Parts" & Id & ",,,:Odd" & Id & ",Odd part,1,1.00,2024-01-10,A" & Id,
+                                    "Parts" & Id & ",,,Cat" & Id & ":Widget" & Id & ",Blue widget,10,2.25,2024-01-10,B" & Id}))
+
+        Assert.Equal("Cat" & Id & ":Widget" & Id, Named("ItemNonInventory", "Widget" & Id).Element("FullName").Value)
+        Assert.Equal({"Cat" & Id & ":Widget" & Id & " 10 x 2.25 = 22.50"}, Lines(P.Txn("Bill", "B" & Id)))
+    End Sub
+
+    <Fact>
     Public Sub DepositGoesIntoTheBankAccountOfItsRowsForTheirTotal()
         Assert.True(Import("Check", {"Name,Date,Ref #,Line Amt,,Memo,Trans Accnt,Accnt1",
                                      "Cust" & Id & ",2024-01-22,D" & Id & ",42.50,,Refund received,Bank" & Id & ",Income" & Id,
