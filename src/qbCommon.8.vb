@@ -46,6 +46,8 @@ Partial Module qbCommon
         If MyTesting Then MyTesting = MyTesting
         fnDebug("Item Query Sub Entered Name=" & pName & "/" & pActive & " listid=" & pListID & "  FromCreatedDate=" & pFromCreatedDate & " to " & pToCreatedDate _
             & " FromModTime=" & pFromModTime & " to " & pToModTime, 5, False, True, True, False, False, False, 2000000, 0, "")
+        ' A date-only To created date takes in the whole of that day.
+        If IsDate(pToCreatedDate) AndAlso CDate(pToCreatedDate).TimeOfDay = TimeSpan.Zero Then pToCreatedDate = CStr(CDate(pToCreatedDate).AddDays(1).AddSeconds(-1))
         WhereAT = "IQS,  entry "
         '10/26/11  changed from boolean flag result, to object containing result
         pOutItemFN = "" : pOutObj = Nothing : pOutOrObj = Nothing : pOutOrType = -9 : pOutListID = "" : pOutEditSequence = ""
