@@ -75,6 +75,8 @@ Partial Module qbCommon
         End If
         Call fnDebug("Item Query Sub entered " & pName & " FmModDt=" & pFromModDate & " FmModTm=" & pFromModTime &
                      " FmCrDt=" & pFromCreatedDate & " ToCrDt=" & pToCreatedDate, 5, False, True, True, False, False, False, 2000000, 0, "")
+        ' A date-only To created date takes in the whole of that day.
+        If IsDate(pToCreatedDate) AndAlso CDate(pToCreatedDate).TimeOfDay = TimeSpan.Zero Then pToCreatedDate = CStr(CDate(pToCreatedDate).AddDays(1).AddSeconds(-1))
         ' AndAlso binds tighter than OrElse, so the name, ListID and XML tests only matter
         ' together as one term. With the default pDoCol and pDoAddColBol, doCols is always True.
         doCols = pDoCol OrElse pDoAddColBol OrElse pName = "" AndAlso Len(pListID) = 0 AndAlso Not pWriteXML OrElse pCol IsNot Nothing
@@ -287,8 +289,7 @@ Partial Module qbCommon
                         Call QBGetVal(ItemServiceRet.TimeCreated, tDate, False, False, False)
                         ' Created-date bounds are inclusive and are applied to service, inventory,
                         ' assembly, non-inventory, group and other-charge items only. A to-date
-                        ' given without a time converts to midnight, so items created later that
-                        ' day are skipped.
+                        ' given without a time was moved to the end of that day above.
                         If Len(pFromCreatedDate) > 0 Then
                             If tDate < CDate(pFromCreatedDate) Then
                                 Continue For  ' skip back to loop
