@@ -126,6 +126,17 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub CheckPayeeAddedAsAnEmployeeFromLastCommaFirstGetsTheFirstNameWithoutASpace()
+        Import("Check", {"Name,Date,Ref #,Line Amt,,Memo,Trans Accnt,Accnt1",
+                         """Doe" & Id & ", Jane"",2024-01-22,E" & Id & ",10.00,,Lunch,Bank" & Id & ",Meals" & Id},
+               Sub() aTransImporterM.FormSettings.optAddIfErrEmployee.Checked = True,
+               Sub() aTransImporterM.FormSettings.optAddIfErrNone.Checked = True)
+
+        Dim Employee = P.Records("Employee").First(Function(E) CStr(E.Element("LastName")) = "Doe" & Id)
+        Assert.Equal("Jane", Employee.Element("FirstName").Value)
+    End Sub
+
+    <Fact>
     Public Sub BillPaymentCheckPaysTheBillItNamesUpToItsOpenAmount()
         Assert.True(Import("Bill", {BillHeader,
                                     "Parts" & Id & ",,,,Parts,,100.00,2024-02-01,A" & Id & ",,,,,,,,,,Supplies" & Id,
