@@ -217,6 +217,19 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub TimeTrackingRecordsTheHoursOfTheVendorFoundByAccountNumber()
+        Company("<VendorAddRq><VendorAdd><Name>Acme" & Id & "</Name><AccountNumber>VA" & Id & "</AccountNumber></VendorAdd></VendorAddRq>",
+                "<VendorAddRq><VendorAdd><Name>Zed" & Id & "</Name></VendorAdd></VendorAddRq>",
+                "<OtherNameAddRq><OtherNameAdd><Name>Oth" & Id & "</Name></OtherNameAdd></OtherNameAddRq>")
+        P.OnUi(Sub() aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing))
+        Assert.True(Import("Time Tracking", {"Name,Date,Quantity,Item Name,Payroll Item,Billable,Desc,Price,Line Entity Name,Class,Accnt No",
+                                             ",2024-01-17,2,Consult" & Id & ",,N,Review " & Id & ",,,,VA" & Id},
+                           Sub() aTransImporterM.FormMain.cboCol(18).Text = "K", Sub() aTransImporterM.FormMain.cboCol(18).Text = ""))
+
+        Assert.Equal("Acme" & Id, Ref(P.Records("TimeTracking").Single(Function(T) CStr(T.Element("Notes")) = "Review " & Id), "EntityRef"))
+    End Sub
+
+    <Fact>
     Public Sub TransferInventoryMovesTheRowsOfOneRefInOneTransfer()
         Company("<InventorySiteAddRq><InventorySiteAdd><Name>From" & Id & "</Name></InventorySiteAdd></InventorySiteAddRq>",
                 "<InventorySiteAddRq><InventorySiteAdd><Name>To" & Id & "</Name></InventorySiteAdd></InventorySiteAddRq>",
