@@ -341,6 +341,26 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub InvoiceRowInARelatedUnitCountsItInBaseUnits()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Count" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
+                       "<RelatedUnit><Name>Dozen</Name><Abbreviation>dz</Abbreviation><ConversionRatio>12</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Length" & Id & "</Name><UnitOfMeasureType>Length</UnitOfMeasureType><BaseUnit><Name>Foot</Name><Abbreviation>ft</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                       "<ItemServiceAddRq><ItemServiceAdd><Name>Egg" & Id & "</Name><UnitOfMeasureSetRef><FullName>Count" & Id & "</FullName></UnitOfMeasureSetRef><SalesOrPurchase><Price>0.50</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(2).StatusCode)
+                   ' The program reads the sets as it starts; read again, the set without related units comes last.
+                   Assert.True(qbCommon.UnitOfMeasureQuerySub())
+               End Sub)
+        Assert.True(Import("Invoice", {InvoiceHeader & ",U/M", "Smith" & Id & ",,,Egg" & Id & ",Eggs,1,6.00,2024-04-02,U" & Id & ",,,,,,,Dozen"},
+                           Sub() aTransImporterM.FormMain.cboCol(102).Text = "P", Sub() aTransImporterM.FormMain.cboCol(102).Text = ""))
+
+        ' One dozen is twelve eggs.
+        Assert.Equal("12", P.Txn("Invoice", "U" & Id).Element("InvoiceLineRet").Element("Quantity").Value)
+    End Sub
+
+    <Fact>
     Public Sub GroupExpandedOnAnInvoiceSharesTheRowsPriceAmongItsMembers()
         P.OnUi(Sub()
                    qbCommon.QBOpen()
