@@ -922,6 +922,7 @@ Again:
                                             ' Expense, and a pID containing CreditCard overrides
                                             ' the guess last.
                                             Dim GuessedAcctType As Interop.QBFC16.ENAccountType = Interop.QBFC16.ENAccountType.atBank 'this is the default
+                                            Dim GuessedAcctTypeStr As String = ""
                                             If StatusMessage.Contains(" AR Account") Then
                                                 GuessedAcctType = Interop.QBFC16.ENAccountType.atAccountsReceivable
                                             ElseIf StatusMessage.Contains(" AP Account") Then
@@ -933,7 +934,7 @@ Again:
                                             End If
 
                                             If thisPV >= 8 AndAlso Not FormMain.cboAccntType.Text = "" Then
-                                                Replace(FormMain.cboAccntType.Text, Space(1), "")
+                                                GuessedAcctTypeStr = Replace(FormMain.cboAccntType.Text, Space(1), "")
                                                 GuessedAcctType = CType(-23, Interop.QBFC16.ENAccountType)
                                             End If
                                             ' lastAcctAdded is local, so the same account is added
@@ -946,7 +947,7 @@ Again:
                                                 GuessedAcctType = Interop.QBFC16.ENAccountType.atCreditCard
                                             End If
 
-                                            If AccountAddSub(vbErrDesc2, GuessedAcctType, "", "", "", "", "", "", pOutReason) Then
+                                            If AccountAddSub(vbErrDesc2, GuessedAcctType, "", "", "", "", "", GuessedAcctTypeStr, pOutReason) Then
                                                 SkipSPLs = False
                                                 lastAcctAdded = vbErrDesc2
                                                 RestOfStatusMessage = AccountRet.ListID.GetValue
