@@ -80,6 +80,23 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub AccountAddedForABillRowTakesTheTypeChosenOnTheForm()
+        ' The account type picked on the form (Platinum) is the type of the account added.
+        Dim WasPV As Short
+        Assert.True(Import("Bill", {BillHeader, "Office" & Id & ",,,,Printer paper,,42.50,2024-01-12,C" & Id & ",,,,,,,,,,Supplies" & Id},
+                           Sub()
+                               WasPV = CommonM.thisPV : CommonM.thisPV = 8
+                               aTransImporterM.FormMain.cboAccntType.Text = "Other Expense"
+                           End Sub,
+                           Sub()
+                               aTransImporterM.FormMain.cboAccntType.Text = ""
+                               CommonM.thisPV = WasPV
+                           End Sub))
+
+        Assert.Equal("OtherExpense", Named("Account", "Supplies" & Id).Element("AccountType").Value)
+    End Sub
+
+    <Fact>
     Public Sub PurchaseOrderTakesItsLinesAndShipToAddress()
         Assert.True(Import("Purchase Order", {BillHeader.Replace(",Accnt1", ",Shipping Addr City,Shipping Addr State,Shipping Addr PostCode"),
                                               "Parts" & Id & ",,,Widget" & Id & ",Blue widget,200,2.25,2024-01-20,P" & Id & ",,,,,,,Main Warehouse,1 Depot Lane,,Springfield,IL,62704",
