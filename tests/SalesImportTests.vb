@@ -310,6 +310,29 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub InvoiceNamingASalesOrderWithAGroupLineIsLinkedToIt()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+                       "<ItemGroupAddRq><ItemGroupAdd><Name>Kit" & Id & "</Name><ItemGroupLine><ItemRef><FullName>Fit" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine></ItemGroupAdd></ItemGroupAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
+               End Sub)
+        Assert.True(Import("Sales Order", {InvoiceHeader,
+                                           "Smith" & Id & ",,,Widget" & Id & ",Blue widget,20,4.50,2024-02-01,O" & Id,
+                                           "Smith" & Id & ",,,Kit" & Id & ",Service kit,1,,2024-02-01,O" & Id}))
+        Assert.True(Import("Invoice", {InvoiceHeader & ",,,,,,,Sales Order#",
+                                       "Smith" & Id & ",,,Widget" & Id & ",Blue widget,8,4.50,2024-02-05,I" & Id & ",,,,,,,,,,,,,O" & Id},
+                           Sub()
+                               aTransImporterM.FormMain.cboCol(133).Text = "V"
+                               aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = True
+                           End Sub,
+                           Sub() aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = False))
+
+        Assert.Equal("O" & Id, CStr(P.Txn("Invoice", "I" & Id).Element("LinkedTxn")?.Element("RefNumber")))
+    End Sub
+
+    <Fact>
     Public Sub PaymentDepositedByItsTypeGoesToTheBankListedForThatType()
         P.OnUi(Sub()
                    Assert.True(qbCommon.CustomerAddSub("Smith" & Id))
