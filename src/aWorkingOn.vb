@@ -166,7 +166,11 @@ Module aWorkingOn
                         InvntryParentFullName = UCase(InvntryParentFullName)
                         If InvntryParentFullName <> "" AndAlso InvntryParentFullName = OldItem Then
                             pLineAddObj.LinkToTxn.TxnID.SetValue(pTxnID)
-                            pLineAddObj.LinkToTxn.TxnLineID.SetValue(PurchaseOrderLineRet.TxnLineID.GetValue)
+                            If Not PurchaseOrderLineRet Is Nothing Then
+                                pLineAddObj.LinkToTxn.TxnLineID.SetValue(PurchaseOrderLineRet.TxnLineID.GetValue)
+                            Else
+                                pLineAddObj.LinkToTxn.TxnLineID.SetValue(PurchaseOrderLineGroupRet.TxnLineID.GetValue)
+                            End If
                             If Not PurchaseOrderLineRet Is Nothing Then
                                 QBGetVal(PurchaseOrderLineRet.Quantity, ItemsQty)
                                 QBGetVal(PurchaseOrderLineRet.Rate, RateForThis)

@@ -3184,6 +3184,7 @@ Namespace Interop.QBFC16
         Public Property ItemRef As New IQBBaseRef
         Public Property Quantity As New IQBQuanType
         Public Property Rate As New IQBAmountType
+        Public Property TxnLineID As New IQBIDType
     End Class
 
     Public Class IPurchaseOrderLineRet
