@@ -34,6 +34,7 @@ Partial Module qbCommon
         ' Older QuickBooks lacks the by-edition lookup, so fall back to the plain maximum length.
         If Not Ern = 0 Then
             'older QB before 2016 does not have Editions
+            Err.Clear()
             QBmaxLen = pObj.FullName.GetMaxLength
             Ern = Err.Number
             Erd = Err.Description
