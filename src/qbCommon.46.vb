@@ -224,7 +224,7 @@ ByeBye:
 BadDay:
         Ern = Err.Number
         Erd = Err.Description
-        Msg = "JEAS Err=" & Erd & " " & Erd
+        Msg = "JEAS Err=" & Ern & " " & Erd
 
         If MyTesting Then
             Stop
@@ -238,6 +238,7 @@ BadDay:
 
 
         Msg = "Unable to process JE row#=& row"
+        pOutReason = Msg
 
         DoErrorsNoReturn(Msg, "ERROR" & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
         Resume ByeBye
