@@ -162,6 +162,13 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub CustomerAddedWithAJobStatusNumberGetsThatStatus()
+        P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id, pJobStatus:="5")))
+
+        Assert.Equal("Pending", P.Records("Customer").Single(Function(C) C.Element("Name").Value = "Smith" & Id).Element("JobStatus").Value)
+    End Sub
+
+    <Fact>
     Public Sub ItemTheCompanyLacksIsAddedWhenTheInvoiceNamesItThenTheInvoicePosts()
         ' Not checking the item first, the add goes to the package naming an item it lacks; its
         ' "invalid reference" answer makes the program add the item and send the invoice again.
