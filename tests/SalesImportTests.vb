@@ -169,6 +169,13 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub JobTwoLevelsBelowANewCustomerIsAddedWithTheLevelBetween()
+        P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id & ":Kitchen:Sink")))
+
+        Assert.Equal("Smith" & Id & ":Kitchen", P.Records("Customer").Single(Function(C) C.Element("FullName").Value = "Smith" & Id & ":Kitchen:Sink").Element("ParentRef").Element("FullName").Value)
+    End Sub
+
+    <Fact>
     Public Sub ItemTheCompanyLacksIsAddedWhenTheInvoiceNamesItThenTheInvoicePosts()
         ' Not checking the item first, the add goes to the package naming an item it lacks; its
         ' "invalid reference" answer makes the program add the item and send the invoice again.
