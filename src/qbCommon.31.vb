@@ -234,7 +234,7 @@ ErrHand:
                     ' unapplied.
                     QBSetVal(ReceivePaymentAdd.ORApplyPayment.IsAutoApply, (pAutoApply = AutoApplyTrue))
                     ' A later row of the same payment takes the running total of its rows.
-                    If Not pContinueSameReq Then ReceivePaymentAdd.TotalAmount.SetValue(System.Math.Round(FixVal(Amt), 2)) Else ReceivePaymentAdd.TotalAmount.SetValue(System.Math.Round(RPTotalSoFarDbl, 2))
+                    ReceivePaymentAdd.TotalAmount.SetValue(System.Math.Round(If(pContinueSameReq, RPTotalSoFarDbl, FixVal(Amt)), 2))
                 End If
             End If
 

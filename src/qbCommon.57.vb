@@ -221,14 +221,15 @@ L3:
         RequestMsgSetD.Attributes.OnError = ENRqOnError.roeStop
         ItemSubTotalQuery = RequestMsgSetD.AppendItemSubtotalQueryRq
 
+        Dim HasListIDs As Boolean = TypeOf pListIDar Is Array AndAlso DirectCast(pListIDar, Array).Length > 0
         If Len(pName) > 0 Then
             ItemSubTotalQuery.ORListQuery.FullNameList.Add(pName)
-        ElseIf Len(pListID) = 0 And Not DoingQBOE And Not (TypeOf pListIDar Is Array AndAlso DirectCast(pListIDar, Array).Length > 0) Then
+        ElseIf Len(pListID) = 0 And Not DoingQBOE And Not HasListIDs Then
             QBSetVal(ItemSubTotalQuery.ORListQuery.ListFilter.ActiveStatus,
                         pActive, False, False, False, "", True, CurrencyPurchaseFormat, "")
         End If
         ' With the default "" (not an array), the single pListID path is used.
-        If TypeOf pListIDar Is Array AndAlso DirectCast(pListIDar, Array).Length > 0 Then
+        If HasListIDs Then
             For X = 0 To UBound(pListIDar)
                 ItemSubTotalQuery.ORListQuery.ListIDList.Add(pListIDar(X))
             Next

@@ -460,7 +460,7 @@ Err_:
                             End If
 
                             If InventorySiteRet.IsDefaultSite.GetValue = True Then
-                                InventorySiteDefaultName = InventorySiteRet.ListID.GetValue
+                                InventorySiteDefaultListID = InventorySiteRet.ListID.GetValue
                                 InventorySiteDefaultName = InventorySiteName
                             End If
                             ' Sites are collected only for an unfiltered query. A lookup by name
