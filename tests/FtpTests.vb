@@ -54,6 +54,8 @@ Public Class FtpTests
                    Assert.Contains(Name, F.lstFTPFileIn.Items.Cast(Of String))
                    Assert.Equal(File.ReadAllText(SrvDir & "ftp/in/" & Name & ".DONE"), File.ReadAllText(Path.Combine(InFolder, Name)))
                    Assert.False(File.Exists(SrvDir & "ftp/in/" & Name))
+                   ' Download and Import (cmdDownloadAll) imports the files the main window has selected.
+                   Assert.Contains(Name, aTransImporterM.FormMain.filInput.SelectedItems.Cast(Of String))
                End Sub)
     End Sub
 
@@ -104,21 +106,6 @@ Public Class FtpTests
 
                    Assert.StartsWith("No Files to download FTP folder not found", F.lblMsg.Text)
                    Assert.False(File.Exists(Path.Combine(InFolder, Name)))
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub FtpDownloadSelectsTheDownloadedFileForTheImport()
-        P.OnUi(Sub()
-                   Dim Name As String = Nothing, Reason As String = Nothing
-                   Dim F = SettingsFor(FtpUrl, "/in", SrvDir & "ftp/in/", Name)
-                   F.optFTPDispAfterDownloadEach.Checked = True
-                   F.optFTPDispRenameFileDone.Checked = True
-
-                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
-
-                   ' Download and Import (cmdDownloadAll) imports the files the main window has selected.
-                   Assert.Contains(Name, aTransImporterM.FormMain.filInput.SelectedItems.Cast(Of String))
                End Sub)
     End Sub
 

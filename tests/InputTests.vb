@@ -330,28 +330,37 @@ Public Class InputTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Opens the mapping wizard, and in the row of the file heading pHeading the user picks the
+    ''' field of column pFieldNdx in the drop-down; pCheck then runs with the row's data as the
+    ''' wizard shows it, before the wizard is closed.
+    ''' </summary>
+    Private Sub PickInMappingWizard(pHeading As String, pFieldNdx As Short, pCheck As Action(Of String))
+        aTransImporterM.FormMain.mnuToolsMappingWiz_Click(Nothing, EventArgs.Empty)
+        Dim F = Global.TransImporter4.My.MyProject.Forms.frmMapping
+        Try
+            Dim Grid = CType(F.Controls.Find("dgvMapping", True).Single, Windows.Forms.DataGridView)
+            Dim Row = Grid.Rows.Cast(Of Windows.Forms.DataGridViewRow).Single(Function(R) CStr(R.Cells(F.dgvCHeader.Index).Value) = pHeading)
+            Grid.CurrentCell = Row.Cells(F.dgvCMappedTo.Index)
+            Grid.CurrentCell.Value = aTransImporterM.FormMain.lblCboCols(pFieldNdx).Text
+            GetType(frmMapping).GetMethod("DoCellChange", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Grid, EventArgs.Empty})
+            pCheck(CStr(Row.Cells(F.dgvCData.Index).Value))
+        Finally
+            F.cmdQuit.PerformClick()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MappingWizardMapsAFileHeadingToTheFieldPicked()
         P.OnUi(Sub()
                    ProgramFixture.LoadSample("Invoice")
                    CommonM.DoingXLS = False ' as after reading a text file
-                   With aTransImporterM.FormMain
-                       .ClearCBOCols()
-                       .mnuToolsMappingWiz_Click(Nothing, EventArgs.Empty)
-                   End With
-                   Dim F = Global.TransImporter4.My.MyProject.Forms.frmMapping
-                   Try
-                       Dim Grid = CType(F.Controls.Find("dgvMapping", True).Single, Windows.Forms.DataGridView)
-                       Dim Row = Grid.Rows.Cast(Of Windows.Forms.DataGridViewRow).Single(Function(R) CStr(R.Cells(F.dgvCHeader.Index).Value) = "Item Name")
-                       Assert.Equal("Widget", CStr(Row.Cells(F.dgvCData.Index).Value))
-                       ' The user picks the field "Item Name" in that row's drop-down.
-                       Grid.CurrentCell = Row.Cells(F.dgvCMappedTo.Index)
-                       Grid.CurrentCell.Value = aTransImporterM.FormMain.lblCboCols(1).Text
-                       GetType(frmMapping).GetMethod("DoCellChange", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Grid, EventArgs.Empty})
-                       Assert.Equal("Item Name", aTransImporterM.FormMain.cboCol(1).Text)
-                   Finally
-                       F.cmdQuit.PerformClick()
-                   End Try
+                   aTransImporterM.FormMain.ClearCBOCols()
+                   ' The user picks the field "Item Name" in the drop-down of the row headed "Item Name".
+                   PickInMappingWizard("Item Name", 1, Sub(pData)
+                                                           Assert.Equal("Widget", pData)
+                                                           Assert.Equal("Item Name", aTransImporterM.FormMain.cboCol(1).Text)
+                                                       End Sub)
                End Sub)
     End Sub
 
@@ -484,18 +493,10 @@ Public Class InputTests
                    ProgramFixture.LoadSample("Invoice")
                    CommonM.DoingXLS = False ' as after reading a text file
                    aTransImporterM.FormMain.cboCol(1).Text = "Item Name" ' the field mapped by the heading
-                   aTransImporterM.FormMain.mnuToolsMappingWiz_Click(Nothing, EventArgs.Empty)
-                   Dim F = Global.TransImporter4.My.MyProject.Forms.frmMapping
                    Try
-                       Dim Grid = CType(F.Controls.Find("dgvMapping", True).Single, Windows.Forms.DataGridView)
-                       Dim Row = Grid.Rows.Cast(Of Windows.Forms.DataGridViewRow).Single(Function(R) CStr(R.Cells(F.dgvCHeader.Index).Value) = "Item Name")
                        ' The user picks another field in the drop-down of that mapped row.
-                       Grid.CurrentCell = Row.Cells(F.dgvCMappedTo.Index)
-                       Grid.CurrentCell.Value = aTransImporterM.FormMain.lblCboCols(3).Text
-                       GetType(frmMapping).GetMethod("DoCellChange", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Grid, EventArgs.Empty})
-                       Assert.Equal("Item Name", aTransImporterM.FormMain.cboCol(3).Text)
+                       PickInMappingWizard("Item Name", 3, Sub(pData) Assert.Equal("Item Name", aTransImporterM.FormMain.cboCol(3).Text))
                    Finally
-                       F.cmdQuit.PerformClick()
                        aTransImporterM.FormMain.ClearCBOCols()
                    End Try
                End Sub)
