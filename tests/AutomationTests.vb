@@ -257,7 +257,7 @@ Public Class AutomationTests
                            .chkBypassCustomerQuery.Checked = True
                        End With
 
-                       ' The restart command the program writes when the profile changes (frmMain.9.vb).
+                       ' The restart command the program writes when the profile changes (frmMain.ComboAndCheckBoxHandlers.vb).
                        StartWith(" /PROFILE=" & ProgramFixture.Profile & " restarting/PROFILE=" & ProgramFixture.Profile)
 
                        Assert.Equal(ProgramFixture.Profile, CommonM.ProfileName)
@@ -306,7 +306,7 @@ Public Class AutomationTests
     <Fact>
     Public Sub RestartCommandForNoProfileLeavesNoFileToImport()
         Dim Logged As Integer = P.ErrLog().Length
-        ' The restart command the program writes when the profile is set back to none (frmMain.9.vb).
+        ' The restart command the program writes when the profile is set back to none (frmMain.ComboAndCheckBoxHandlers.vb).
         P.OnUi(Sub() StartWith(" restarting restarting restarting"))
         Assert.Equal("", aTransImporterM.FileToImport)
         Assert.DoesNotContain("File Not Found", P.ErrLog().Substring(Logged))

@@ -38,7 +38,7 @@ Public Class InputTests
         Next
     End Sub
 
-    ''' <summary>Reads pFile as ProcessInput (frmMain.18.vb) does: OpenTheFile, then DoReadRow for
+    ''' <summary>Reads pFile as ProcessInput (frmMain.ProcessInput.vb) does: OpenTheFile, then DoReadRow for
     ''' each row from the start row, until the reader stops or a blank row. Gives the fields of
     ''' each row (Flds, column A at index 1).</summary>
     Private Shared Function ReadRows(pFile As String) As List(Of String())

@@ -14,7 +14,7 @@ End Class
 Public Class ProgramFixture
     Implements IDisposable
 
-    ''' <summary>The command line the program's own scheduled start uses (frmMain.9.vb).</summary>
+    ''' <summary>The command line the program's own scheduled start uses (frmMain.ComboAndCheckBoxHandlers.vb).</summary>
     Public Const Profile As String = "Startup"
     Public Const CompanyName As String = "TestCompany"
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath, "ti4-test-" & Guid.NewGuid.ToString("N").Substring(0, 8))
