@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' The import results window. WriteLog (CommonM.7.vb) hands each INFO line that adds or changes a
+''' The import results window. WriteLog (CommonM.WriteLogDoErrorsFixAmt.vb) hands each INFO line that adds or changes a
 ''' record to one of the DoViewAdd functions, which add it to the list on that record's tab. The
 ''' tab order is the one WriteLog indexes SSTab1.TabPages with: ImpResTrnsEn (0) to ImpResAccntEn
 ''' (7) in CommonM. aTransImporterM.FormImportResults keeps this instance for the whole run, so a

@@ -255,7 +255,8 @@ Namespace Interop.QBFC16
         rtPaymentMethodQueryRs = 12
         rtSalesRepQueryRs = 14
         rtTemplateQueryRs = 15
-        ' responses the program tells apart by these numbers (qbCommon.13, qbCommon.38, qbCommon.5, qbCommonV14)
+        ' responses the program tells apart by these numbers (qbCommon.qbDoRequest,
+        ' qbCommon.ShipMethodCustomerModCCInfo, qbCommon.QBOpen, qbCommon.GeneralDetailReportQuerySub20221217)
         rtShipMethodQueryRs = 1036
         rtSalesReceiptAddRs = 1043
         rtCreditMemoAddRs = 1072
