@@ -116,11 +116,11 @@ Module TaxesM
                 GoTo NotUSTaxes
             ElseIf OptsTaxesAR(2) Then 'Taxes never
                 pOutTaxCode = DefaultNonTaxableSalesTaxCode
-                pOutTaxItem = CStr(aTransImporterM.FormSettings.cboTaxItem.Text)
+                pOutTaxItem = aTransImporterM.FormSettings.cboTaxItem.Text
                 If pOutTaxCode = "" Then pOutTaxCode = DefaultNonTaxableSalesTaxCode
             ElseIf OptsTaxesAR(1) Then
                 pOutTaxCode = DefaultTaxableSalesTaxCode
-                pOutTaxItem = CStr(aTransImporterM.FormSettings.cboTaxItem.Text)
+                pOutTaxItem = aTransImporterM.FormSettings.cboTaxItem.Text
                 If pOutTaxCode = "" Then pOutTaxCode = DefaultTaxableSalesTaxCode
             Else
                 'collect on any fields if turned on
@@ -155,12 +155,12 @@ Module TaxesM
                     If pTaxAmtNot0TF <> "" Then Bts = UCase(Left(pTaxAmtNot0TF, 1)) : B = (Bts = "T") Or (Bts = "Y") Or (Bts = "1")
                     ' TotalTaxDblAR and ThisTaxNdx must already be filled by the caller for the
                     ' current record.
-                    If (TotalTaxDblAR(CShort(ThisTaxNdx)) <> 0) Or B Then
+                    If (TotalTaxDblAR(ThisTaxNdx) <> 0) Or B Then
                         pOutTaxCode = DefaultTaxableSalesTaxCode
-                        pOutTaxItem = CStr(aTransImporterM.FormSettings.cboTaxItem.Text)
+                        pOutTaxItem = aTransImporterM.FormSettings.cboTaxItem.Text
                     Else
                         pOutTaxCode = DefaultNonTaxableSalesTaxCode
-                        pOutTaxItem = CStr(aTransImporterM.FormSettings.cboNonTaxItem.Text)
+                        pOutTaxItem = aTransImporterM.FormSettings.cboNonTaxItem.Text
                     End If
                 Else
                     'This Option need to get Tax by State or PostalCode
@@ -243,7 +243,7 @@ SaveCustomer:
                         If B Then
                             If pIfTaxAmtTaxIsOn Then
                                 pOutTaxCode = DefaultTaxableSalesTaxCode
-                                pOutTaxItem = CStr(aTransImporterM.FormSettings.cboTaxItem.Text)
+                                pOutTaxItem = aTransImporterM.FormSettings.cboTaxItem.Text
                             End If
                         End If
                     End If
@@ -326,12 +326,12 @@ DoErr:
                     pOutTaxCode = DefaultNonTaxableSalesTaxCode
                     DoTransSalesTaxBy = True
                     GetIfThereEither(pOutTaxItem, 65, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
-                    If pOutTaxItem = "" Then pOutTaxItem = CStr(aTransImporterM.FormSettings.cboTaxItem.Text)
+                    If pOutTaxItem = "" Then pOutTaxItem = aTransImporterM.FormSettings.cboTaxItem.Text
                     If pOutTaxCode = "" Then pOutTaxCode = DefaultNonTaxableSalesTaxCode
                     GoTo EndIt
                 ElseIf OptsTaxesAR(1) Then 'Taxes always
                     pOutTaxCode = DefaultTaxableSalesTaxCode
-                    pOutTaxItem = CStr(aTransImporterM.FormSettings.cboTaxItem.Text)
+                    pOutTaxItem = aTransImporterM.FormSettings.cboTaxItem.Text
                     If pOutTaxCode = "" Then pOutTaxCode = DefaultTaxableSalesTaxCode
                     DoTransSalesTaxBy = True
                     GoTo EndIt
@@ -398,7 +398,7 @@ DoErr:
                     TaxItemStr = UCase(ZipPick)
                     If UCase(CountryPick) <> UCase(QBCountry) Then 'most Countries that are not US have a NON Tax Code
                         pOutTaxCode = DefaultNonTaxableSalesTaxCode
-                        pOutTaxItem = CStr(aTransImporterM.FormSettings.cboNonTaxItem.Text)
+                        pOutTaxItem = aTransImporterM.FormSettings.cboNonTaxItem.Text
                     End If
                     ThisTaxCodesTabNdx = -11231
                     'lookup Tax Codes in the Tax Code table
@@ -449,7 +449,7 @@ SaveTrans:
                         If B Then
                             pOutTaxCode = DefaultTaxableSalesTaxCode
                             GetIfThereEither(pOutTaxItem, 65, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
-                            If pOutTaxItem = "" Then pOutTaxItem = CStr(aTransImporterM.FormSettings.cboTaxItem.Text)
+                            If pOutTaxItem = "" Then pOutTaxItem = aTransImporterM.FormSettings.cboTaxItem.Text
                         End If
                     End If
                 End If
@@ -604,7 +604,7 @@ DoErr:
                         ' The item's tax code is compared against the zero tax code text as a
                         ' case-insensitive prefix. On a match, the rest of the tax handling is
                         ' skipped.
-                        If UCase(Left(ItemXTaxCodeAR(ThisItemNdx), Len(CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)))) = UCase(CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)) Then
+                        If UCase(Left(ItemXTaxCodeAR(ThisItemNdx), Len(aTransImporterM.FormSettings.cboTaxCodeZero.Text))) = UCase(aTransImporterM.FormSettings.cboTaxCodeZero.Text) Then
                             If UseItemTaxCode <> "" Then
                                 J = J : CodeStr = UseItemTaxCode
                                 QBSetVal(pLineObj.SalesTaxCodeRef.FullName, CodeStr, False, False, False, "", True, "0.00", "")
@@ -633,7 +633,7 @@ DoErr:
                 ' A ship-to country, or failing that a bill-to country, other than the company
                 ' file's country ends tax handling for the line.
                 If (CountryStr <> QBCountry) And CountryStr <> "" Then
-                    CodeStr = CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)
+                    CodeStr = aTransImporterM.FormSettings.cboTaxCodeZero.Text
                     On Error Resume Next
                     If CodeStr = "" Then CodeStr = DefaultTaxableSalesTaxCode
                     WhereAT = "Trans Line Set Tax 636 "
@@ -703,7 +703,7 @@ DoErr:
             TaxItemStr = ""
             BaseTaxCodeStr = ""
             If (QBCountry <> "US") And Not (BSetOn) Then
-                BaseTaxCodeStr = CStr(aTransImporterM.FormSettings.cboTaxCodeNZ.Text)
+                BaseTaxCodeStr = aTransImporterM.FormSettings.cboTaxCodeNZ.Text
                 WhereAT = "Trans Line Set Tax 727 "
                 ' CStr(True) yields "True", so DoTransSalesTaxBy treats tax as collected.
                 If Not DoTransSalesTaxBy(pAddObj, TaxItemStr, BaseTaxCodeStr, CStr(True), False, "", "") Then
@@ -716,7 +716,7 @@ DoErr:
                     pLineObj.SalesTaxCodeRef.FullName.setValue(BaseTaxCodeStr)
                     On Error GoTo DoErr
                 Else 'Code not found
-                    BaseTaxCodeStr = CStr(aTransImporterM.FormSettings.cboTaxCodeNZ.Text)
+                    BaseTaxCodeStr = aTransImporterM.FormSettings.cboTaxCodeNZ.Text
                 End If
             End If
             WhereAT = "Trans Line Set Tax 741 "
@@ -732,7 +732,7 @@ DoErr:
 
             If BIsTaxed Or ((QBCountry <> "US") And (dTotalTaxSetIn4Line <> 0) And (Not (BSetOn))) Then
                 WhereAT = "Trans Line Set Tax 778 "
-                BaseTaxCodeStr = CStr(aTransImporterM.FormSettings.cboTaxCodeNZ.Text)
+                BaseTaxCodeStr = aTransImporterM.FormSettings.cboTaxCodeNZ.Text
                 If Not DoTransSalesTaxBy(pAddObj, TaxItemStr, BaseTaxCodeStr, CStr(True), False, "", "") Then
                     J = J
                 End If
@@ -744,9 +744,9 @@ DoErr:
                     On Error GoTo DoErr
                 Else 'Code not found and Needs to be set to 0 
                     If dTotalTaxSetIn4Line = 0 Then
-                        BaseTaxCodeStr = CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)
+                        BaseTaxCodeStr = aTransImporterM.FormSettings.cboTaxCodeZero.Text
                         BSetOn = True
-                        UseItemTaxCode = CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)
+                        UseItemTaxCode = aTransImporterM.FormSettings.cboTaxCodeZero.Text
                         J = J
                     Else
                         UseItemTaxCode = BaseTaxCodeStr
@@ -774,10 +774,10 @@ DoErr:
                 ' An empty code, or one equal to the zero tax code, makes the line zero-rated and
                 ' skips the tax-inclusive adjustment.
                 If BaseTaxCodeStr = "" Then
-                    BaseTaxCodeStr = CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)
-                    UseItemTaxCode = CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)
+                    BaseTaxCodeStr = aTransImporterM.FormSettings.cboTaxCodeZero.Text
+                    UseItemTaxCode = aTransImporterM.FormSettings.cboTaxCodeZero.Text
                     J = J
-                ElseIf BaseTaxCodeStr <> CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text) Then
+                ElseIf BaseTaxCodeStr <> aTransImporterM.FormSettings.cboTaxCodeZero.Text Then
                     UseItemTaxCode = BaseTaxCodeStr
                     'following is the key statement
                     WhereAT = "Trans Line Set Tax 778 "
@@ -788,7 +788,7 @@ DoErr:
                     J = J
                     If Not pAddObj Is Nothing Then pAddObj.IsTaxIncluded.getValue = True
                     'get percentage amount use decimal point to create Unit Price 
-                    PriceDecStr = Trim(CStr(aTransImporterM.FormSettings.txtSalesTaxRate.Text))
+                    PriceDecStr = Trim(aTransImporterM.FormSettings.txtSalesTaxRate.Text)
                     RateStrOL = PriceDecStr
                     PriceDecStr = Replace(PriceDecStr, "%", "")
                     ' The reduction runs only outside the US, and only when the tax-included
@@ -836,8 +836,8 @@ DoErr:
                         End If
                     End If
                 Else
-                    BaseTaxCodeStr = CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)
-                    UseItemTaxCode = CStr(aTransImporterM.FormSettings.cboTaxCodeZero.Text)
+                    BaseTaxCodeStr = aTransImporterM.FormSettings.cboTaxCodeZero.Text
+                    UseItemTaxCode = aTransImporterM.FormSettings.cboTaxCodeZero.Text
                 End If
                 BSetOn = True
                 ' UseItemTaxCode is module-level. On paths that do not assign it above, the value

@@ -102,7 +102,7 @@ Partial Module aTransImporterM
             End If
             iMsg = ""
             For Lvl = 0 To sarCnt
-                iMsg = iMsg & CStr(Format(Val(sAR(Lvl)), "0000")) & "."
+                iMsg = iMsg & Format(Val(sAR(Lvl)), "0000") & "."
             Next
             If Right(iMsg, 1) = "." Then iMsg = Left(iMsg, Len(iMsg) - 1)
             AppVerFormat4 = iMsg

@@ -87,7 +87,7 @@ ErrorTrap:
                 pDTPDate = DateAdd(DateInterval.Day, (-1 * multi) + 1, pDTPDate)
             End If
 
-            Dim EndTime As Date = CDate(pDTPDate)
+            Dim EndTime As Date = pDTPDate
             Dim IntervalInSeconds As Integer = ((LastRunTime.Hour * 3600) + (LastRunTime.Minute * 60) + LastRunTime.Second)
             Dim SecondsToNextRun As Integer
             Dim EndTimeInSeconds As Integer = ((EndTime.Hour * 3600) + (EndTime.Minute * 60) + EndTime.Second)

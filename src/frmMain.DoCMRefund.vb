@@ -99,7 +99,7 @@ Partial Friend Class frmMain
 
 		Try
 
-			CommonM.fnDebug("Do CM Refund Entered " & pName & " ref=" & pRefNo & " amt=" & pAmtStr & " BaseTypeIorSRStr=" & pBaseTypeIorSRStr & " TxnID=" & CStr(pCMTxnID) & " Do Del=" & pDoRPDel, 5, False, True, True, False, False, False, 2000000, 0, "")
+			CommonM.fnDebug("Do CM Refund Entered " & pName & " ref=" & pRefNo & " amt=" & pAmtStr & " BaseTypeIorSRStr=" & pBaseTypeIorSRStr & " TxnID=" & pCMTxnID & " Do Del=" & pDoRPDel, 5, False, True, True, False, False, False, 2000000, 0, "")
 			If pName <> "" Then
 				AName = pName
 			End If

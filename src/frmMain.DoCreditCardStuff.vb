@@ -55,7 +55,7 @@ Partial Friend Class frmMain
 		bSkipOrder = False
 		bHdrDoneButNeedsCust = False
 		WhereAT = "DSS - init"
-		lblMsg.Text = "Reading rows " & CStr(filInput.Text)
+		lblMsg.Text = "Reading rows " & filInput.Text
 		InCnt = 0
 		InCntWorkingOn = InCnt
 		RowStart = GetRowFromFldOrCell(Me.txtRowStart.Text, Nothing, "")

@@ -466,7 +466,7 @@ ExitPoint:
             chkStepThru.BackColor = Color.Red
             chkStepThru.Font = FontChangeBold(chkStepThru.Font, True)
         Else
-            chkStepThru.BackColor = ColorTranslator.FromOle(CInt(bh))
+            chkStepThru.BackColor = ColorTranslator.FromOle(bh)
             chkStepThru.Font = FontChangeBold(chkStepThru.Font, False)
         End If
     End Sub

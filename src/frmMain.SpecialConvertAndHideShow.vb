@@ -117,7 +117,7 @@ Partial Friend Class frmMain
 					End If
 					ss = LineInput(TheFF)
 					ParseCSV(ss, nxtFlds, Del, True, 90, True, 0, iFlds, True, "")
-					UsedColsSht = CShort(iFlds)
+					UsedColsSht = iFlds
 				End If
 			End If
 			' A row opens a new record when the next row's first field is filled. When the next

@@ -136,7 +136,7 @@ Partial Module qbCommon
                 ' CDate raises on a string that is not a date, which ends in the Catch.
                 If (pFromTxnDate <> "") AndAlso (pToTxnDate <> "") AndAlso
                 CDate(pToTxnDate) > System.DateTime.MinValue AndAlso CDate(pFromTxnDate) > CDate(pToTxnDate) Then
-                    Msg = "Txn From Date (" & CStr(pFromTxnDate) & ")> To Date (" & CStr(pToTxnDate) & "), only From Date used. Click YES to Continue NO to terminate. "
+                    Msg = "Txn From Date (" & pFromTxnDate & ")> To Date (" & pToTxnDate & "), only From Date used. Click YES to Continue NO to terminate. "
                     fnDebug(Msg, 5, False, True, True, False, False, False, 2000000, 0, "")
                     ' NO calls CloseEnd; otherwise To is set to From below.
                     retB = MsgBox(Msg & "YES to continue, NO to terminate", MsgBoxStyle.YesNo, "TransImporter4")

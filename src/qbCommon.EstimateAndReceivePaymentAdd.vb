@@ -207,7 +207,7 @@ ErrHand:
                 If pAutoApply = AutoApplyByTxnId Then
                     ' The amount is rounded to two decimals through the "0.00" format, so 12.3 is
                     ' sent as 12.30.
-                    ReceivePaymentAdd.TotalAmount.SetValue(CDbl(Format(ValDecSymFun(CStr(Amt)), CurrencyPurchaseFormat)))
+                    ReceivePaymentAdd.TotalAmount.SetValue(CDbl(Format(ValDecSymFun(Amt), CurrencyPurchaseFormat)))
                 End If
             End If
             QBSetVal(ReceivePaymentAdd.ARAccountRef.FullName, ARAccnt)
