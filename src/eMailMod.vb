@@ -75,7 +75,7 @@ L1:
                 eMail.Subject = Subject
                 ' CR LF pairs are replaced first so each becomes one <br>. For example, "a" CR LF
                 ' "b" gives "a<br>b", not "a<br><br>b".
-                Message = Replace(Replace(Replace(Message, Chr(13) & Chr(10), "<br>"), Chr(10), "<br>"), Chr(13), "<br>")
+                Message = Replace(Replace(Replace(Message, vbCrLf, "<br>"), vbLf, "<br>"), vbCr, "<br>")
                 eMail.Body = Message
                 eMail.IsBodyHtml = True
                 smtpClient.Host = pHost

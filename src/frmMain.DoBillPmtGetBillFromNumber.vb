@@ -40,12 +40,12 @@ Partial Friend Class frmMain
                             ' kept and SkipSPLs is left as it was.
                             If chkTryOtherSPLsIf.Checked Then
                                 CommonM.Msg = Tr & "8 - Bills ref not found in cache date=" & aTransImporterM.TheName & ", RefNo=" & aTransImporterM.InvNoStr & ", amt=" & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & ", Date=" & aTransImporterM.TheDate & ", apx row#=" & CommonM.InCntWorkingOn
-                                Call CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & Chr(9) & CommonM.Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
+                                Call CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & vbTab & CommonM.Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
                             Else
                                 'The bills were valid, they just had different other stuff (amount) so try next advice spl
                                 CommonM.Msg = Tr & "9 - Bills ref not found in cache date=" & aTransImporterM.TheName & ", RefNo=" & aTransImporterM.InvNoStr & ", amt=" & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & ", Date=" & aTransImporterM.TheDate & ", apx row#=" & CommonM.InCntWorkingOn
                                 CommonM.SkipSPLs = True
-                                Call CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & Chr(9) & CommonM.Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
+                                Call CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & vbTab & CommonM.Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
                                 qbCommon.RequestMsgSet.ClearRequests()
                             End If
                             Exit Try
@@ -115,7 +115,7 @@ Partial Friend Class frmMain
                             If UCase(aTransImporterM.TheName) = "VOID" Or CommonM.ValDecSymFun(CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)), "") = 0 Then
                                 'this is ok no worries...
                             End If
-                            CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & CommonM.Msg & ", Rec=" & CommonM.InCntWorkingOn, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                            CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & CommonM.Msg & ", Rec=" & CommonM.InCntWorkingOn, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                             qbCommon.RequestMsgSet.ClearRequests()
                             GoTo lblExit
                         End If
@@ -143,7 +143,7 @@ Partial Friend Class frmMain
                     Else
                         CommonM.Msg = Tr & "3 - No UNPAID Bills found for name=" & aTransImporterM.TheName & ", RefNo=" & aTransImporterM.InvNoStr & ", amt=" & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & ", Date=" & aTransImporterM.TheDate & ", apx row#=" & CommonM.InCntWorkingOn
                         CommonM.SkipSPLs = True
-                        CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & Chr(9) & CommonM.Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
+                        CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & vbTab & CommonM.Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, False, False, True, False, Nothing)
                         qbCommon.RequestMsgSet.ClearRequests()
                         ' Cancel only changes the status label here; flow goes on to the partial
                         ' payment check.
@@ -169,7 +169,7 @@ Partial Friend Class frmMain
                         If Not GetVendorCreditTxnID(TrnsFlds(tNdxAR(CommonHeadingsM.pgmFName)), aTransImporterM.InvNoStr, TxnIDAR, Nothing) Then
                             CommonM.Msg = Tr & "9 - Vendor Credit ref not found in cache date=" & aTransImporterM.TheName & ", RefNo=" & aTransImporterM.InvNoStr & ", amt=" & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & ", Date=" & aTransImporterM.TheDate & ", apx row#=" & CommonM.InCntWorkingOn
                             CommonM.SkipSPLs = True
-                            Call CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & Chr(9) & CommonM.Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                            Call CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & vbTab & CommonM.Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                             qbCommon.RequestMsgSet.ClearRequests()
                             Exit Try 'critical error
                         End If
@@ -209,7 +209,7 @@ Partial Friend Class frmMain
                         If aTransImporterM.itrnNdx = 0 Then
                             CommonM.Msg = Tr & "2 - No VendorCredits found for name=" & TrnsFlds(tNdxAR(CommonHeadingsM.pgmFName)) & ", RefNo=" & aTransImporterM.InvNoStr & ", amt=" & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & ", Date=" & aTransImporterM.TheDate & ", apx row#=" & CommonM.InCntWorkingOn
                             CommonM.SkipSPLs = True
-                            CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & Chr(9) & CommonM.Msg & ", Rec=" & CommonM.InCntWorkingOn, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                            CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & vbTab & CommonM.Msg & ", Rec=" & CommonM.InCntWorkingOn, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                             qbCommon.RequestMsgSet.ClearRequests()
                             GoTo lblExit
                         End If
@@ -252,7 +252,7 @@ Partial Friend Class frmMain
                     Else
                         CommonM.Msg = Tr & "3 - No VendorCredits found for date=" & aTransImporterM.TheName & ", RefNo=" & aTransImporterM.InvNoStr & ", amt=" & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & ", Date=" & aTransImporterM.TheDate & ", apx row#=" & CommonM.InCntWorkingOn
                         CommonM.SkipSPLs = True
-                        CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & Chr(9) & CommonM.Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                        CommonM.DoErrorsNoReturn(CommonM.Msg, "ERROR" & vbTab & CommonM.InCntWorkingOn & vbTab & CommonM.Flds(CommonHeadingsM.TheNdxAR(CommonHeadingsM.pgmFLineAmt)) & vbTab & CommonM.Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                         qbCommon.RequestMsgSet.ClearRequests()
                         GoTo lblExit
                     End If
@@ -280,7 +280,7 @@ DBPGBFNLoopOut:
             End If
             ' The error is reported and swallowed; the function returns False so the caller can go
             ' on to the next line.
-            CommonM.DoErrorsNoReturn(pOutReason, "CRITICAL" & Chr(9) & CommonM.InCntWorkingOn & Chr(9) & aTransImporterM.TheName & Chr(9) & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+            CommonM.DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & CommonM.InCntWorkingOn & vbTab & aTransImporterM.TheName & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
             'NOT BREAKING intentionally to allow program to continue, hopefully error will not be repeated, reset vars for next set of trn lines
         End Try
 

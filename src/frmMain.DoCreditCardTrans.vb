@@ -840,7 +840,7 @@ ErrorHandler:
 				pOutReason = "the program had an error trying to do a CreditCard trans " & vbCrLf & pOutReason
 				pOutReason = pOutReason & vbCrLf & "row=" & InCntWorkingOn
 
-				DoErrorsNoReturn(pOutReason, "ERROR" & Chr(9) & Chr(9) & Chr(9) & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, _
+				DoErrorsNoReturn(pOutReason, "ERROR" & vbTab & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, _
 								 False, False, True, False, Nothing)
 				' Resume ProgramExit clears the error state before leaving.
 				Resume ProgramExit

@@ -91,7 +91,7 @@ Partial Friend Class frmMain
             ' a space, "<br>", "{NL}" and "\n" become CR+LF, "<p>" and "\r" and "{CR}" become
             ' CR, "{LF}" and "\l" become LF, and "\t" becomes a tab. For example, a separator
             ' typed as "\t-\t" becomes tab, hyphen, tab.
-            strDescSep = Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(txtDescSep.Text, FormInternal.txtSpaceReplace.Text, " "), "<br>", vbCrLf), "<p>", Chr(13)), "{NL}", vbCrLf), "{CR}", vbCr), "{LF}", vbLf), "\n", vbCrLf), "\l", vbLf), "\r", vbCr), "\t", vbTab)
+            strDescSep = Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(Replace(txtDescSep.Text, FormInternal.txtSpaceReplace.Text, " "), "<br>", vbCrLf), "<p>", vbCr), "{NL}", vbCrLf), "{CR}", vbCr), "{LF}", vbLf), "\n", vbCrLf), "\l", vbLf), "\r", vbCr), "\t", vbTab)
 
             WhichRequestMsgSet = RequestMsgSet
             bClipBoardDisabled = (FormSettingsBase.chkClipboardDisabled.Checked OrElse optStopOnNone.Checked)

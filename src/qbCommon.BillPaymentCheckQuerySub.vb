@@ -223,7 +223,7 @@ Partial Module qbCommon
                         pOutReason = "Bill Payment Chcck Query Error occured. Message from QuickBooks Status Code = " & CStr(Response.StatusCode) & ", Status Message = " & Response.StatusMessage & ", Status Severity = " & Response.StatusSeverity
                         ' Errors with warn severity are logged but do not show the dialog.
                         If LCase(Response.StatusSeverity) <> "warn" Then
-                            DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & Chr(9) & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                            DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
                         End If
                     End If
 
@@ -335,7 +335,7 @@ GetNextBillPaymentCheckRet:
             If MyTesting Then
                 Debugger.Break()
             End If
-            DoErrorsNoReturn(pOutReason, "CRITICAL" & Chr(9) & InCntWorkingOn & Chr(9) & TheName & Chr(9) & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+            DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & InCntWorkingOn & vbTab & TheName & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
         End Try
 
         Wk1 = "Bill PaymentCheck Query Sub Exit " & CStr(BillPaymentCheckQuerySub) & " " & pOutReason & " count=" & CStr(IterationCount)
