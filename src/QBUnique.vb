@@ -10,7 +10,6 @@ Friend Module QBUnique
     ''' This always returns True, so its result cannot signal a failed build.
     ''' </summary>
     Public Function DoTaxCodeBuilds() As Boolean
-        Dim B As Boolean = True
-        Return B
+        Return True
     End Function
 End Module

@@ -74,8 +74,7 @@ Partial Module qbCommon
             If PurchaseOrderRetList Is Nothing Then
                 pOutReason = "PurchaseOrderRetList is nothing"
             Else
-                Dim loopTo As Integer = PurchaseOrderRetList.Count - 1
-                For PurchaseOrderRetCnt = 0 To loopTo
+                For PurchaseOrderRetCnt = 0 To PurchaseOrderRetList.Count - 1
                     ' This is assigned for every order read, so on return it holds the last order
                     ' read, matching or not.
                     pOutPurchaseOrderRet = PurchaseOrderRetList.GetAt(PurchaseOrderRetCnt)
@@ -116,8 +115,7 @@ Partial Module qbCommon
                     ' written to the exit log.
                     Cnt111 = Cnt111 + 1
                     If Not pOutPurchaseOrderRet.ORPurchaseOrderLineRetList Is Nothing Then
-                        Dim loopTo1 As Integer = pOutPurchaseOrderRet.ORPurchaseOrderLineRetList.Count - 1
-                        For I = 0 To loopTo1
+                        For I = 0 To pOutPurchaseOrderRet.ORPurchaseOrderLineRetList.Count - 1
                             ORPurchaseOrderLineRet = pOutPurchaseOrderRet.ORPurchaseOrderLineRetList.GetAt(I)
                             QBGetValFN(ORPurchaseOrderLineRet.PurchaseOrderLineRet.ItemRef, PurchaseOrderLineRetI, False)
                             QBGetVal(ORPurchaseOrderLineRet.PurchaseOrderLineRet.Amount, Amount, False, False, False)
