@@ -107,7 +107,7 @@ Partial Module aTransImporterM
             If ItemCollection Is Nothing Then ItemCollection = New Collection
             If pCol Is Nothing Then pCol = ItemCollection
             If Not AddItemToARDoWeHaveItem(pItem, pCol.Count, pCol, pOrObj, UCItemFN, LocListID, pOutReason) Then
-                If retB = 2 Then GoTo ExitHere
+                If retB = vbCancel Then GoTo ExitHere
                 If Not pCol.Contains(ItemXListIDAR(nx)) Then pCol.Add(pOrObj, ItemXListIDAR(nx))
             End If
         End If
@@ -122,7 +122,7 @@ ErrorHandler:
         Erd = Err.Description
         pOutReason = "Add Item To AR err=" & Ern & " " & Erd & " " & WhereAT
         If MyTesting Then Stop : Resume
-        DoErrorsNoReturnStd(pOutReason, "CRITICAL" & vbTab & pOutReason, "YES to continue, NO to terminate", vbYesNo, 7, False, False, True, 1, False)
+        DoErrorsNoReturnStd(pOutReason, "CRITICAL" & vbTab & pOutReason, "YES to continue, NO to terminate", vbYesNo, vbNo, False, False, True, 1, False)
         Resume ExitHere
     End Function
 

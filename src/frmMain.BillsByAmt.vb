@@ -83,7 +83,7 @@ Partial Friend Class frmMain
             If ex.InnerException IsNot Nothing Then pOutReason &= " " & ex.InnerException.Message
             If ex.StackTrace IsNot Nothing Then pOutReason &= " " & ex.StackTrace.ToString()
             If CommonM.MyTesting Then Stop
-            CommonM.DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & CommonM.InCntWorkingOn & vbTab & aTransImporterM.TheName & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+            CommonM.DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & CommonM.InCntWorkingOn & vbTab & aTransImporterM.TheName & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, vbNo, False, False, True, False, Nothing)
         End Try
         CommonM.fnDebug("Get Bills By Amt Exit " & GetBillsByAmtByVal & " " & pOutReason & " found=" & ItFnd & " TxnId=" & PayingTxnID)
     End Function

@@ -29,7 +29,7 @@ Partial Friend Class frmMain
                 End With
                 If AssmName = "" Then
                     pOutReason = "Item Assembly name is blank in cell " & FormSettings.txtItemAssmbCell(0).Text
-                    DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & InCntWorkingOn & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+                    DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & InCntWorkingOn & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, vbNo, False, False, True, False, Nothing)
                     Exit Try
                 End If
                 If AssmDesc = "" Then AssmDesc = Replace(AssmName, ":", " - ")
@@ -58,7 +58,7 @@ Partial Friend Class frmMain
             pOutReason = "Do Item Assembly Row Err=" & Err.Number & " " & ex.Message
             If ex.InnerException IsNot Nothing Then pOutReason &= " " & ex.InnerException.Message
             If MyTesting Then Stop
-            DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & InCntWorkingOn & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, 7, False, False, True, False, Nothing)
+            DoErrorsNoReturnCancelStop(pOutReason, "ERROR" & vbTab & InCntWorkingOn & vbTab & vbTab & pOutReason, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, vbNo, False, False, True, False, Nothing)
         End Try
         fnDebug("Do Item Assembly Row Exit " & DoItemAssemblyRow & " " & pOutReason & " item=" & CompItem & " qty=" & CompQty)
     End Function
