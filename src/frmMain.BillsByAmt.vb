@@ -81,7 +81,7 @@ Partial Friend Class frmMain
         Catch ex As Exception
             pOutReason = "Get Bills By Amt Err=" & Err.Number & " " & ex.Message
             If ex.InnerException IsNot Nothing Then pOutReason &= " " & ex.InnerException.Message
-            If ex.StackTrace IsNot Nothing Then pOutReason &= " " & ex.StackTrace.ToString()
+            If ex.StackTrace IsNot Nothing Then pOutReason &= " " & ex.StackTrace
             If CommonM.MyTesting Then Stop
             CommonM.DoErrorsNoReturn(pOutReason, "CRITICAL" & vbTab & CommonM.InCntWorkingOn & vbTab & aTransImporterM.TheName & vbTab & pOutReason, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, vbNo, False, False, True, False, Nothing)
         End Try
