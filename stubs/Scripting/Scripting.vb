@@ -70,10 +70,11 @@ Namespace Scripting
         End Sub
 
         ' The runtime's attribute bits: ReadOnly 1, Hidden 2, System 4, Directory 16, Archive 32,
-        ' Alias 1024, Compressed 2048 (Normal is 0).
+        ' Alias 1024 (the reparse point bit), Compressed 2048 (Normal is 0).
         Public ReadOnly Property Attributes As Integer
             Get
-                Return CInt(IO.File.GetAttributes(FilePath)) And (1 Or 2 Or 4 Or 16 Or 32 Or 1024 Or 2048)
+                Return CInt(IO.File.GetAttributes(FilePath) And (FileAttributes.ReadOnly Or FileAttributes.Hidden Or FileAttributes.System Or FileAttributes.Directory Or
+                                                           FileAttributes.Archive Or FileAttributes.ReparsePoint Or FileAttributes.Compressed))
             End Get
         End Property
 
