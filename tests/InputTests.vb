@@ -13,7 +13,7 @@ Public Class InputTests
     End Sub
 
     Private Function NewFile(pName As String) As String
-        Dim Folder As String = Path.Combine(P.Root, "j3-input")
+        Dim Folder As String = Path.Combine(P.Root, "input")
         Directory.CreateDirectory(Folder)
         Return Path.Combine(Folder, pName)
     End Function
@@ -69,7 +69,7 @@ Public Class InputTests
     Public Sub DelimitedFileReadsBackItsHeaderAndRows()
         ' A csv as spreadsheet programs save it: UTF-8 mark, quoted fields holding the delimiter
         ' and quotes, an empty field.
-        Dim Fn As String = NewFile("j3-read.csv")
+        Dim Fn As String = NewFile("read.csv")
         File.WriteAllText(Fn, "Name,Item,Qty,Memo" & vbCrLf &
                               """Smith, Jones"",Widget,3,""12"""" pipe""" & vbCrLf &
                               "Acme,Gadget,,plain" & vbCrLf, New UTF8Encoding(True))
@@ -106,7 +106,7 @@ Public Class InputTests
 
     <Fact>
     Public Sub WorkbookSheetReadsBackTheCellsTheImportUses()
-        Dim Fn As String = NewWorkbook("j3-read.xlsx")
+        Dim Fn As String = NewWorkbook("read.xlsx")
         P.OnUi(Sub()
                    PlainSettings()
                    aTransImporterM.FormMain.cboSheet.Text = "Orders"
@@ -120,7 +120,7 @@ Public Class InputTests
 
     <Fact>
     Public Sub UnknownSheetNameTakesTheSheetNotFoundPath()
-        Dim Fn As String = NewWorkbook("j3-nosheet.xlsx")
+        Dim Fn As String = NewWorkbook("nosheet.xlsx")
         P.OnUi(Sub()
                    PlainSettings()
                    Dim Reason As String = ""
@@ -135,9 +135,9 @@ Public Class InputTests
     Public Sub ColumnMappedByHeadingReadsThatColumnOfEachFile()
         ' A drop-down may name the heading instead of the letter; the value comes from the column
         ' with that heading in the file read, text or workbook, whichever was read before.
-        Dim Csv As String = NewFile("j3-heading.csv")
+        Dim Csv As String = NewFile("heading.csv")
         File.WriteAllText(Csv, "Price,Name" & vbCrLf & "7.25,Smith" & vbCrLf)
-        Dim Xlsx As String = NewWorkbook("j3-heading.xlsx")
+        Dim Xlsx As String = NewWorkbook("heading.xlsx")
         P.OnUi(Sub()
                    PlainSettings()
                    aTransImporterM.FormMain.cboCol(3).Text = "Price"
@@ -154,7 +154,7 @@ Public Class InputTests
     Public Sub WithNamedCellsADropDownNamingACellReadsThatCell()
         ' Option 41 (Using Named Cells in Column Dropdowns): B2 is the cell of the sheet read,
         ' not a heading.
-        Dim Fn As String = NewWorkbook("j3-cell.xlsx")
+        Dim Fn As String = NewWorkbook("cell.xlsx")
         P.OnUi(Sub()
                    PlainSettings()
                    With aTransImporterM.FormMain
@@ -175,9 +175,9 @@ Public Class InputTests
 
     <Fact>
     Public Sub DelimiterComesFromTheFirstLineOrFromTheSettings()
-        Dim Tabbed As String = NewFile("j3-tabbed.txt")
+        Dim Tabbed As String = NewFile("tabbed.txt")
         File.WriteAllText(Tabbed, "Name" & vbTab & "Memo" & vbCrLf & "Acme" & vbTab & "a, b" & vbCrLf)
-        Dim Piped As String = NewFile("j3-piped.txt")
+        Dim Piped As String = NewFile("piped.txt")
         File.WriteAllText(Piped, "Name|Memo" & vbCrLf & "Acme|a, b" & vbCrLf)
         P.OnUi(Sub()
                    PlainSettings()
@@ -193,7 +193,7 @@ Public Class InputTests
 
     <Fact>
     Public Sub WorkbookRowsAreSortedByTheSortColumnsBeforeReading()
-        Dim Fn As String = NewWorkbook("j3-sort.xlsx")
+        Dim Fn As String = NewWorkbook("sort.xlsx")
         P.OnUi(Sub()
                    PlainSettings()
                    aTransImporterM.FormMain.cboSheet.Text = "Orders"
@@ -211,7 +211,7 @@ Public Class InputTests
 
     <Fact>
     Public Sub OpenFileToGetSheetNamesListsTheWorkbooksSheets()
-        Dim Fn As String = NewWorkbook("j3-sheets.xlsx")
+        Dim Fn As String = NewWorkbook("sheets.xlsx")
         P.OnUi(Sub()
                    With aTransImporterM.FormMain
                        .SSTab1.SelectedIndex = 0
@@ -219,7 +219,7 @@ Public Class InputTests
                        .filInput.Path = Path.GetDirectoryName(Fn)
                        .filInput.Pattern = "*.xlsx"
                        .filInput.ClearSelected()
-                       .filInput.SetSelected(.filInput.FindStringExact("j3-sheets.xlsx"), True)
+                       .filInput.SetSelected(.filInput.FindStringExact("sheets.xlsx"), True)
                        .cmdOpen.PerformClick()
                        Assert.Equal({"", "Notes", "Orders"}, .cboSheet.Items.Cast(Of Object).Select(Function(I) CStr(I)))
                        Assert.Equal("Notes", .cboSheet.Text)
@@ -314,7 +314,7 @@ Public Class InputTests
 
     <Fact>
     Public Sub PreviewOfAWorkbookShowsItsCells()
-        Dim Fn As String = NewWorkbook("j3-preview.xlsx")
+        Dim Fn As String = NewWorkbook("preview.xlsx")
         P.OnUi(Sub()
                    PlainSettings()
                    With aTransImporterM.FormMain
@@ -378,7 +378,7 @@ Public Class InputTests
     <Fact>
     Public Sub BrowseAndDropWithSlashPathsSelectTheFileInItsFolder()
         ' Paths as Mono gives them, with '/', in a folder holding another file the list shows.
-        Dim Folder As String = Path.Combine(P.Root, "j19-in")
+        Dim Folder As String = Path.Combine(P.Root, "browse-input")
         Directory.CreateDirectory(Folder)
         File.WriteAllText(Path.Combine(Folder, "a.csv"), "Name,Item,Qty" & vbCrLf)
         Dim Fn As String = Path.Combine(Folder, "own.csv")
@@ -418,7 +418,7 @@ Public Class InputTests
 
     <Fact>
     Public Sub PreviewFindsColumnsMappedByHeadingAndLeavesColumnsPastTheFileBlank()
-        Dim Fn As String = NewFile("j19-preview.csv")
+        Dim Fn As String = NewFile("preview.csv")
         File.WriteAllLines(Fn, {"Name,When,Item", "Smith,01/15/2024,Widget"})
         P.OnUi(Sub()
                    PlainSettings()
@@ -438,14 +438,14 @@ Public Class InputTests
     <Fact>
     Public Sub SpecialConvertOfATextFileWritesItsFirstRowAsTheFirstLine()
         ' A row with an empty first field adds its tenth field to the record before it.
-        Dim Fn As String = NewFile("j23-special.csv")
+        Dim Fn As String = NewFile("special.csv")
         Dim Lines As String() = {"Ref,B,C,D,E,F,G,H,I,Memo", "1,b,c,d,e,f,g,h,i,Widget", ",,,,,,,,,blue", "2,b,c,d,e,f,g,h,i,Gadget"}
         File.WriteAllLines(Fn, Lines)
         P.OnUi(Sub()
                    With aTransImporterM.FormMain
                        Dim WasPath As String = .filInput.Path, WasPattern As String = .filInput.Pattern, WasShown As Boolean() = {.cmdSpecialConvert.Visible, .cmdSpecialConvert.Enabled}
                        .filInput.Path = Path.GetDirectoryName(Fn) & "\" : .filInput.Pattern = "*.csv"
-                       .filInput.SetSelected(.filInput.Items.IndexOf("j23-special.csv"), True)
+                       .filInput.SetSelected(.filInput.Items.IndexOf("special.csv"), True)
                        .cmdSpecialConvert.Visible = True : .cmdSpecialConvert.Enabled = True ' as a start with SpecialConvert.ini
                        .cmdSpecialConvert.PerformClick()
                        .cmdSpecialConvert.Visible = WasShown(0) : .cmdSpecialConvert.Enabled = WasShown(1)
@@ -457,7 +457,7 @@ Public Class InputTests
 
     <Fact>
     Public Sub CopyPreviousRowDataFillsEveryBlankFieldUpToTheLastColumn()
-        Dim Fn As String = NewFile("j24-copyprev.csv")
+        Dim Fn As String = NewFile("copyprev.csv")
         File.WriteAllText(Fn, "Name,Item,Qty,Memo" & vbCrLf & "Smith,Widget,3,Note" & vbCrLf & ",Gadget,5," & vbCrLf)
         P.OnUi(Sub()
                    PlainSettings()
@@ -475,7 +475,7 @@ Public Class InputTests
     <Fact>
     Public Sub ColumnParsedWithParseMultiTakesAPartPastTheFourthOfTheCell()
         ' The fifth "|" part of column B, then its second ";" part.
-        Dim Fn As String = NewFile("j24-parsemulti.csv")
+        Dim Fn As String = NewFile("parsemulti.csv")
         File.WriteAllText(Fn, "Name,Codes" & vbCrLf & "Acme,a;b|c;d|e;f|g;h|i;j" & vbCrLf)
         P.OnUi(Sub()
                    PlainSettings()

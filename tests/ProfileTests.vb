@@ -68,17 +68,17 @@ Public Class ProfileTests
 
     <Fact>
     Public Sub ProfileListShowsTheApfFilesOfTheWorkingFolder()
-        File.WriteAllText(OSCommon.ProdPath & "J3Listed.Apf", "INI=J3Listed" & vbCrLf)
-        File.WriteAllText(OSCommon.ProdPath & "J3Dotted.v2.Apf", "INI=J3Dotted" & vbCrLf)
-        File.WriteAllText(OSCommon.ProdPath & "J3NotAProfile.txt", "")
+        File.WriteAllText(OSCommon.ProdPath & "ProfileListed.Apf", "INI=ProfileListed" & vbCrLf)
+        File.WriteAllText(OSCommon.ProdPath & "ProfileDotted.v2.Apf", "INI=ProfileDotted" & vbCrLf)
+        File.WriteAllText(OSCommon.ProdPath & "NotAProfile.txt", "")
         P.OnUi(Sub()
-                   AsProfile("J3Listed", Sub()
-                                             Assert.Equal("", Listed.First)
-                                             Assert.Contains("J3Listed", Listed)
-                                             Assert.Contains("J3Dotted", Listed)
-                                             Assert.DoesNotContain(Listed, Function(N) N.StartsWith("J3NotAProfile"))
-                                             Assert.Equal(Main.filProfiles.Items.Count + 1, Main.cboProfiles.Items.Count)
-                                         End Sub)
+                   AsProfile("ProfileListed", Sub()
+                                                  Assert.Equal("", Listed.First)
+                                                  Assert.Contains("ProfileListed", Listed)
+                                                  Assert.Contains("ProfileDotted", Listed)
+                                                  Assert.DoesNotContain(Listed, Function(N) N.StartsWith("NotAProfile"))
+                                                  Assert.Equal(Main.filProfiles.Items.Count + 1, Main.cboProfiles.Items.Count)
+                                              End Sub)
                End Sub)
     End Sub
 
@@ -86,74 +86,74 @@ Public Class ProfileTests
     Public Sub AddedProfileKeepsItsSettingsForTheStartWithThatProfile()
         P.OnUi(Sub()
                    Dim RowStart As String = Main.txtRowStart.Text
-                   AsProfile("J3Keep", Sub()
-                                           Main.txtRowStart.Text = "7"
-                                           Main.SSTab1.SelectedIndex = 0
-                                           AnswerInputBox("J3Keep")
-                                           ' The Add button works only once the start is complete.
-                                           CommonM.MainComplete = True
-                                           Main.cmdProfileAdd.PerformClick()
-                                           CommonM.MainComplete = False
-                                           Assert.Equal("INI=J3Keep", File.ReadAllText(OSCommon.ProdPath & "J3Keep.Apf").TrimEnd)
-                                           Assert.Contains("txtRowStart=7", File.ReadAllLines(OSCommon.ProdPath & "J3Keep.ini"))
-                                           Assert.Contains("J3Keep", Listed)
-                                           ' The next start with /PROFILE=J3Keep: the profile's file names its
-                                           ' settings, which are read into the controls.
-                                           Main.txtRowStart.Text = "3"
-                                           Assert.True(CallMain("DoProfiles", New String() {}, ""))
-                                           Assert.Equal(OSCommon.ProdPath & "J3Keep.ini", CommonM.iniFFn)
-                                           CommonM.ReadIni(Main, True, True, Nothing, True)
-                                           Assert.Equal("7", Main.txtRowStart.Text)
-                                       End Sub)
+                   AsProfile("ProfileKeep", Sub()
+                                                Main.txtRowStart.Text = "7"
+                                                Main.SSTab1.SelectedIndex = 0
+                                                AnswerInputBox("ProfileKeep")
+                                                ' The Add button works only once the start is complete.
+                                                CommonM.MainComplete = True
+                                                Main.cmdProfileAdd.PerformClick()
+                                                CommonM.MainComplete = False
+                                                Assert.Equal("INI=ProfileKeep", File.ReadAllText(OSCommon.ProdPath & "ProfileKeep.Apf").TrimEnd)
+                                                Assert.Contains("txtRowStart=7", File.ReadAllLines(OSCommon.ProdPath & "ProfileKeep.ini"))
+                                                Assert.Contains("ProfileKeep", Listed)
+                                                ' The next start with /PROFILE=ProfileKeep: the profile's file names its
+                                                ' settings, which are read into the controls.
+                                                Main.txtRowStart.Text = "3"
+                                                Assert.True(CallMain("DoProfiles", New String() {}, ""))
+                                                Assert.Equal(OSCommon.ProdPath & "ProfileKeep.ini", CommonM.iniFFn)
+                                                CommonM.ReadIni(Main, True, True, Nothing, True)
+                                                Assert.Equal("7", Main.txtRowStart.Text)
+                                            End Sub)
                    Main.txtRowStart.Text = RowStart
                End Sub)
     End Sub
 
     <Fact>
     Public Sub RenamedProfileMovesItsFilesAndDeletedProfileLeavesTheList()
-        File.WriteAllText(OSCommon.ProdPath & "J3Old.Apf", "INI=J3Old" & vbCrLf)
-        File.WriteAllText(OSCommon.ProdPath & "J3Old.ini", ";Ver=1" & vbCrLf & "[frmMain]" & vbCrLf)
+        File.WriteAllText(OSCommon.ProdPath & "ProfileOld.Apf", "INI=ProfileOld" & vbCrLf)
+        File.WriteAllText(OSCommon.ProdPath & "ProfileOld.ini", ";Ver=1" & vbCrLf & "[frmMain]" & vbCrLf)
         P.OnUi(Sub()
-                   AsProfile("J3Old", Sub()
-                                          ' The buttons are used once the start is complete. A profile change
-                                          ' (which restarts the program) asked meanwhile is noted and refused.
-                                          Dim Asked As New List(Of String)
-                                          Dim T As New Timer With {.Interval = 1}
-                                          AddHandler T.Tick, Sub()
-                                                                 For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                                                     If F.GetType.Name <> "MessageBoxForm" Then Continue For
-                                                                     Dim Text As String = CStr(F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))
-                                                                     If Not (Text.StartsWith("Change profile to") OrElse Text.Contains("must be restarted")) Then Continue For
-                                                                     Asked.Add(Text)
-                                                                     F.DialogResult = DialogResult.No
-                                                                 Next
-                                                             End Sub
-                                          T.Start()
-                                          CommonM.MainComplete = True
-                                          Main.SSTab1.SelectedIndex = 0
-                                          AnswerInputBox("J3New")
-                                          Main.cmdProfileRename.PerformClick()
-                                          Assert.Equal("INI=J3New", File.ReadAllText(OSCommon.ProdPath & "J3New.Apf").TrimEnd)
-                                          Assert.True(File.Exists(OSCommon.ProdPath & "J3New.ini"))
-                                          Assert.False(File.Exists(OSCommon.ProdPath & "J3Old.Apf"), OSCommon.ProdPath & "J3Old.Apf")
-                                          Assert.False(File.Exists(OSCommon.ProdPath & "J3Old.ini"), OSCommon.ProdPath & "J3Old.ini")
-                                          Assert.Contains("J3New", Listed)
-                                          Assert.DoesNotContain("J3Old", Listed)
+                   AsProfile("ProfileOld", Sub()
+                                               ' The buttons are used once the start is complete. A profile change
+                                               ' (which restarts the program) asked meanwhile is noted and refused.
+                                               Dim Asked As New List(Of String)
+                                               Dim T As New Timer With {.Interval = 1}
+                                               AddHandler T.Tick, Sub()
+                                                                      For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                                                          If F.GetType.Name <> "MessageBoxForm" Then Continue For
+                                                                          Dim Text As String = CStr(F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))
+                                                                          If Not (Text.StartsWith("Change profile to") OrElse Text.Contains("must be restarted")) Then Continue For
+                                                                          Asked.Add(Text)
+                                                                          F.DialogResult = DialogResult.No
+                                                                      Next
+                                                                  End Sub
+                                               T.Start()
+                                               CommonM.MainComplete = True
+                                               Main.SSTab1.SelectedIndex = 0
+                                               AnswerInputBox("ProfileNew")
+                                               Main.cmdProfileRename.PerformClick()
+                                               Assert.Equal("INI=ProfileNew", File.ReadAllText(OSCommon.ProdPath & "ProfileNew.Apf").TrimEnd)
+                                               Assert.True(File.Exists(OSCommon.ProdPath & "ProfileNew.ini"))
+                                               Assert.False(File.Exists(OSCommon.ProdPath & "ProfileOld.Apf"), OSCommon.ProdPath & "ProfileOld.Apf")
+                                               Assert.False(File.Exists(OSCommon.ProdPath & "ProfileOld.ini"), OSCommon.ProdPath & "ProfileOld.ini")
+                                               Assert.Contains("ProfileNew", Listed)
+                                               Assert.DoesNotContain("ProfileOld", Listed)
 
-                                          Main.cboProfiles.Text = "J3New"
-                                          Main.cmdProfileDelete.PerformClick()
-                                          T.Stop()
-                                          Assert.Empty(Asked)
-                                          Assert.False(File.Exists(OSCommon.ProdPath & "J3New.Apf"), OSCommon.ProdPath & "J3New.Apf")
-                                          Assert.False(File.Exists(OSCommon.ProdPath & "J3New.ini"), OSCommon.ProdPath & "J3New.ini")
-                                          Assert.DoesNotContain("J3New", Listed)
-                                      End Sub)
+                                               Main.cboProfiles.Text = "ProfileNew"
+                                               Main.cmdProfileDelete.PerformClick()
+                                               T.Stop()
+                                               Assert.Empty(Asked)
+                                               Assert.False(File.Exists(OSCommon.ProdPath & "ProfileNew.Apf"), OSCommon.ProdPath & "ProfileNew.Apf")
+                                               Assert.False(File.Exists(OSCommon.ProdPath & "ProfileNew.ini"), OSCommon.ProdPath & "ProfileNew.ini")
+                                               Assert.DoesNotContain("ProfileNew", Listed)
+                                           End Sub)
                End Sub)
     End Sub
 
     <Fact>
     Public Sub PickAProfileDialogSetsTheProfileToStartWith()
-        File.WriteAllText(OSCommon.ProdPath & "J3Picked.Apf", "INI=J3Picked" & vbCrLf)
+        File.WriteAllText(OSCommon.ProdPath & "ProfilePicked.Apf", "INI=ProfilePicked" & vbCrLf)
         P.OnUi(Sub()
                    AsProfile("", Sub()
                                      Dim Dlg = Global.TransImporter4.My.MyProject.Forms.frmProfiles
@@ -161,12 +161,12 @@ Public Class ProfileTests
                                      AddHandler T.Tick, Sub()
                                                             If Not Dlg.Visible Then Return
                                                             T.Stop()
-                                                            Dlg.lstProfiles.SelectedItem = "J3Picked"
+                                                            Dlg.lstProfiles.SelectedItem = "ProfilePicked"
                                                             Dlg.cmdClose.PerformClick()
                                                         End Sub
                                      T.Start()
                                      Dlg.ShowDialog()
-                                     Assert.Equal("J3Picked", CommonM.ProfileName)
+                                     Assert.Equal("ProfilePicked", CommonM.ProfileName)
                                  End Sub)
                End Sub)
     End Sub
