@@ -56,7 +56,7 @@ Public Class InputTests
                 CommonM.InCnt = iRow
                 CommonM.PrevFlds = CommonM.VB6CopyArray(CommonM.Flds)
                 Dim S As String = .DoReadRow(aTransImporterM.InputTextStream, Reason)
-                If S = "" AndAlso CommonM.retB = 2 Then Exit For
+                If S = "" AndAlso CommonM.retB = vbCancel Then Exit For
                 If String.Join("", CommonM.Flds) = "" Then Exit For
                 Rows.Add(CType(CommonM.Flds.Clone, String()))
             Next

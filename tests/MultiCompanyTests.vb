@@ -122,9 +122,9 @@ Public Class MultiCompanyTests
                                  aTransImporterM.FormSettings.lstOptLookupRep.SetItemChecked(33, True)
                                  ' The column is read with the rows read together (consolidated input).
                                  aTransImporterM.FormMain.chkConsolidatedInputNO.Checked = False
-                                 aTransImporterM.FormMain.cboCol(135).Text = "J"
+                                 aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsQBCompanyEn).Text = "J"
                              End Sub,
-                             Sub() aTransImporterM.FormMain.cboCol(135).Text = ""))
+                             Sub() aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsQBCompanyEn).Text = ""))
         Assert.Equal({"A" & Id}, Invoices(East))
         Assert.Equal(2, XDocument.Load(East).Root.Element("InvoiceRet").Elements("InvoiceLineRet").Count)
         Assert.Equal({"B" & Id}, Invoices(West))

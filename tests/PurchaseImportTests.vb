@@ -241,7 +241,7 @@ Public Class PurchaseImportTests
         P.OnUi(Sub() aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing))
         Assert.True(Import("Time Tracking", {"Name,Date,Quantity,Item Name,Payroll Item,Billable,Desc,Price,Line Entity Name,Class,Accnt No",
                                              ",2024-01-17,2,Consult" & Id & ",,N,Review " & Id & ",,,,VA" & Id},
-                           Sub() aTransImporterM.FormMain.cboCol(18).Text = "K", Sub() aTransImporterM.FormMain.cboCol(18).Text = ""))
+                           Sub() aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsAcctNoEn).Text = "K", Sub() aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsAcctNoEn).Text = ""))
 
         Assert.Equal("Acme" & Id, Ref(P.Records("TimeTracking").Single(Function(T) CStr(T.Element("Notes")) = "Review " & Id), "EntityRef"))
     End Sub
@@ -374,8 +374,8 @@ Public Class PurchaseImportTests
                            Sub()
                                With aTransImporterM.FormMain
                                    .ClearCBOCols("")
-                                   .cboCol(17).Text = "A" : .cboCol(19).Text = "B" : .cboCol(23).Text = "C" : .cboCol(24).Text = "D"
-                                   .cboCol(25).Text = "E" : .cboCol(76).Text = "F" : .cboCol(74).Text = "G" : .cboCol(18).Text = "H"
+                                   .cboCol(aTransImporterM.cboColsNameEn).Text = "A" : .cboCol(aTransImporterM.cboColsBAddr1En).Text = "B" : .cboCol(aTransImporterM.cboColsBCityEn).Text = "C" : .cboCol(aTransImporterM.cboColsBStateEn).Text = "D"
+                                   .cboCol(aTransImporterM.cboColsBPostalCodeEn).Text = "E" : .cboCol(aTransImporterM.cboColsPhone1En).Text = "F" : .cboCol(aTransImporterM.cboColsEmailEn).Text = "G" : .cboCol(aTransImporterM.cboColsAcctNoEn).Text = "H"
                                    .optCustomers.Checked = True
                                    .chkConsolidatedInputNO.Checked = False
                                End With
@@ -457,7 +457,7 @@ Public Class PurchaseImportTests
         Assert.True(Import("Bill", {BillHeader & ",,,PO#",
                                     "Parts" & Id & ",,,Bolt" & Id & ",Steel bolt,50,0.25,2024-05-10,B" & Id & ",,,,,,,,,,,,,P" & Id,
                                     "Parts" & Id & ",,,Nut" & Id & ",Steel nut,30,0.10,2024-05-10,B" & Id & ",,,,,,,,,,,,,P" & Id},
-                           Sub() aTransImporterM.FormMain.cboCol(43).Text = "V"))
+                           Sub() aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsPOEn).Text = "V"))
 
         Dim Bill = P.Txn("Bill", "B" & Id), Order = P.Txn("PurchaseOrder", "P" & Id)
         Assert.Equal("P" & Id, Bill.Element("LinkedTxn").Element("RefNumber").Value)
@@ -514,7 +514,7 @@ Public Class PurchaseImportTests
             Assert.True(Import("Credit Card Charge", {"Trans Accnt,Name,Date,,Line Entity Name,Memo,Item Name,Cost,Quantity,Desc,Accnt1,Line Amt,Billable,Class,Vendor",
                                                       "Card" & Id & ",Office" & Id & ",2024-01-18,,,Trip,,,,Train fare,Supplies" & Id & ",42.50,,,C" & Id},
                                Sub()
-                                   aTransImporterM.FormMain.cboCol(55).Text = "O"
+                                   aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsVendorEn).Text = "O"
                                    Tick(True)
                                End Sub,
                                Sub() Tick(False)))

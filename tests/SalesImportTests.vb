@@ -255,7 +255,7 @@ Public Class SalesImportTests
         Assert.True(Import("Invoice", {InvoiceHeader & ",,,,,,,Sales Order#",
                                        "Smith" & Id & ",,,Widget" & Id & ",Blue widget,8,4.50,2024-02-05,I" & Id & ",,,,,,,,,,,,,O" & Id},
                            Sub()
-                               aTransImporterM.FormMain.cboCol(133).Text = "V"
+                               aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsSONumEn).Text = "V"
                                aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = True
                            End Sub,
                            Sub() aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = False))
@@ -338,7 +338,7 @@ Public Class SalesImportTests
         Assert.True(Import("Invoice", {InvoiceHeader & ",,,,,,,Sales Order#",
                                        "Smith" & Id & ",,,Widget" & Id & ",Blue widget,8,4.50,2024-02-05,I" & Id & ",,,,,,,,,,,,,O" & Id},
                            Sub()
-                               aTransImporterM.FormMain.cboCol(133).Text = "V"
+                               aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsSONumEn).Text = "V"
                                aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = True
                            End Sub,
                            Sub() aTransImporterM.FormMain.chkFromSalesOrderUseEntire.Checked = False))
