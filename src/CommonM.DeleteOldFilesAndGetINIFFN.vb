@@ -241,10 +241,7 @@ L0:
         If Not pCustomerDeltaRet Is Nothing Then qbCommon.QBGetVal(QBCache.CustomerDeltaRet.Name, qbCommon.CustomerNameAR(pNdx), False, False, False)
         WhereAT = "AD2ARFR, Entry " & pNdx
 
-        Dim U22 As Boolean = Not (True)
-        Dim H As Integer = 500
-        Dim L As Integer = 100
-        qbCommon.CheckCustomerBounds(U22, H, L, -9)
+        qbCommon.CheckCustomerBounds(False, 500, 100, -9)
         qbCommon.QBGetValFN(pRet, qbCommon.CustomerFNAR(pNdx), False)
         qbCommon.QBGetVal(pRet.Name, qbCommon.CustomerNameAR(pNdx), False, False, False)
         qbCommon.QBGetValFN(pRet.CustomerTypeRef, qbCommon.CustomerTypeAR(pNdx), False)

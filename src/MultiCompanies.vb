@@ -68,21 +68,10 @@ Module MultiCompanies
                     CoNdx = CoNdx + (CoCode.Length + 1)
                     TheCo = Mid(pFn, CoNdx, DotNdx - CoNdx + 1)
                 Case Else
-                    Dim TypeNdx As Integer = 135
-                    Dim NotFound As Boolean = False
-                    Dim RepTable As List(Of ComboBox) = Nothing
-                    Dim InAr() As String = Nothing
-                    Dim UseFamStds As Boolean = False
-                    Dim DoAllocation As String = ""
-                    Dim BlankDet As Integer = 0
-                    Dim DoThisReplace As Boolean = True
-                    Dim ColNdx As Integer = -4
-                    Dim WasMsg As String = ""
-                    Dim ThisMsg As String = ""
                     ' Only TheCo is read after this lookup. An empty value means no company value
                     ' was found in the data.
-                    GetIfThereEither(TheCo, TypeNdx, NotFound, RepTable, InAr, UseFamStds, B4,
-                                     DoAllocation, BlankDet, DoThisReplace, ColNdx, WasMsg, ThisMsg)
+                    GetIfThereEither(TheCo, cboColsQBCompanyEn, False, Nothing, Nothing, False, B4,
+                                     "", 0, True, -4, "", "")
                     If TheCo = "" Then
                         pOutReason = "No Column for Company Id"
                         GoTo ExitFunction

@@ -47,12 +47,8 @@ Partial Friend Module aTransImporterM
         End If
 
         If pDoQuery OrElse retB = vbYes Then
-            Dim aFullname As String = ""
-            Dim aExcludes As String = ""
-            Dim aIncludes As String = "FullName,Name,Desc,AccountType,IsActive,ParentRef,ListID,EditSequence,AccountNumber,"
-            Dim pSortByFullName As Boolean = True
             ' If the query fails, filling is skipped and each combo keeps only its blank entry.
-            If Not AccountQuerySub(aFullname, aExcludes, aIncludes, pSortByFullName, True, "", False, , , pOutReason) Then GoTo Finished
+            If Not AccountQuerySub("", "", "FullName,Name,Desc,AccountType,IsActive,ParentRef,ListID,EditSequence,AccountNumber,", True, True, "", False, , , pOutReason) Then GoTo Finished
         End If
 
         For Each AccountRet In AccntCollection

@@ -26,16 +26,8 @@ Partial Module aTransImporterM
 
             If pAccntNo = "" Then
                 xNdx = lstACompCon.AcntSetup
-                Dim pCommaUsed As Boolean = False
-                Dim pSemicolonUsed As Boolean = False
-                Dim pQBEntity As String = ""
-                Dim pRow As Integer = 0
-                Dim pPrivateIniFilter As Boolean = True
-                Dim res1 As Integer = -4
-                Dim pLookupCanidateOut As String = ""
-                Dim pColCriteria As String = ""
-                GetIfThereEither(pAccntNo, xNdx, pCommaUsed, Nothing, Nothing, pSemicolonUsed _
-                                 , False, pQBEntity, pRow, pPrivateIniFilter, res1, pLookupCanidateOut, pColCriteria)
+                GetIfThereEither(pAccntNo, xNdx, False, Nothing, Nothing, False _
+                                 , False, "", 0, True, -4, "", "")
             End If
 
             If pAccntNo <> "" Then

@@ -177,12 +177,9 @@ Partial Public Class frmFTPSettings
                 Dim zIsSingleFile As Boolean = True
 
                 zDest = Nothing
-                Dim zDateEndPicker As Object = Nothing
-                Dim zGiveDay As Object = Nothing
-                Dim zIsDayBefore As Object = Nothing
                 ' One stamp is taken for the whole batch, so every file renamed in this pass gets
                 ' the same date-time text.
-                Dim zDTNow As String = GetDateTimeString(zDateEndPicker, zGiveDay, , zIsDayBefore)
+                Dim zDTNow As String = GetDateTimeString(Nothing, Nothing, , Nothing)
                 ' "Don't" skips every disposition. Otherwise the first checked option decides, in
                 ' the order delete, .DONE, extension, prefix, prefix with date, move. Blank
                 ' entries are skipped.
@@ -374,10 +371,7 @@ Partial Public Class frmFTPSettings
 
                 dtpFTPSourceSelectionFromDateLast.Value = Now
                 '=====================================================================================================================================after download
-                Dim zDateEndPicker As Object = Nothing
-                Dim zGiveDay As Object = Nothing
-                Dim zIsDayBefore As Object = Nothing
-                zDTNow = GetDateTimeString(zDateEndPicker, zGiveDay, , zIsDayBefore)
+                zDTNow = GetDateTimeString(Nothing, Nothing, , Nothing)
                 If optFTPDispRenameFileDont.Checked Then
                 Else
                     ' Files are disposed of here only for the after-download timings. With an

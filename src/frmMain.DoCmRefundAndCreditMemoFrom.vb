@@ -38,11 +38,9 @@ Partial Friend Class frmMain
             If qbCommon.Invoice4CustCMRefundCol Is Nothing OrElse qbCommon.Invoice4CustCMRefundName <> TheName.ToUpper OrElse nudCreditLookGoodForMins.Value > 0 AndAlso TimeDiff > nudCreditLookGoodForMins.Value Then 'its over NN minutes do another
 
                 CommonM.LabelUpdate(lblMsg, "Starting CM Invoice Query For " & TheName & " From " & LookUpDate, True, False, 5)
-                Dim DoMoreName As String = ""
-                Dim DoMoreListID As String = ""
                 ' The lookup uses the TheName field, not myName. It asks only for unpaid invoices,
                 ' limited by LookUpDate and IteratorMax.
-                QueryOk = qbCommon.InvoiceQuerySub(TheName, DoMoreName, SkipCustomerF, DoMoreListID, "", SkipICateg, LookUpDate, "", "", qbCommon.Invoice4CustCMRefundCol, Nothing, Nothing, "", "", "", "", "", "", "", True, qbCommon.InvoiceRet, True, True, IteratorMax, ENPaidStatus.psNotPaidOnly, True, 0, True, True, pOutReason)
+                QueryOk = qbCommon.InvoiceQuerySub(TheName, "", SkipCustomerF, "", "", SkipICateg, LookUpDate, "", "", qbCommon.Invoice4CustCMRefundCol, Nothing, Nothing, "", "", "", "", "", "", "", True, qbCommon.InvoiceRet, True, True, IteratorMax, ENPaidStatus.psNotPaidOnly, True, 0, True, True, pOutReason)
                 ' The name and time are stamped only after a successful query, so a failed query
                 ' is retried on the next call.
                 If QueryOk Then
@@ -60,13 +58,7 @@ Partial Friend Class frmMain
                 pOutReason = "Credit Memo PO # (" & CMPostPONo & ") Not found In QuickBooks so cannot be posted"
                 Msg = "WARNING" & vbTab & InCntWorkingOn & vbTab & myName & vbTab & pOutReason
                 Dim WarningLogMessage As String = Msg
-                Dim WarningPrompt As String = "YES to continue, NO to terminate, Cancel to cancel operation"
-                Dim WarningMsgBoxStyle As MsgBoxStyle = MsgBoxStyle.YesNo
-                Dim WarningDefaultResponse As Short = MsgBoxResult.No
-                Dim MyWaitForResp As Boolean = False
-                Dim xNewLine As Boolean = True
-                Dim xNoCRLF As Boolean = False
-                DoErrorsNoReturnCancelStop(pOutReason, WarningLogMessage, WarningPrompt, WarningMsgBoxStyle, WarningDefaultResponse, MyWaitForResp, xNoCRLF, xNewLine, False, Nothing)
+                DoErrorsNoReturnCancelStop(pOutReason, WarningLogMessage, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
                 ' When retB is 2, the code jumps straight to XRet and returns False. Any other
                 ' value goes through xIt and returns CMSOInvFnd as it stands.
                 If retB <> 2 Then
@@ -80,13 +72,7 @@ Partial Friend Class frmMain
                     pOutReason = "Credit Memo PO # (" & CMPostPONo & ") was Not found In QuickBooks so cannot be posted"
                     Dim yMsg As String = "WARNING" & vbTab & InCntWorkingOn & vbTab & myName & vbTab & pOutReason
                     Dim WarningLogMessage As String = yMsg
-                    Dim WarningPrompt As String = "YES to continue, NO to terminate, Cancel to cancel operation"
-                    Dim WarningMsgBoxStyle As MsgBoxStyle = MsgBoxStyle.YesNo
-                    Dim WarningDefaultResponse As Short = MsgBoxResult.No
-                    Dim MyWaitForResp As Boolean = False
-                    Dim xNoCRLF As Boolean = False
-                    Dim xNewLine As Boolean = True
-                    DoErrorsNoReturnCancelStop(pOutReason, WarningLogMessage, WarningPrompt, WarningMsgBoxStyle, WarningDefaultResponse, MyWaitForResp, xNoCRLF, xNewLine, False, Nothing)
+                    DoErrorsNoReturnCancelStop(pOutReason, WarningLogMessage, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
                     If retB <> 2 Then
                         GoTo xIt
                     Else
@@ -96,13 +82,7 @@ Partial Friend Class frmMain
                     pOutReason = "Credit Memo PO # (" & CMPostPONo & ") multiples were found In QuickBooks so cannot be posted"
                     Dim yMsg As String = "WARNING" & vbTab & InCntWorkingOn & vbTab & myName & vbTab & pOutReason
                     Dim WarningLogMessage As String = yMsg
-                    Dim WarningPrompt As String = "YES to continue, NO to terminate, Cancel to cancel operation"
-                    Dim WarningMsgBoxStyle As MsgBoxStyle = MsgBoxStyle.YesNo
-                    Dim WarningDefaultResponse As Short = MsgBoxResult.No
-                    Dim MyWaitForResp As Boolean = False
-                    Dim xNoCRLF As Boolean = False
-                    Dim xNewLine As Boolean = True
-                    DoErrorsNoReturnCancelStop(pOutReason, WarningLogMessage, WarningPrompt, WarningMsgBoxStyle, WarningDefaultResponse, MyWaitForResp, xNoCRLF, xNewLine, False, Nothing)
+                    DoErrorsNoReturnCancelStop(pOutReason, WarningLogMessage, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
 
                 ElseIf qbCommon.Invoice4CustCMRefundCol.Count > 0 Then
                     'this is the offset if they guessed the wrong CM its just do first not cancel out then manual instead
@@ -159,13 +139,7 @@ xIt:
             If MyTesting Then Stop
             Msg = "CRITICAL" & vbTab & InCntWorkingOn & vbTab & TheName & vbTab & pOutReason
             Dim WarningLogMessage As String = Msg
-            Dim WarningPrompt As String = "YES to continue, NO to terminate"
-            Dim WarningMsgBoxStyle As MsgBoxStyle = MsgBoxStyle.YesNo
-            Dim WarningDefaultResponse As Short = MsgBoxResult.No
-            Dim MyWaitForResp As Boolean = False
-            Dim xNewLine As Boolean = True
-            Dim xNoCRLF As Boolean = False
-            DoErrorsNoReturn(pOutReason, WarningLogMessage, WarningPrompt, WarningMsgBoxStyle, WarningDefaultResponse, MyWaitForResp, xNoCRLF, xNewLine, False, Nothing)
+            DoErrorsNoReturn(pOutReason, WarningLogMessage, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, MsgBoxResult.No, False, False, True, False, Nothing)
         End Try
 XRet:
         Msg = "Do CM Refund Exit " & retval & " " & pOutReason & " TxnID=" & myBaseTxnId & " PONo=" & CMPostPONo
@@ -210,9 +184,7 @@ XRet:
                     qbCommon.QBGetValFN(myLineRet.ItemRef, lItem, lItemId)
                     qbCommon.QBGetValListID(myLineRet.ItemRef, lItemListId)
                     Dim lLineAmt As Double
-                    Dim lAmtFF As Boolean = False
-                    Dim lAmtFF2 As Boolean = False
-                    qbCommon.QBGetVal(myLineRet.Amount, lLineAmt, lAmtFF, lAmtFF2, False)
+                    qbCommon.QBGetVal(myLineRet.Amount, lLineAmt, False, False, False)
 
                     ' Each item line gets its own invoice line amount, along with the same
                     ' myRefNo and myInvoiceTxnID.

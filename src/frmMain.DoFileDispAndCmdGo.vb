@@ -102,12 +102,8 @@ Partial Friend Class frmMain
                 End If
             End If
 
-            Dim pNoOfFiles As Object = Nothing
-            Dim pNoOfSheets As Object = Nothing
-            Dim strFile As String = ""
-            Dim pNoOfFtpFiles As Object = Nothing
             ' Taken once before the branches, so the date-stamped name uses this single value.
-            Dim FileDateTimeStr = GetDateTimeString(pNoOfFiles, pNoOfSheets, strFile, pNoOfFtpFiles)
+            Dim FileDateTimeStr = GetDateTimeString(Nothing, Nothing, "", Nothing)
 
             'doing a move - get moveto folder from DispMoveToFolder text from ID panel
             fNameToMoveTo = FormMain.txtDispMoveToFolder.Text

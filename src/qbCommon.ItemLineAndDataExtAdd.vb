@@ -34,10 +34,7 @@ Partial Module qbCommon
                         If .optTempBill.Checked Then
                             If FormMain.chkFromPurchaseOrderUseEntire.Checked = False Then
                                 ''03/20/13
-                                Dim fi As Short = 43
-                                Dim icL As Boolean = False
-                                Dim snf As Short = 0
-                                Call GetFldIfThere(AcctNo, fi, icL, snf)
+                                Call GetFldIfThere(AcctNo, 43, False, 0)
                                 ' When the field holds a value, the line is built from the
                                 ' purchase order. On success pItem is cleared, so no item ref is
                                 ' set below.
