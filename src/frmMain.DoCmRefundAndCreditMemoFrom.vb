@@ -180,8 +180,7 @@ XRet:
                 If myLineRet IsNot Nothing Then
                     Dim lItem As String
                     Dim lItemListId As String
-                    Dim lItemId As Boolean = False
-                    qbCommon.QBGetValFN(myLineRet.ItemRef, lItem, lItemId)
+                    qbCommon.QBGetValFN(myLineRet.ItemRef, lItem, False)
                     qbCommon.QBGetValListID(myLineRet.ItemRef, lItemListId)
                     Dim lLineAmt As Double
                     qbCommon.QBGetVal(myLineRet.Amount, lLineAmt, False, False, False)

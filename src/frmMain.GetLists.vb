@@ -384,8 +384,7 @@ J0:
             End If
         End If
 
-        Dim pName As String = ""
-        If Not InventorySiteQuerySub("", pName, InventorySiteCol, Nothing, "", Nothing, pOutReason) Then
+        If Not InventorySiteQuerySub("", "", InventorySiteCol, Nothing, "", Nothing, pOutReason) Then
             ' as needed
         End If
 

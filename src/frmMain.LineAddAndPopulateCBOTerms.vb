@@ -165,8 +165,7 @@ Partial Friend Class frmMain
                       pAmt1, pAmt2, pMemo2, pIsPaid, pIsTaxable, pExpenseAcct1, pExpenseAcct2, pPONum2, pExpenseSubAcct1,
                        pExpenseSubAcct2, Nothing, Nothing, pExpenseMemo1, pExpenseMemo2, pListID1) Then GoTo NormalExit
             End If
-            Dim pRCF As String = "", pSalesCode As String = "", pOnSalesOrder As String = "", pSalesOrderNumber As String = ""
-            If Not qbCommon.PurchaseOrderLineAddSub(pName, pDate, pItem, pQty, pCost, pAmt, pDesc, pOnSalesOrder, pSalesOrderNumber, pSalesCode, pRCF, pTaxCode, "", Nothing, Nothing, False, "", "", "", pInventorySite, pOutReason) Then GoTo NormalExit
+            If Not qbCommon.PurchaseOrderLineAddSub(pName, pDate, pItem, pQty, pCost, pAmt, pDesc, "", "", "", "", pTaxCode, "", Nothing, Nothing, False, "", "", "", pInventorySite, pOutReason) Then GoTo NormalExit
         Else
             If aTransImporterM.FormInternal.optTempBill.Checked Then
                 If qbCommon.PurchaseLineAddSub(qbCommon.BillAdd, pName, pDate, pItem, pQty, pCost, pAmt, pDesc, "", "", "", "", pTaxCode, "", Nothing, Nothing, False, "", pInventorySite, "", pOutReason) = False Then GoTo NormalExit

@@ -24,8 +24,7 @@ Partial Module qbCommon
 
         pOutReason = ""
         fnDebug("Customer Type Add Sub Entered " & pName, 5, False, True, True, False, False, False, 2000000, 0, "")
-        Dim OnError As String = ""
-        QBOpen(OnError, Interop.QBFC16.ENOpenMode.omDontCare, "", False, "")
+        QBOpen("", Interop.QBFC16.ENOpenMode.omDontCare, "", False, "")
 
         ' The request set is module-level and shared, so it is cleared first or earlier requests
         ' would be sent again.
@@ -197,8 +196,7 @@ SubErr:
         pOutReason = ""
 
         fnDebug("Vendor Type Add Sub Entered " & pName, 5, False, True, True, False, False, False, 2000000, 0, "")
-        Dim OnError As String = ""
-        QBOpen(OnError, Interop.QBFC16.ENOpenMode.omDontCare, "", False, "")
+        QBOpen("", Interop.QBFC16.ENOpenMode.omDontCare, "", False, "")
 
         RequestMsgSetX.ClearRequests()
         RequestMsgSetX.Attributes.OnError = Interop.QBFC16.ENRqOnError.roeStop
