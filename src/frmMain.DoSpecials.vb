@@ -39,14 +39,14 @@ Partial Friend Class frmMain
         Dim ii As Short
         Dim TimeToDO As String
         Dim FromDynameFld, FromDynameVal As String, FromDynamePos As Integer = 99
-        Dim FromDynameWC As Boolean = False, FromDynameUseColCnstBL As List(Of ComboBox) = Nothing
-        Dim FromDynameUseColCnstObjs() As String = Nothing, FromDynameColLkUpBol As Boolean = False
-        Dim FromDynameRevBol As Boolean = False, FromDynameCollect As String = ""
-        Dim FromDynameEntireRow As Integer = 0, FromDynameStartPos As Integer = -4
-        Dim FromDynameUseColCnstBCt As Boolean = True
-        Dim FromDynameOnlyIfValue As String = "", FromDynameNotUsed As String = ""
-        GetIfThereEither(FromDynameFld, FromDynamePos, FromDynameWC, FromDynameUseColCnstBL, FromDynameUseColCnstObjs, FromDynameColLkUpBol, FromDynameRevBol,
-            FromDynameCollect, FromDynameEntireRow, FromDynameUseColCnstBCt, FromDynameStartPos, FromDynameOnlyIfValue, FromDynameNotUsed)
+        Dim FromDynameUCase As Boolean = False, FromDynameCBOCol As List(Of ComboBox) = Nothing
+        Dim FromDynameFlds() As String = Nothing, FromDynameDoPgmF As Boolean = False
+        Dim FromDynameExists As Boolean = False, FromDynameSource As String = ""
+        Dim FromDynameOffset As Integer = 0, FromDynameColNo As Integer = -4
+        Dim FromDynameCanBeCell As Boolean = True
+        Dim FromDynameColData As String = "", FromDynameNotUsed As String = ""
+        GetIfThereEither(FromDynameFld, FromDynamePos, FromDynameUCase, FromDynameCBOCol, FromDynameFlds, FromDynameDoPgmF, FromDynameExists,
+            FromDynameSource, FromDynameOffset, FromDynameCanBeCell, FromDynameColNo, FromDynameColData, FromDynameNotUsed)
         ' Without a source field there is nothing to compare, so no rule can match.
         If FromDynameFld = "" Then Return True
         retB = 7
@@ -163,18 +163,18 @@ SpecialInvert:
 
                     Dim SecondAcct As String = B4DLM(Ak2, "       ~", "", Nothing)
 
-                    Dim jeLNdr As String
-                    GetIfThereEither(jeLNdr, 65, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
-                    Dim jeLNdn As String
-                    GetIfThereEither(jeLNdn, 62, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
+                    Dim JETaxItem As String
+                    GetIfThereEither(JETaxItem, 65, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
+                    Dim JETaxAmt As String
+                    GetIfThereEither(JETaxAmt, 62, False, Nothing, Nothing, False, False, "", 0, True, -4, "", "")
 
                     Dim JEAcctName As String = TheName
                     ' The first account gets the negated amount and the second the positive, so
                     ' the pair nets to zero. For an amount of 50, the lines are -50 and +50.
-                    If JournalEntryLineAddSub(FirstAcct, -TheAmt, TheDate, "", JEAcctName, TheRefNo, "", "", jeLNdr, jeLNdn, "", "") = False Then ' only gets here if no more memory, oops
+                    If JournalEntryLineAddSub(FirstAcct, -TheAmt, TheDate, "", JEAcctName, TheRefNo, "", "", JETaxItem, JETaxAmt, "", "") = False Then ' only gets here if no more memory, oops
                     Else
                         JEAcctName = "" ' v23 5/17/20 acct1 already has name
-                        JournalEntryLineAddSub(SecondAcct, TheAmt, TheDate, "", JEAcctName, TheRefNo, "", "", jeLNdr, jeLNdn, "", "")
+                        JournalEntryLineAddSub(SecondAcct, TheAmt, TheDate, "", JEAcctName, TheRefNo, "", "", JETaxItem, JETaxAmt, "", "")
                     End If
                 End If
                 If TimeToDO = "1" Then ' do the addcollection in the cvrt sr
