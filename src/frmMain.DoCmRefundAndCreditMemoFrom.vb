@@ -10,14 +10,14 @@ Partial Friend Class frmMain
         Dim TheirRefNo As String
         Dim IteratorMax As Integer
         Dim Msg As String
-        Dim LocalTxnId As String
-        Dim SkipICateg As Boolean
+        Dim CMRefundEntryMsg As String
+        Dim CMQueryGetLinked As Boolean
         Dim lmyName As String
         Dim LookUpDate As String
-        Dim SkipCustomerF As Boolean
+        Dim CMQueryGetLines As Boolean
         Try
-            LocalTxnId = "Do CM Refund Entered TxnID=" & myBaseTxnId & " PONo=" & CMPostPONo
-            CommonM.fnDebug(LocalTxnId, 5)
+            CMRefundEntryMsg = "Do CM Refund Entered TxnID=" & myBaseTxnId & " PONo=" & CMPostPONo
+            CommonM.fnDebug(CMRefundEntryMsg, 5)
             LookUpDate = ""
             ' With 0 days back, LookUpDate stays empty and no date limit is passed. Otherwise it
             ' is today minus N days, formatted in the current culture.
@@ -40,7 +40,7 @@ Partial Friend Class frmMain
                 CommonM.LabelUpdate(lblMsg, "Starting CM Invoice Query For " & TheName & " From " & LookUpDate, True, False, 5)
                 ' The lookup uses the TheName field, not myName. It asks only for unpaid invoices,
                 ' limited by LookUpDate and IteratorMax.
-                QueryOk = qbCommon.InvoiceQuerySub(TheName, "", SkipCustomerF, "", "", SkipICateg, LookUpDate, "", "", qbCommon.Invoice4CustCMRefundCol, Nothing, Nothing, "", "", "", "", "", "", "", True, qbCommon.InvoiceRet, True, True, IteratorMax, ENPaidStatus.psNotPaidOnly, True, 0, True, True, pOutReason)
+                QueryOk = qbCommon.InvoiceQuerySub(TheName, "", CMQueryGetLines, "", "", CMQueryGetLinked, LookUpDate, "", "", qbCommon.Invoice4CustCMRefundCol, Nothing, Nothing, "", "", "", "", "", "", "", True, qbCommon.InvoiceRet, True, True, IteratorMax, ENPaidStatus.psNotPaidOnly, True, 0, True, True, pOutReason)
                 ' The name and time are stamped only after a successful query, so a failed query
                 ' is retried on the next call.
                 If QueryOk Then

@@ -339,14 +339,14 @@ ExitLoop:
                 Dim ErrMsg = "INFO" & vbTab & vbTab & Msg
                 Dim LocMsg = "YES to continue, NO to terminate"
                 Dim LocButtonsI = MsgBoxStyle.YesNo
-                Dim LocCaseS = 7S
-                Dim LocBypass As Boolean = False
-                Dim LocBECOnly As Boolean = False
-                Dim LocUserCanOverride As Boolean = True
-                Dim LocUasB As Boolean = False
+                Dim LocTermOn = 7S
+                Dim LocForce As Boolean = False
+                Dim LocUseMyBox As Boolean = False
+                Dim LocDoDontAsk As Boolean = True
+                Dim LocSetSkip As Boolean = False
                 DoErrorsNoReturn(Msg, ErrMsg, LocMsg, LocButtonsI,
-                                 LocCaseS, LocBypass, LocBECOnly, LocUserCanOverride,
-                                 LocUasB, Nothing)
+                                 LocTermOn, LocForce, LocUseMyBox, LocDoDontAsk,
+                                 LocSetSkip, Nothing)
                 GoTo ExitFun
             End If
             If WB.Document.DomDocument.Body Is Nothing Then
