@@ -1164,15 +1164,15 @@ Err_Renamed:
             fnDebug("Cache Add Delta Items doing delta query " & aTransImporterM.FormSettingsBase.dtpCacheLastQDate.Value & " " & aTransImporterM.FormSettingsBase.dtpCacheLastQTime.Value)
 
             ' The time window runs from the picker time to the current time of day.
-            Dim pMinTime As String = aTransImporterM.FormSettingsBase.dtpCacheLastQTime.Text
-            Dim sTypeStr As String = CStr(TimeOfDay)
-            Dim DoBypassFullARWS As Boolean = CommonM.ValDecSymFun(frmSettingsBase.txtIterationMax.Text) > 0
+            Dim DeltaFromModTime As String = aTransImporterM.FormSettingsBase.dtpCacheLastQTime.Text
+            Dim DeltaToModTime As String = CStr(TimeOfDay)
+            Dim DeltaUseIteration As Boolean = CommonM.ValDecSymFun(frmSettingsBase.txtIterationMax.Text) > 0
             ' Non-numeric text or a value above 32767 makes this Short conversion fail, and
             ' control goes to Err_Renamed.
-            Dim DoBypassFullARIN As Short = CType(frmSettingsBase.txtIterationMax.Text, Short)
+            Dim DeltaIterationMax As Short = CType(frmSettingsBase.txtIterationMax.Text, Short)
             ItemQuerySub("", "", aTransImporterM.FormSettingsBase.dtpCacheLastQDate.Text, CStr(Today), "", "",
-                       Nothing, Nothing, Nothing, Nothing, "", False, "", "", pMinTime, sTypeStr,
-                       DoBypassFullARWS, DoBypassFullARIN, ItemDeltaCollection,
+                       Nothing, Nothing, Nothing, Nothing, "", False, "", "", DeltaFromModTime, DeltaToModTime,
+                       DeltaUseIteration, DeltaIterationMax, ItemDeltaCollection,
                        False, False, True, False, "", pOutReason)
 
             ' These values become the cache time that WriteQBCacheFromAR puts in the header.

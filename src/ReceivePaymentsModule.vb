@@ -75,12 +75,12 @@ Module ReceivePaymentsModule
         Exact =
             If(PaymentRefNo <> "", FormMain.chkInvoiceAutoRefNotFndLeave.Checked, False)
         Dim IsJob As Boolean = True
-        Dim morZ As String = ""
+        Dim TopCustName As String = ""
 
         ' Split always returns at least one element, so LookFor(0) exists even for a name with no
         ' colon.
         LookFor = Split(TheName, ":")
-        morZ = Trim(LookFor(0))
+        TopCustName = Trim(LookFor(0))
         IsJob = TheName.Contains(":")
 
         ' A failed query is logged and the invoice is left unapplied.
@@ -94,7 +94,7 @@ Module ReceivePaymentsModule
                 GoTo ExitFunction2
             End If
         Else
-            If Not ReceivePaymentQuerySub(morZ, "", True, "", "", "", PaymentRefNo,
+            If Not ReceivePaymentQuerySub(TopCustName, "", True, "", "", "", PaymentRefNo,
                                             ListID, Nothing, PaymentOnlyColl, True, -3, False, 200,
                                             "", 0, False, True, "", "",
                                              IsJob, pOutReason) Then

@@ -67,8 +67,8 @@ Partial Module aTransImporterM
             Else
                 'if thisitemndx>-1
                 Dim QBReturnListIDString As String = ItemXListIDAR(ThisItemNdx)
-                Dim QBFullNameString As String = ""
-                If ItemQuerySub(Item, "", "", "", "", "", Nothing, qbReturnObj, qbReturnEnORItemRet, qbReturnIORItemRet, QBReturnListIDString, False, QBFullNameString, "", "", "", True, 100, Nothing, True, False, True, False, "", pOutReason) Then
+                Dim QBOutListIDString As String = ""
+                If ItemQuerySub(Item, "", "", "", "", "", Nothing, qbReturnObj, qbReturnEnORItemRet, qbReturnIORItemRet, QBReturnListIDString, False, QBOutListIDString, "", "", "", True, 100, Nothing, True, False, True, False, "", pOutReason) Then
                     '[B]---------------------------------------------------------------------------------------------------
                     'fully resolve piece_we need to know the qty of group or 
                     '---------------------------------------------------------------------------------------------------

@@ -204,10 +204,10 @@ ErrorRoutine:
                                 End If
                                 ' A QuickBooks modify request needs the current EditSequence,
                                 ' taken from the query just made.
-                                TxnIDInv = qbCommon.ReceivePaymentRet.TxnID.GetValue() : FxEditSeq = qbCommon.ReceivePaymentRet.EditSequence.GetValue() : Dim MemoStr As String = "" : Dim TotalAmountStr As String = Format(PayThisAmt, FormatAmt)
-                                Dim TargetTypeStr As String = qbCommon.TxnIDAR(irow), RcBool As Boolean = True, CrBool As Boolean = True, MdBool As Boolean = False
-                                Dim CmBase As IReceivePaymentMod = Nothing, RcBase As IReceivePaymentRet = Nothing
-                                If Not ReceivePaymentModSub(TxnIDInv, FxEditSeq, MemoStr, TotalAmountStr, TargetTypeStr, RcBool, CrBool, MdBool, CmBase, RcBase, pOutReason) Then
+                                TxnIDInv = qbCommon.ReceivePaymentRet.TxnID.GetValue() : FxEditSeq = qbCommon.ReceivePaymentRet.EditSequence.GetValue() : Dim RPModListID As String = "" : Dim TotalAmountStr As String = Format(PayThisAmt, FormatAmt)
+                                Dim RPModAppliedTxnID As String = qbCommon.TxnIDAR(irow), RPModDoNow As Boolean = True, RPModClear As Boolean = True, RPModDoOnly As Boolean = False
+                                Dim RPModObj As IReceivePaymentMod = Nothing, RPModRet As IReceivePaymentRet = Nothing
+                                If Not ReceivePaymentModSub(TxnIDInv, FxEditSeq, RPModListID, TotalAmountStr, RPModAppliedTxnID, RPModDoNow, RPModClear, RPModDoOnly, RPModObj, RPModRet, pOutReason) Then
                                     irow = irow
                                 Else
                                     RPGetInvoiceFromCustExtactAmt = True : FormMain.DoWriteLog(TheName, TheDate, PayThisAmt, TheRefNo, "ReceivePayment", "", qbCommon.Response.Detail, "Changed", "")

@@ -34,18 +34,18 @@ Partial Friend Class frmAbout
 
     Private Sub cmdHelpSupport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdHelpSupport.Click
         Dim Extra As String
-        Dim lpOperation As Integer
+        Dim lpHwnd As Integer
         Dim lpFile As String
-        Dim lpDirectory As String
+        Dim lpVerb As String
         Dim lpParameters As String
         ' The URL carries the product, the level name for thisPV, and thisPV itself inside the
         ' extra value.
         Extra = "?prod=TransImporter4&ver=" & pvLevelsAR(thisPV) & "&extra=39A" & thisPV & "203BE"
-        lpOperation = 0
-        lpDirectory = vbNullString
+        lpHwnd = 0
+        lpVerb = vbNullString
         lpFile = ("https://www.vendor.example/Support.php/" & Extra)
         lpParameters = vbNullString
-        retB = ShellExecute(lpOperation, lpDirectory, lpFile, lpParameters, AaaTeXEXEPath, 1)
+        retB = ShellExecute(lpHwnd, lpVerb, lpFile, lpParameters, AaaTeXEXEPath, 1)
     End Sub
 
     Private Sub cmdSysInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSysInfo.Click

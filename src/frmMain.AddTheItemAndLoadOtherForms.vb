@@ -114,14 +114,14 @@ Partial Friend Class frmMain
                 End If
             End If
 
-            Dim IClass = ""
-            GetIfThereEither(IClass, 10, False, FormSettings.cboCol, Nothing, False, False, "", 0, True, -4, "", "")
+            Dim ItemActiveStr = ""
+            GetIfThereEither(ItemActiveStr, 10, False, FormSettings.cboCol, Nothing, False, False, "", 0, True, -4, "", "")
 
             If UCase(Microsoft.VisualBasic.Left(pItemType, 1)) = "I" Then 'ItemInventory
                 pOutOrItemType = ENORItemRet.orirItemInventoryRet
                 bRetB = ItemInventoryAddSub(pItemStr, "", Desc, DescPurchase, pPrice,
                                             pAI, pAC, pAA, cItemType, pCost, tmpVendor, pBarCode,
-                                            pVendor, pUOMSet, IClass, pOutReason)
+                                            pVendor, pUOMSet, ItemActiveStr, pOutReason)
                 ' The exits below are the same in every branch. Result 2 (Cancel) leaves at once.
                 ' Result 7, result 0, or a missing Response or Detail marks the row to be skipped.
                 ' All of them bypass the status-code handling, the counter and the log below.
@@ -149,7 +149,7 @@ Partial Friend Class frmMain
                 bRetB = ItemInventoryAssemblyAddSub(pItemStr, ItemClassStr, Desc, pPrice,
                                                     pAI, pAC, pAA, cItemType, pCost,
                                                     True, True, False, Vendor, "", pUOMSet, pBarCode,
-                                                    IClass, DescPurchase, pOutReason)
+                                                    ItemActiveStr, DescPurchase, pOutReason)
                 If bRetB = False And CommonM.retB = 2 Then
                     GoTo RoutExit
                 End If
@@ -172,7 +172,7 @@ Partial Friend Class frmMain
                 pOutOrItemType = ENORItemRet.orirItemNonInventoryRet
                 bRetB = ItemNonInventoryAddSub(pItemStr, ItemClassStr, Desc, PriceStr, pAI,
                                                pAE, cItemType, pCost, tmpVendor, pBarCode,
-                                               pVendor, pUOMSet, IClass, DescPurchase, cClass,
+                                               pVendor, pUOMSet, ItemActiveStr, DescPurchase, cClass,
                                                pOutReason)
                 If bRetB = False And CommonM.retB = 2 Then
                     GoTo RoutExit
@@ -196,7 +196,7 @@ Partial Friend Class frmMain
                 pOutOrItemType = ENORItemRet.orirItemServiceRet
                 bRetB = ItemServiceAddSub(pItemStr, Desc, pPrice, pAI, pAE, ItemClassStr,
                                           cItemType, pCost, pVendor, pUOMSet, pBarCode,
-                                          IClass, DescPurchase, cClass, pOutReason)
+                                          ItemActiveStr, DescPurchase, cClass, pOutReason)
                 If bRetB = False And CommonM.retB = 2 Then
                     GoTo RoutExit
                 End If
@@ -219,7 +219,7 @@ Partial Friend Class frmMain
                 pOutOrItemType = ENORItemRet.orirItemOtherChargeRet
                 bRetB = ItemOtherChargeAddSub(pItemStr, ItemClassStr, Desc, pPrice, pAI, pAE, cItemType,
                                                pCost, "", pBarCode,
-                                               pVendor, "", IClass, pOutReason)
+                                               pVendor, "", ItemActiveStr, pOutReason)
                 If bRetB = False And CommonM.retB = 2 Then
                     GoTo RoutExit
                 End If
@@ -241,7 +241,7 @@ Partial Friend Class frmMain
             ElseIf UCase(Microsoft.VisualBasic.Left(pItemType, 1)) = "G" Then
                 pOutOrItemType = ENORItemRet.orirItemGroupRet
                 bRetB = ItemGroupAddSub(pItemStr, "", Desc, "", "", "", "", "", "", True, True, False,
-                                        "", "", pBarCode, IClass, pOutReason)
+                                        "", "", pBarCode, ItemActiveStr, pOutReason)
                 If bRetB = False And CommonM.retB = 2 Then
                     GoTo RoutExit
                 End If

@@ -51,30 +51,30 @@ Partial Friend Class frmMain
         Dim DesiredNameUC As String = ""
         Dim CollNameUC As String = ""
         Dim Cntr As Integer = 0
-        Dim MyNewRule As IItemSubtotalRet
+        Dim MySubtotalRet As IItemSubtotalRet
         cboItemSubtotal.Text = Trim(cboItemSubtotal.Text)
         ThisItemSubtotalCollectionNdx = -33
         ThisItemSubtotalListID = ""
         Cntr = 0
         If cboItemSubtotal.Text <> "" Then
             DesiredNameUC = UCase(cboItemSubtotal.Text)
-            For Each MyNewRule In ItemSubTotalCollection
+            For Each MySubtotalRet In ItemSubTotalCollection
                 Cntr = Cntr + 1
-                CollNameUC = MyNewRule.Name.GetValue
+                CollNameUC = MySubtotalRet.Name.GetValue
                 ' The match is case-insensitive, and the first matching entry wins.
                 If DesiredNameUC = CollNameUC.ToUpper() Then
                     ThisItemSubtotalCollectionNdx = Cntr
-                    ThisItemSubtotalListID = MyNewRule.ListID.GetValue
+                    ThisItemSubtotalListID = MySubtotalRet.ListID.GetValue
                     Exit For
                 End If
             Next
             ' On a cache miss QuickBooks is queried and the result appended, so the next lookup
             ' finds it locally. Its index is then the new Count.
             If ThisItemSubtotalCollectionNdx < 0 Then
-                If ItemSubTotalQuerySub(cboItemSubtotal.Text, ENActiveStatus.asAll, "", "", "", "", "", "", "", False, True, 100, Nothing, Nothing, MyNewRule, "") Then
-                    ItemSubTotalCollection.Add(MyNewRule)
+                If ItemSubTotalQuerySub(cboItemSubtotal.Text, ENActiveStatus.asAll, "", "", "", "", "", "", "", False, True, 100, Nothing, Nothing, MySubtotalRet, "") Then
+                    ItemSubTotalCollection.Add(MySubtotalRet)
                     ThisItemSubtotalCollectionNdx = ItemSubTotalCollection.Count()
-                    ThisItemSubtotalListID = MyNewRule.ListID.GetValue
+                    ThisItemSubtotalListID = MySubtotalRet.ListID.GetValue
                 Else
                     lblMsg.Text = "Sub-total item (" & cboItemSubtotal.Text & ") not found in QuickBooks"
                     MsgBox(lblMsg.Text)

@@ -65,8 +65,8 @@ Partial Friend Class frmMain
 
         If thisPV >= 3 Then
             If Not FormSettingsBase.chkBypassIAccntQuery.Checked Then 'Enter if you DON'T have this checked
-                Dim QuerySorted As Boolean = True
-                AllSet = AccountQuerySub("", "", "FullName,Name,Desc,AccountType,IsActive,ParentRef,ListID,EditSequence,AccountNumber,", QuerySorted, True, "", False, ENAccountType.atAccountsPayable, Nothing, pOutReason)
+                Dim AcctUseIncludes As Boolean = True
+                AllSet = AccountQuerySub("", "", "FullName,Name,Desc,AccountType,IsActive,ParentRef,ListID,EditSequence,AccountNumber,", AcctUseIncludes, True, "", False, ENAccountType.atAccountsPayable, Nothing, pOutReason)
                 If Not AllSet Then
                     ' AS needed. For v.3 this may be an additional inventory asset account
                 Else
@@ -143,9 +143,9 @@ J0:
         If Not chkBypassEmployeeQueryLogical Then
             Dim EmployeeActiveStatus As ENActiveStatus = ENActiveStatus.asAll
             Dim EmployeeQuerySorted As Boolean = True ' could use the default=true, but for code reading purposes
-            Dim EmployeeIncludeAR As List(Of IEmployeeRet) = Nothing
-            Dim EmployeeExcludeAR() As String = Nothing
-            If Not EmployeeQuerySub("", "", "", EmployeeActiveStatus, EmployeeIncludeAR, EmployeeExcludeAR, "", "", "", "", "0", True, 250, True, True, True, Nothing, pOutReason) Then
+            Dim EmployeeRetCol As List(Of IEmployeeRet) = Nothing
+            Dim EmployeeNamesOut() As String = Nothing
+            If Not EmployeeQuerySub("", "", "", EmployeeActiveStatus, EmployeeRetCol, EmployeeNamesOut, "", "", "", "", "0", True, 250, True, True, True, Nothing, pOutReason) Then
                 'as needed
             End If
         End If
@@ -336,10 +336,10 @@ J0:
                 Dim ActiveStatus As ENActiveStatus = ENActiveStatus.asAll
 
                 ItemDiscountQuerySub("", ActiveStatus, "", "", "", "", "", Nothing, "", False, ItemDiscountCollection, Nothing, Nothing, "")
-                Dim pTransactionType As String = ""
+                Dim SubTotalName As String = ""
 
                 ActiveStatus = ENActiveStatus.asAll
-                ItemSubTotalQuerySub(pTransactionType, ActiveStatus, "", "", "", "", "", "", "", False, True, 100, ItemSubTotalCollection, Nothing, Nothing, "")
+                ItemSubTotalQuerySub(SubTotalName, ActiveStatus, "", "", "", "", "", "", "", False, True, 100, ItemSubTotalCollection, Nothing, Nothing, "")
 
 
                 ItemSalesTaxQuerySub(ItemSalesTaxCollection)

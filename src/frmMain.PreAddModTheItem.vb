@@ -71,8 +71,8 @@ Partial Friend Class frmMain
                 End If
             End If
             CommonM.WhereAT = "PAMTI, after exists " & exists
-            Dim tPrice As String = ""
-            CommonHeadingsM.GetIfThereEither(tPrice, 10, True, aTransImporterM.FormSettings.cboCol, Nothing, False, False, "", 0, True, -4, "", "")
+            Dim tActiveStr As String = ""
+            CommonHeadingsM.GetIfThereEither(tActiveStr, 10, True, aTransImporterM.FormSettings.cboCol, Nothing, False, False, "", 0, True, -4, "", "")
             If aTransImporterM.FormSettings.chkItemModify.Checked Then
                 CommonM.WhereAT = "PAMTI, then true " & qbCommon.ThisItemNdx
                 If (qbCommon.ThisItemNdx > -1) Then
@@ -80,15 +80,15 @@ Partial Friend Class frmMain
                     ' Dispatches on the stored item type. Any other type sets a reason and leaves
                     ' retBool False, which leads to the failure dialog below.
                     If qbCommon.ItemXTypeAR(qbCommon.ThisItemNdx) = ENORItemRet.orirItemInventoryRet Then
-                        retBool = qbCommon.ItemInventoryModSub(exists_ListID, Exists_EditSeqence, "", "", "", "", "", "", "", "", "", tPrice, pOutReason)
+                        retBool = qbCommon.ItemInventoryModSub(exists_ListID, Exists_EditSeqence, "", "", "", "", "", "", "", "", "", tActiveStr, pOutReason)
                     ElseIf qbCommon.ItemXTypeAR(qbCommon.ThisItemNdx) = ENORItemRet.orirItemNonInventoryRet Then
-                        retBool = qbCommon.ItemNonInventoryModSub(exists_ListID, Exists_EditSeqence, tPrice, pOutReason)
+                        retBool = qbCommon.ItemNonInventoryModSub(exists_ListID, Exists_EditSeqence, tActiveStr, pOutReason)
                     ElseIf qbCommon.ItemXTypeAR(qbCommon.ThisItemNdx) = ENORItemRet.orirItemServiceRet Then
-                        retBool = qbCommon.ItemServiceModSub(exists_ListID, Exists_EditSeqence, "", tPrice, pOutReason)
+                        retBool = qbCommon.ItemServiceModSub(exists_ListID, Exists_EditSeqence, "", tActiveStr, pOutReason)
                     ElseIf qbCommon.ItemXTypeAR(qbCommon.ThisItemNdx) = ENORItemRet.orirItemOtherChargeRet Then
-                        retBool = qbCommon.ItemOtherChargeModSub(exists_ListID, Exists_EditSeqence, "", tPrice, "", pOutReason)
+                        retBool = qbCommon.ItemOtherChargeModSub(exists_ListID, Exists_EditSeqence, "", tActiveStr, "", pOutReason)
                     ElseIf qbCommon.ItemXTypeAR(qbCommon.ThisItemNdx) = ENORItemRet.orirItemInventoryAssemblyRet Then
-                        retBool = qbCommon.ItemInventoryAssemblyModSub(exists_ListID, Exists_EditSeqence, "", "", "", "", "", "", "", "", "", tPrice, pOutReason)
+                        retBool = qbCommon.ItemInventoryAssemblyModSub(exists_ListID, Exists_EditSeqence, "", "", "", "", "", "", "", "", "", tActiveStr, pOutReason)
                     Else
                         pOutReason = "Item Type unknown " & qbCommon.ItemXTypeAR(qbCommon.ThisItemNdx) & " " & qbCommon.ItemXTypeStrAR(qbCommon.ThisItemNdx)
                     End If

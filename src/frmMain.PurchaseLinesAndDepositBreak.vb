@@ -356,11 +356,11 @@ C2:
             ' Cleared status is set only when clearing is enabled and the cleared column is
             ' mapped. The values T, Y, X and 1 mark the transaction as cleared.
             If aTransImporterM.FormInternal.chkEnabledClearing.Checked And TheNdxAR(pgmFCleared) > -1 Then
-                Dim tempAnimal As Object = qbCommon.Response.Detail
+                Dim ClrRetObj As Object = qbCommon.Response.Detail
                 Dim ClrStr As String
                 GetFldIfThere(ClrStr, pgmFCleared, True, 0)
                 If ClrStr = "T" Or ClrStr = "Y" Or ClrStr = "X" Or ClrStr = "1" Then
-                    If Not qbCommon.DoClearedStatus(qbCommon.TxnID, tempAnimal, "", ENClearedStatus.csCleared) Then
+                    If Not qbCommon.DoClearedStatus(qbCommon.TxnID, ClrRetObj, "", ENClearedStatus.csCleared) Then
 
                     End If
                 End If

@@ -28,12 +28,12 @@ Partial Module qbCommon
 
         Dim CardNumber As String, CardNumberCLRText As String
 
-        Dim pay As String
+        Dim ExpYY As String
         Dim expyr9 As String
-        Dim ExpYr11 As String
-        Dim expmo9 As String
+        Dim ExpMMYY As String
+        Dim ExpErr As String
         Dim DateStri As String
-        Dim Expdatestr9 As String
+        Dim ExpMM As String
 
         Dim bContinue As Boolean
         Dim ErrFl As Boolean = False
@@ -50,12 +50,12 @@ Partial Module qbCommon
 
             ' The GetCCInfo result only decides whether DateStri is replaced; the name, address
             ' and postal code below are written either way.
-            bContinue = GetCCInfo(Expdatestr9, pay, expyr9, pCreditCard, pCreditCardName, pCreditCardAddr, pCreditCardPostal, pCreditCardDate, pCreditCardMM, pCreditCardYYYY, ExpYr11, expmo9)
+            bContinue = GetCCInfo(ExpMM, ExpYY, expyr9, pCreditCard, pCreditCardName, pCreditCardAddr, pCreditCardPostal, pCreditCardDate, pCreditCardMM, pCreditCardYYYY, ExpMMYY, ExpErr)
 
             If Not bContinue = True Then
                 iStep = iStep
             Else
-                DateStri = Expdatestr9 & CardNumberCLRText
+                DateStri = ExpMM & CardNumberCLRText
             End If
 
             Call QBSetVal(pCustomerAddModObj.CreditCardInfo.NameOnCard, pCreditCardName)
@@ -72,8 +72,8 @@ Partial Module qbCommon
                 End If
 
                 Call QBSetVal(pCustomerAddModObj.CreditCardInfo.CreditCardNumber, CardNumber)
-                If expmo9 = "" Then
-                    Call QBSetVal(pCustomerAddModObj.CreditCardInfo.ExpirationMonth, Expdatestr9)
+                If ExpErr = "" Then
+                    Call QBSetVal(pCustomerAddModObj.CreditCardInfo.ExpirationMonth, ExpMM)
                     Call QBSetVal(pCustomerAddModObj.CreditCardInfo.ExpirationYear, expyr9)
                 End If
             End If
