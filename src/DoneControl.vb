@@ -364,7 +364,7 @@ ExitFunc:
         Dim VFA() As String
         Dim VFMaxNdx As Integer
         Dim Z As Integer
-        Dim VFCRLF As String
+        Dim VFFldSep As String
         Dim AFld As String
 
 
@@ -391,7 +391,7 @@ ExitFunc:
             X = "Get Done Array Entry Continue " & StoreNdx
             fnDebug(X, 5, False, True, True, False, False, False, 2000000, 0, "")
 
-            VFCRLF = vbTab
+            VFFldSep = vbTab
 
             FileNameDoneNdx = 0
             If Not My.Computer.FileSystem.FileExists(FileNameDoneFFn) Then
@@ -425,7 +425,7 @@ ExitFunc:
                 For Z = 0 To J
                     LF = LFA(Z)
                     If LF = "" OrElse Left(LF, 1) = ";" Then Continue For
-                    VA = Split(LFA(Z), VFCRLF)
+                    VA = Split(LFA(Z), VFFldSep)
                     VFMaxNdx = UBound(VA)
 
                     CheckDoneBounds()
