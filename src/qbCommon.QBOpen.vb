@@ -88,7 +88,6 @@ OpenTryAgain:
             QBSessionManager.OpenConnection2("", cAppName, ENConnection)
 
             CommonM.fnDebug("QuickBooks Open Back from Open Connection2 " & cAppName & "," & CStr(ENConnection) & " File=" & QBCompFile, 5, False, True, True, False, False, False, 2000000, 0, "")
-            'issue 2640 15 Mar 2021
             With FormMain
                 CommonM.LabelUpdate(.lblMsg, "Opening QuickBooks", True, False, 5)
             End With
