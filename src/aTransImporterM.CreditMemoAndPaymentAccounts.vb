@@ -50,17 +50,14 @@ Partial Module aTransImporterM
             If pName = "" Then
                 Exit Function
             End If
-            Dim CMGetLines As Boolean = True
             Dim PopMsgYN As String = "" '"YES" 'use Yes to pop this up all of the time.
             Dim CMCollectionHANDLE As Microsoft.VisualBasic.Collection = Nothing
-            Dim CMLinkedColHANDLE As Microsoft.VisualBasic.Collection = Nothing
-            Dim CMOpened As Boolean = True
 
             ' The query is by TheName. The loop below keeps only memos whose customer matches
             ' pName without regard to case.
-            If qbCommon.CreditMemoQuerySub(TheName, "", "", "", "", CMGetLines, True, _
+            If qbCommon.CreditMemoQuerySub(TheName, "", "", "", "", True, True, _
                                             PopMsgYN, PopMsgYN, CMCollectionHANDLE, _
-                            CMLinkedColHANDLE, CMOpened, Nothing, "") = False Then
+                            Nothing, True, Nothing, "") = False Then
                 Msg = "There were not open Credit Memos to apply " & "Cust=" & TheName & _
                          ", Input Credit Amount=" & VB6.Format(pAmtDbl, "0.00") & ", row=" & CStr(Row) & vbCrLf & vbCrLf
                 DoErrorsNoReturnStdCancel(Msg, "WARNING", "YES to continue, NO to terminate, Cancel to cancel operation", vbYesNoCancel, 7, False, False, True, 1, False, Nothing)

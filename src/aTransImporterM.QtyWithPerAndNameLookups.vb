@@ -125,11 +125,6 @@ get_out:
                                    Optional ByRef pOutReason As String = "") As String
         Dim CFUnitsPer As String = UCase(FormSettings.cboCFItemUnitsPer.Text)
         Dim Qty As String = ""
-        Dim QtyColNo As Integer = -4
-        Dim QtyColEn As Integer = 4
-        Dim QtyUCase As Boolean = False
-        Dim QtyCBOCol As List(Of ComboBox) = Nothing
-        Dim QtyFlds() As String = Nothing
 
         pOutCFUnitsPerStr = ""
         ' This default differs from the -8888 that GetQtyWithPer sets. If it survives, the
@@ -139,7 +134,7 @@ get_out:
 
         'REM GET ANY qty field that exists, prefer true qty then qty 
 
-        GetIfThereEither(Qty, QtyColEn, QtyUCase, QtyCBOCol, QtyFlds, False, pOutItExists, "", pOffset, True, QtyColNo, "Qty in No3 If Blank", "")
+        GetIfThereEither(Qty, 4, False, Nothing, Nothing, False, pOutItExists, "", pOffset, True, -4, "Qty in No3 If Blank", "")
 
         ' Conversion runs only when both a quantity and an item are present. Otherwise the raw
         ' column value is returned.

@@ -204,10 +204,9 @@ ErrorRoutine:
                                 End If
                                 ' A QuickBooks modify request needs the current EditSequence,
                                 ' taken from the query just made.
-                                TxnIDInv = qbCommon.ReceivePaymentRet.TxnID.GetValue() : FxEditSeq = qbCommon.ReceivePaymentRet.EditSequence.GetValue() : Dim RPModListID As String = "" : Dim TotalAmountStr As String = Format(PayThisAmt, FormatAmt)
-                                Dim RPModAppliedTxnID As String = qbCommon.TxnIDAR(irow), RPModDoNow As Boolean = True, RPModClear As Boolean = True, RPModDoOnly As Boolean = False
-                                Dim RPModObj As IReceivePaymentMod = Nothing, RPModRet As IReceivePaymentRet = Nothing
-                                If Not ReceivePaymentModSub(TxnIDInv, FxEditSeq, RPModListID, TotalAmountStr, RPModAppliedTxnID, RPModDoNow, RPModClear, RPModDoOnly, RPModObj, RPModRet, pOutReason) Then
+                                TxnIDInv = qbCommon.ReceivePaymentRet.TxnID.GetValue() : FxEditSeq = qbCommon.ReceivePaymentRet.EditSequence.GetValue() : Dim TotalAmountStr As String = Format(PayThisAmt, FormatAmt)
+                                Dim RPModAppliedTxnID As String = qbCommon.TxnIDAR(irow)
+                                If Not ReceivePaymentModSub(TxnIDInv, FxEditSeq, "", TotalAmountStr, RPModAppliedTxnID, True, True, False, Nothing, Nothing, pOutReason) Then
                                     irow = irow
                                 Else
                                     RPGetInvoiceFromCustExtactAmt = True : FormMain.DoWriteLog(TheName, TheDate, PayThisAmt, TheRefNo, "ReceivePayment", "", qbCommon.Response.Detail, "Changed", "")

@@ -39,14 +39,8 @@ Partial Friend Class frmMain
         Dim ii As Short
         Dim TimeToDO As String
         Dim FromDynameFld, FromDynameVal As String, FromDynamePos As Integer = 99
-        Dim FromDynameUCase As Boolean = False, FromDynameCBOCol As List(Of ComboBox) = Nothing
-        Dim FromDynameFlds() As String = Nothing, FromDynameDoPgmF As Boolean = False
-        Dim FromDynameExists As Boolean = False, FromDynameSource As String = ""
-        Dim FromDynameOffset As Integer = 0, FromDynameColNo As Integer = -4
-        Dim FromDynameCanBeCell As Boolean = True
-        Dim FromDynameColData As String = "", FromDynameNotUsed As String = ""
-        GetIfThereEither(FromDynameFld, FromDynamePos, FromDynameUCase, FromDynameCBOCol, FromDynameFlds, FromDynameDoPgmF, FromDynameExists,
-            FromDynameSource, FromDynameOffset, FromDynameCanBeCell, FromDynameColNo, FromDynameColData, FromDynameNotUsed)
+        GetIfThereEither(FromDynameFld, FromDynamePos, False, Nothing, Nothing, False, False,
+            "", 0, True, -4, "", "")
         ' Without a source field there is nothing to compare, so no rule can match.
         If FromDynameFld = "" Then Return True
         retB = 7

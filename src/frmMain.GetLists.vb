@@ -65,8 +65,7 @@ Partial Friend Class frmMain
 
         If thisPV >= 3 Then
             If Not FormSettingsBase.chkBypassIAccntQuery.Checked Then 'Enter if you DON'T have this checked
-                Dim AcctUseIncludes As Boolean = True
-                AllSet = AccountQuerySub("", "", "FullName,Name,Desc,AccountType,IsActive,ParentRef,ListID,EditSequence,AccountNumber,", AcctUseIncludes, True, "", False, ENAccountType.atAccountsPayable, Nothing, pOutReason)
+                AllSet = AccountQuerySub("", "", "FullName,Name,Desc,AccountType,IsActive,ParentRef,ListID,EditSequence,AccountNumber,", True, True, "", False, ENAccountType.atAccountsPayable, Nothing, pOutReason)
                 If Not AllSet Then
                     ' AS needed. For v.3 this may be an additional inventory asset account
                 Else

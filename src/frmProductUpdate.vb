@@ -337,16 +337,9 @@ ExitLoop:
                 Msg = "Get Web Document is nothing trying to get TheProduct info from LorveTor's server"
                 pOutReason = Msg
                 Dim ErrMsg = "INFO" & vbTab & vbTab & Msg
-                Dim LocMsg = "YES to continue, NO to terminate"
-                Dim LocButtonsI = MsgBoxStyle.YesNo
-                Dim LocTermOn = 7S
-                Dim LocForce As Boolean = False
-                Dim LocUseMyBox As Boolean = False
-                Dim LocDoDontAsk As Boolean = True
-                Dim LocSetSkip As Boolean = False
-                DoErrorsNoReturn(Msg, ErrMsg, LocMsg, LocButtonsI,
-                                 LocTermOn, LocForce, LocUseMyBox, LocDoDontAsk,
-                                 LocSetSkip, Nothing)
+                DoErrorsNoReturn(Msg, ErrMsg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo,
+                                 MsgBoxResult.No, False, False, True,
+                                 False, Nothing)
                 GoTo ExitFun
             End If
             If WB.Document.DomDocument.Body Is Nothing Then

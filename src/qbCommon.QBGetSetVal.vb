@@ -55,20 +55,10 @@ Partial Module qbCommon
     Public Function QBSetValCBO(pObj As Object, ByRef pCBOEn As Short, Optional ByRef pAmtFormat As Boolean = False, Optional ByRef pBlanksOK As Boolean = False, Optional ByRef pCBOCOL As Object = Nothing) As Boolean 'Set the data either way
         Dim DatS As String = ""
         Dim CBONum As Integer = pCBOEn
-        Dim SvUCase As Boolean = False
         Dim resL As List(Of ComboBox) = CType(pCBOCOL, List(Of ComboBox))
-        Dim SvFlds() As String = Nothing
-        Dim SvDoPgmF As Boolean = False
-        Dim SvExists As Boolean = False
-        Dim SvSource As String = ""
-        Dim SvOffset As Integer = 0
-        Dim SvCanBeCell As Boolean = True
-        Dim SvColNo As Integer = -4
-        Dim SvColData As String = ""
-        Dim SvReason As String = ""
 
 
-        GetIfThereEither(DatS, CBONum, SvUCase, resL, SvFlds, SvDoPgmF, SvExists, SvSource, SvOffset, SvCanBeCell, SvColNo, SvColData, SvReason)
+        GetIfThereEither(DatS, CBONum, False, resL, Nothing, False, False, "", 0, True, -4, "", "")
 
         ' The combo number and list are handed back to the caller through the ByRef parameters.
         pCBOCOL = resL : pCBOEn = CBONum
