@@ -61,19 +61,19 @@ Partial Friend Class frmSettings
 
     Private Sub RepPaymentStatus()
         If lstOptLookupRep.GetItemChecked(19) = True Then
-            If aTransImporterM.RepSMNdx = 0 Then
+            If aTransImporterM.RepPaymentStatusNdx = 0 Then
                 If Not aTransImporterM.GetReplFile("PaymentStatus", aTransImporterM.RepPaymentStatusFndAR, aTransImporterM.RepPaymentStatusAR,
-                    aTransImporterM.RepSMNdx, , , , TabName) AndAlso retB <> 2 Then
+                    aTransImporterM.RepPaymentStatusNdx, , , , TabName) AndAlso retB <> 2 Then
                     MsgBox("Failed to load  payment status table")
                     Exit Sub
                 End If
             End If
         ElseIf lstOptLookupRep.GetItemChecked(19) = False Then
-            If aTransImporterM.RepSMNdx > 0 Then
-                aTransImporterM.RepSMNdx = 0
-                ReDim aTransImporterM.RepPaymentStatusFndAR(0 To aTransImporterM.RepSMNdx)
-                ReDim aTransImporterM.RepPaymentStatusAR(0 To aTransImporterM.RepSMNdx)
-                ReDim ar(0 To aTransImporterM.RepSMNdx)
+            If aTransImporterM.RepPaymentStatusNdx > 0 Then
+                aTransImporterM.RepPaymentStatusNdx = 0
+                ReDim aTransImporterM.RepPaymentStatusFndAR(0 To aTransImporterM.RepPaymentStatusNdx)
+                ReDim aTransImporterM.RepPaymentStatusAR(0 To aTransImporterM.RepPaymentStatusNdx)
+                ReDim ar(0 To aTransImporterM.RepPaymentStatusNdx)
             End If
         End If
     End Sub
