@@ -224,9 +224,9 @@ ERH:
             End If
             If Len(pPaidStatus) > 0 Then
                 If pPaidStatus = xcEnumVendorCreditPaidStatus.enPaidRoOnlyPaids Then
-                    If VendorCreditRet.IsPaid.getValue Then GoTo Skip 'only paids
+                    If Not VendorCreditRet.IsPaid.getValue Then GoTo Skip 'only paids
                 ElseIf pPaidStatus = xcEnumVendorCreditPaidStatus.enUnPaidStr Then
-                    If Not VendorCreditRet.IsPaid.getValue Then GoTo Skip 'only unpaids
+                    If VendorCreditRet.IsPaid.getValue Then GoTo Skip 'only unpaids
                 End If
             End If
             ' EditSequence and TxnID are shared fields. After the loop they hold the values of the

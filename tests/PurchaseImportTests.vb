@@ -125,6 +125,23 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub VendorCreditQueryForOnlyPaidOrOnlyUnpaidCreditsTakesThoseCredits()
+        Company("<VendorAddRq><VendorAdd><Name>Parts" & Id & "</Name></VendorAdd></VendorAddRq>",
+                "<VendorCreditAddRq><VendorCreditAdd><VendorRef><FullName>Parts" & Id & "</FullName></VendorRef><RefNumber>P" & Id & "</RefNumber><IsPaid>true</IsPaid></VendorCreditAdd></VendorCreditAddRq>",
+                "<VendorCreditAddRq><VendorCreditAdd><VendorRef><FullName>Parts" & Id & "</FullName></VendorRef><RefNumber>U" & Id & "</RefNumber><IsPaid>false</IsPaid></VendorCreditAdd></VendorCreditAddRq>")
+        Dim Taken As New List(Of String)
+        P.OnUi(Sub()
+                   For Each Status In {xcEnumVendorCreditPaidStatus.enPaidRoOnlyPaids, xcEnumVendorCreditPaidStatus.enUnPaidStr}
+                       qbCommon.TxnID = ""
+                       aTransImporterM.FormMain.VendorCreditQuerySub("Parts" & Id, "", "", "", False, "", Nothing, Nothing, Status)
+                       Taken.Add(qbCommon.TxnID)
+                   Next
+               End Sub)
+
+        Assert.Equal({"P" & Id, "U" & Id}.Select(Function(R) P.Txn("VendorCredit", R).Element("TxnID").Value), Taken)
+    End Sub
+
+    <Fact>
     Public Sub ChecksPayFromTheBankAccountAddedForThem()
         Assert.True(Import("Check", {"Name,Date,Ref #,Line Amt,,Memo,Trans Accnt,Accnt1,Item Name,Quantity,Cost",
                                      "Office" & Id & ",2024-01-22,K" & Id & ",42.50,,Printer paper,Bank" & Id & ",Supplies" & Id & ",,,",
