@@ -55,10 +55,11 @@ Partial Module qbCommon
             GoTo Bye
         End If
         lAmt = pAmt
-        ' pDC overrides the configured side and is upper-cased. Only a configured "C" flips the
-        ' amount's sign.
+        ' pDC overrides the configured side and is upper-cased. A configured "C" flips the
+        ' amount's sign; an override "C" makes it negative, so its credit line gets it positive.
         If pDC <> "" Then
             lAC = UCase(pDC)
+            If lAC = "C" Then lAmt = -Math.Abs(ValDecSymFun(lAmt, ""))
         ElseIf lDC <> "" Then
             lAC = lDC
             If lDC = "C" Then lAmt = -ValDecSymFun(lAmt, "")

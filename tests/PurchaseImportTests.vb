@@ -235,6 +235,19 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub JournalEntryCreditColumnWrittenNegativeIsStillAPositiveCredit()
+        ' "Credit" is the second amount column; with no second account it credits the row's account.
+        Assert.True(Import("Journal Entry", {"Date,Ref #,Accnt1,Line Amt,Memo,Credit",
+                                             "2024-01-31,J" & Id & ",Supplies" & Id & ",120.00,Paid from petty cash,",
+                                             "2024-01-31,J" & Id & ",Petty" & Id & ",,Paid from petty cash,-120.00"},
+                           Sub() aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsLineAmt2En).Text = "F",
+                           Sub() aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsLineAmt2En).Text = ""))
+
+        Dim Credit = P.Txn("JournalEntry", "J" & Id).Element("JournalCreditLine")
+        Assert.Equal({"Petty" & Id, "120.00"}, {Ref(Credit, "AccountRef"), Credit.Element("Amount").Value})
+    End Sub
+
+    <Fact>
     Public Sub TimeTrackingRecordsTheHoursOfTheNameAddedForIt()
         Company("<CustomerAddRq><CustomerAdd><Name>Cust" & Id & "</Name></CustomerAdd></CustomerAddRq>")
         Assert.True(Import("Time Tracking", {"Name,Date,Quantity,Item Name,Payroll Item,Billable,Desc,Price,Line Entity Name,Class",
