@@ -244,10 +244,11 @@ End If
             DoErrorsNoReturnCancel(Msg, "ERROR" & vbTab & Msg)
         Else
             QBSetVal(BillPaymentCheckAdd.BankAccountRef.FullName, CheckNumber, , , , , True, CurrencyPurchaseFormat)
-            ' An AP account passed in takes priority over column 56.
+            ' An AP account passed in takes priority over the header row's Accnt2 (column 50) with
+            ' Chks(13), or else over column 56 of the next row.
             FldStr = pAccntPayable
             If FldStr = "" Then
-                If .Chks(13).Checked = True Then GetIfThereEither(FldStr, 56, False, , HdrRowFlds) Else GetIfThereEither(FldStr, 56, False, , nxtFlds)
+                If .Chks(13).Checked = True Then GetIfThereEither(FldStr, 50, False, , HdrRowFlds) Else GetIfThereEither(FldStr, 56, False, , nxtFlds)
             End If
             QBSetVal(BillPaymentCheckAdd.APAccountRef.FullName, FldStr, , , , , True, CurrencyPurchaseFormat)
             BillPaymentCheckAddSub = True   ' Worked

@@ -117,7 +117,7 @@ Partial Module qbCommon
             Dim pAccntPayable2 = pAccntPayable
             If pAccntPayable2 = "" Then
                 If FormMain.Chks(13).Checked Then
-                    CommonHeadingsM.GetIfThereEither(pAccntPayable2, BankAcctCol, False, Nothing, HdrRowFlds, False, False, "", 0, True, -4, "", "")
+                    CommonHeadingsM.GetIfThereEither(pAccntPayable2, 50, False, Nothing, HdrRowFlds, False, False, "", 0, True, -4, "", "")
                 Else
                     CommonHeadingsM.GetIfThereEither(pAccntPayable2, BankAcctCol, False, Nothing, nxtFlds, False, False, "", 0, True, -4, "", "")
                 End If

@@ -206,6 +206,27 @@ Public Class PurchaseImportTests
     End Sub
 
     <Fact>
+    Public Sub BillPaymentCheckWithAccountsInTheHeaderRowTakesThePayablesAccountFromAccnt2()
+        Company("<AccountAddRq><AccountAdd><Name>Payables" & Id & "</Name><AccountType>AccountsPayable</AccountType></AccountAdd></AccountAddRq>")
+        Assert.True(Import("Bill", {BillHeader, "Parts" & Id & ",,,,Parts,,45.00,2024-02-02,B" & Id & ",,,,,,,,,,Supplies" & Id}))
+        ' The header row names the bank account (Trans Accnt, G) and the payables account (Accnt2, J).
+        Assert.True(Import("Bill Payment Check", {"Name,Date,Ref #,Line Amt,Paying#,Memo,Bank" & Id & ",Accnt1,Item Name,Payables" & Id,
+                                                  "Parts" & Id & ",2024-02-05,1" & Id & ",45.00,,by amount,,,,"},
+                           Sub()
+                               aTransImporterM.FormMain.optBPAutoApplyByAmt.Checked = True
+                               aTransImporterM.FormMain.Chks(13).Checked = True
+                               aTransImporterM.FormMain.cboCol(aTransImporterM.cboColsAccnt2En).Text = "J"
+                           End Sub,
+                           Sub()
+                               aTransImporterM.FormMain.Chks(13).Checked = False
+                               aTransImporterM.FormMain.optBPApplyByTrans.Checked = True
+                           End Sub))
+
+        Dim Payment = P.Txn("BillPaymentCheck", "1" & Id)
+        Assert.Equal({"Bank" & Id, "Payables" & Id}, {Ref(Payment, "BankAccountRef"), Ref(Payment, "APAccountRef")})
+    End Sub
+
+    <Fact>
     Public Sub CreditCardChargesGoOnTheCardAccount()
         Assert.True(Import("Credit Card Charge", {"Trans Accnt,Name,Date,,Line Entity Name,Memo,Item Name,Cost,Quantity,Desc,Accnt1,Line Amt,Billable,Class",
                                                   "Card" & Id & ",Office" & Id & ",2024-01-18,,,Office supplies,,,,Printer paper,Supplies" & Id & ",42.50,,",
