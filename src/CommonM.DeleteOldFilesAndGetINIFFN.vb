@@ -207,15 +207,14 @@ L8:
             Exit Function
         End If
         pCol.Remove(pIndex)
-        If pIndex = iCnt Then
-            L = pCol.Count
-        Else
-            L = pIndex
-        End If
         ' The third argument of Collection.Add is Before. When pIndex is below the old count,
-        ' inserting before pIndex puts the new item back in the same position. No key is passed,
-        ' so any key the old item had is lost.
-        pCol.Add(pObj, , L)
+        ' inserting before pIndex puts the new item back in the same position; the last item is
+        ' appended in its place. No key is passed, so any key the old item had is lost.
+        If pIndex = iCnt Then
+            pCol.Add(pObj)
+        Else
+            pCol.Add(pObj, , pIndex)
+        End If
         Return True
 L0:
         Ern = Err.Number

@@ -60,6 +60,20 @@ Public Class CacheTests
     End Function
 
     <Fact>
+    Public Sub ListCacheDeltaReplacesTheLastOrOnlyEntryInItsPlace()
+        ' The list cache's delta merges put a changed record in the place of its cached entry
+        ' (CollectionReplace), the last entry of a list and the only one of a list of one too.
+        P.OnUi(Sub()
+                   Dim Two As New Collection From {"First", "Last"}
+                   Assert.True(CommonM.CollectionReplace(Two, 2, "Last changed"))
+                   Assert.Equal({"First", "Last changed"}, Two.Cast(Of String))
+                   Dim One As New Collection From {"Only"}
+                   Assert.True(CommonM.CollectionReplace(One, 1, "Only changed"))
+                   Assert.Equal({"Only changed"}, One.Cast(Of String))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LoadingFromThePackageHoldsTheImportedInvoiceAndItsReimportIsSkipped()
         Assert.True(ImportInvoice())
         Assert.StartsWith("Apx Loaded count=", Click(Function(B) B.cmdCacheTransLoadFromQB))
