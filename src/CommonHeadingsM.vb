@@ -991,8 +991,8 @@ ErrorHandler:
                         sAR = Split(lMapVal, ",") : sarCnt = UBound(sAR)
                         If sarCnt = 1 AndAlso IsNumeric(sAR(0)) AndAlso IsNumeric(sAR(1)) Then
                             iColNo = CInt(Val(sAR(0))) : Dim iEn As Integer = CInt(Val(sAR(1)))
-                            Dim sTmp As String = Flds(1)
-                            If iColNo < Len(lflds(sTmp)) Then
+                            Dim sTmp As String = lflds(1)
+                            If iColNo <= Len(sTmp) Then
                                 pTo = Mid(sTmp, iColNo, iEn) : bRet = True : bHdrFld = True : Exit Try
                             Else
                                 GoTo outOfBounds
@@ -1141,8 +1141,8 @@ GoodEx:
                 If lMapVal.Contains(",") Then
                     sAR = Split(lMapVal, ",") : sarCnt = UBound(sAR)
                     If sarCnt = 1 AndAlso IsNumeric(sAR(0)) AndAlso IsNumeric(sAR(1)) Then
-                        iColNo = CInt(Val(sAR(0))) : Dim iEn As Integer = CInt(Val(sAR(1))) : Dim sTmp As String = Flds(1)
-                        If iColNo < Len(lflds(sTmp)) Then
+                        iColNo = CInt(Val(sAR(0))) : Dim iEn As Integer = CInt(Val(sAR(1))) : Dim sTmp As String = lflds(1)
+                        If iColNo <= Len(sTmp) Then
                             pTo = Mid(sTmp, iColNo, iEn) : bRet = True : bHdrFld = True : GoTo GoodEx
                         Else
                             GoTo outOfBounds
@@ -1282,8 +1282,8 @@ Optional ByRef pFlds() As String = Nothing, Optional ByRef pDoPgmF As Boolean = 
                         lTot = CommonM.ValDecSymFun(sAR(0), "") : iColNo = CInt(lTot)
                         Dim lTotEn As Integer
                         lTot = CommonM.ValDecSymFun(sAR(1), "") : lTotEn = CInt(lTot)
-                        Dim sFld As String = Flds(1)
-                        If iColNo < Len(lflds(sFld)) Then
+                        Dim sFld As String = lflds(1)
+                        If iColNo <= Len(sFld) Then
                             pTo = Mid(sFld, iColNo, lTotEn) : bRet = True : bHdrFld = True : GoTo GoodEx
                         Else
                             GoTo outOfBounds
@@ -1403,8 +1403,8 @@ Optional ByRef pFlds() As String = Nothing, Optional ByRef pDoPgmF As Boolean = 
                         Dim lTot As Decimal
                         lTot = CommonM.ValDecSymFun(sAR(0), "") : iColNo = CInt(lTot)
                         lTot = CommonM.ValDecSymFun(sAR(1), "") : Dim iLen As Integer = CInt(lTot)
-                        Dim sFld As String = Flds(1)
-                        If iColNo < Len(pFlds(sFld)) Then
+                        Dim sFld As String = pFlds(1)
+                        If iColNo <= Len(sFld) Then
                             Mid(sFld, iColNo, iLen) = pDat : bRet = True : bHdrFld = True : GoTo GoodEx
                         Else
                             GoTo outOfBounds

@@ -151,6 +151,25 @@ Public Class InputTests
     End Sub
 
     <Fact>
+    Public Sub ColumnMappedByStartAndLengthReadsThosePlacesOfAFixedWidthRow()
+        ' "start,length" reads characters of a line that holds no delimiter, the last one too.
+        Dim Fn As String = NewFile("fixed.txt")
+        File.WriteAllText(Fn, "Name      Item  T" & vbCrLf & "Acme      WidgetY" & vbCrLf)
+        P.OnUi(Sub()
+                   PlainSettings()
+                   aTransImporterM.FormSettings.cboDLM.Text = "[TAB]"
+                   Dim Row As String() = ReadRows(Fn)(0), Item As String = "", Flag As String = ""
+                   aTransImporterM.FormSettings.cboDLM.Text = ""
+                   aTransImporterM.FormMain.cboCol(1).Text = "11,6"
+                   aTransImporterM.FormMain.cboCol(3).Text = "17,1"
+                   CommonHeadingsM.GetIfThereEither(Item, 1, False, Nothing, Row)
+                   CommonHeadingsM.GetIfThereEither(Flag, 3, False, Nothing, Row)
+                   aTransImporterM.FormMain.ClearCBOCols()
+                   Assert.Equal({"Widget", "Y"}, {Item, Flag})
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WithNamedCellsADropDownNamingACellReadsThatCell()
         ' Option 41 (Using Named Cells in Column Dropdowns): B2 is the cell of the sheet read,
         ' not a heading.
