@@ -1405,7 +1405,7 @@ Optional ByRef pFlds() As String = Nothing, Optional ByRef pDoPgmF As Boolean = 
                         lTot = CommonM.ValDecSymFun(sAR(1), "") : Dim iLen As Integer = CInt(lTot)
                         Dim sFld As String = pFlds(1)
                         If iColNo <= Len(sFld) Then
-                            Mid(sFld, iColNo, iLen) = pDat : bRet = True : bHdrFld = True : GoTo GoodEx
+                            Mid(pFlds(1), iColNo, iLen) = LSet(pDat, iLen) : bRet = True : bHdrFld = True : GoTo GoodEx
                         Else
                             GoTo outOfBounds
                         End If

@@ -170,6 +170,18 @@ Public Class InputTests
     End Sub
 
     <Fact>
+    Public Sub ColumnMappedByStartAndLengthIsWrittenIntoThosePlacesOfTheRow()
+        ' As option 16 writes an item's stored full name back to the item column of the row.
+        P.OnUi(Sub()
+                   Dim Row As String() = {Nothing, "Acme      WidgetY"}
+                   aTransImporterM.FormMain.cboCol(1).Text = "11,6"
+                   Assert.True(CommonHeadingsM.PutIfThereEither("Bolt", 1, False, Nothing, Row))
+                   aTransImporterM.FormMain.cboCol(1).Text = ""
+                   Assert.Equal("Acme      Bolt  Y", Row(1))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WithNamedCellsADropDownNamingACellReadsThatCell()
         ' Option 41 (Using Named Cells in Column Dropdowns): B2 is the cell of the sheet read,
         ' not a heading.
