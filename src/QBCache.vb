@@ -40,10 +40,14 @@ Module QBCache
     Private ListDeletedRetListOf As List(Of IListDeletedRet) ' QB not open source and not bug free, See MsgListF.doc.ListDeletedRets
 
     ''' <summary>
-    ''' Holds the list-delete types sent with the deleted-list query. DoItemBuildIIF also reads this
-    ''' array.
+    ''' Holds the list-delete types sent with the deleted-list query.
     ''' </summary>
     Private DeletedTypeAR() As ENListDelType = {} ' enumerated value
+    ''' <summary>
+    ''' ListIDs of the items the last item delta run found deleted. DoItemBuildIIF skips cached
+    ''' items with these ListIDs.
+    ''' </summary>
+    Private DeletedTxnsAR() As String = {}
     Public DeltaStatAR() As String
     Public delPtr As Integer
     Public ThisCacheItemNdx As Integer
@@ -387,7 +391,7 @@ Err_Renamed:
             If ItemXNameAR(ItemXNdx) = "" Then ItemXNameAR(ItemXNdx) = ItemXFNAR(ItemXNdx)
             If ItemXFNAR(ItemXNdx) = "" Then ItemXFNAR(ItemXNdx) = ItemXNameAR(ItemXNdx)
             GetIfThere(Hidden, sNdxAR, fListID, Flds)
-            DeletedNdx = Array.IndexOf(DeletedTypeAR, Hidden)
+            DeletedNdx = Array.IndexOf(DeletedTxnsAR, Hidden)
             If DeletedNdx > -1 Then GoTo Add2xCol_Const
             ItemXListIDAR(ItemXNdx) = Hidden
             GetIfThere(ItemXPriceAR(ItemXNdx), sNdxAR, fPRICE, Flds)
@@ -1120,7 +1124,6 @@ Err_Renamed:
                 CacheTimeDone = CDate(TmpIn2)
             End If
 
-            Dim DeletedTxnsAR() As String
             fnDebug("Cache Add Delta Items doing deleted list " &
                     aTransImporterM.FormSettingsBase.dtpCacheLastQDate.Value & " " &
                     aTransImporterM.FormSettingsBase.dtpCacheLastQTime.Value)
