@@ -21,6 +21,7 @@ Partial Module qbCommon
         ' present.
         UOMNameDict = New Dictionary(Of String, String()) ' clear dictionary NOTES names may contain comma, so can't stringbuilder
         UOMAbvDict = New Dictionary(Of String, String())
+        UOMConversionDict = New Dictionary(Of String, Decimal)
 
         UnitOfMeasureQuery = RequestMsgSetQ.AppendUnitOfMeasureSetQueryRq
         If pListID <> "" Then
@@ -93,7 +94,8 @@ Partial Module qbCommon
                 If I = 0 Then
                     UOMSetNamesMaxCnt = UnitOfMeasureSetRetList.Count
                     ReDim UOMConversionRatioAR(UOMSetNamesMaxCnt - 1, UOMSetNameAR.Length - 1)
-                    ReDim UOMPerSetNdxAR(UOMSetNamesMaxCnt - 1)
+                    ReDim UOMPerSetNdxAR(UOMSetNamesMaxCnt - 1), UOMSetNamesUniqueAR(UOMSetNamesMaxCnt - 1)
+                    UOMSetNameUniqueNdx = 0
                     ReDim UOMNamePerSetAR(UOMSetNamesMaxCnt - 1, 20), UOMAbvPerSetAR(UOMSetNamesMaxCnt - 1, 20)
                 End If
                 ' Slot 0 holds the base unit and slots 1 to RowCnt hold the related units. For
@@ -211,8 +213,8 @@ Partial Module qbCommon
                         End If
                         UOMConversionRatioAR(I, UOMNdx) = ValDecSymFun(TCnvRto, "")
                         ' The key is SET:UNIT in upper case; "Weight" and "Pound" give
-                        ' "WEIGHT:POUND". This dictionary is not recreated in this function. A
-                        ' repeated key throws and ends in the error handler.
+                        ' "WEIGHT:POUND". This dictionary is recreated on every call. A repeated
+                        ' key throws and ends in the error handler.
                         UOMConversionDict.Add(Tname.ToUpper & ":" & T.ToUpper, Convert.ToDecimal(TCnvRto))
                         ' Adds 20 columns when the next column would fall past the end. With
                         ' columns 0 to 20 and a count of 20, column 21 is needed, so the bound

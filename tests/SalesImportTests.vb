@@ -398,6 +398,20 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub UnitSetsReadForIIFHoldTheRatiosOfTheirRelatedUnits()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Weight" & Id & "</Name><UnitOfMeasureType>Weight</UnitOfMeasureType><BaseUnit><Name>Pound</Name><Abbreviation>lb</Abbreviation></BaseUnit>" &
+                       "<RelatedUnit><Name>Ton</Name><Abbreviation>t</Abbreviation><ConversionRatio>2000</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(0).StatusCode)
+                   Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
+               End Sub)
+
+        Assert.Equal(2000D, qbCommon.UOMConversionDict("WEIGHT" & Id.ToUpper & ":TON"))
+    End Sub
+
+    <Fact>
     Public Sub GroupExpandedOnAnInvoiceSharesTheRowsPriceAmongItsMembers()
         P.OnUi(Sub()
                    qbCommon.QBOpen()
