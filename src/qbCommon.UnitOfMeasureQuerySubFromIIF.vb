@@ -87,7 +87,7 @@ Partial Module qbCommon
             For I = 0 To UnitOfMeasureSetRetList.Count - 1
                 UnitOfMeasureQuerySubFromIIF = True
                 UnitOfMeasureSetRet = UnitOfMeasureSetRetList.GetAt(I)
-                RowCnt = UnitOfMeasureSetRet.RelatedUnitList.Count
+                RowCnt = If(UnitOfMeasureSetRet.RelatedUnitList Is Nothing, 0, UnitOfMeasureSetRet.RelatedUnitList.Count)
                 ' ReDim without Preserve clears the per-set arrays on the first set. Their row
                 ' count comes from this response's count. The conversion array's second dimension
                 ' comes from UOMSetNameAR's length at this moment.

@@ -412,6 +412,21 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub UnitSetsReadForIIFGoOnPastASetWithOnlyItsBaseUnit()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Area" & Id & "</Name><UnitOfMeasureType>Area</UnitOfMeasureType><BaseUnit><Name>Acre</Name><Abbreviation>ac</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Volume" & Id & "</Name><UnitOfMeasureType>Volume</UnitOfMeasureType><BaseUnit><Name>Pint</Name><Abbreviation>pt</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
+                   Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
+               End Sub)
+
+        ' The set read after the first is loaded too.
+        Assert.Equal("Pint", qbCommon.UOMNameDict("VOLUME" & Id.ToUpper)(0))
+    End Sub
+
+    <Fact>
     Public Sub GroupExpandedOnAnInvoiceSharesTheRowsPriceAmongItsMembers()
         P.OnUi(Sub()
                    qbCommon.QBOpen()
