@@ -90,7 +90,7 @@ Partial Module qbCommon
                 RowCnt = If(UnitOfMeasureSetRet.RelatedUnitList Is Nothing, 0, UnitOfMeasureSetRet.RelatedUnitList.Count)
                 ' ReDim without Preserve clears the per-set arrays on the first set. Their row
                 ' count comes from this response's count. The conversion array's second dimension
-                ' comes from UOMSetNameAR's length at this moment.
+                ' comes from UOMSetNameAR's length at this moment and grows with it below.
                 If I = 0 Then
                     UOMSetNamesMaxCnt = UnitOfMeasureSetRetList.Count
                     ReDim UOMConversionRatioAR(UOMSetNamesMaxCnt - 1, UOMSetNameAR.Length - 1)
@@ -208,6 +208,10 @@ Partial Module qbCommon
                         End If
                         UOMRelNameAR(UOMNdx) = T
                         UOMRelAbvAR(UOMNdx) = Tabv
+                        ' The row dimension follows UOMSetNameAR as CheckUOMBounds grows it.
+                        If UOMNdx >= UOMConversionRatioAR.GetLength(1) Then
+                            ReDim Preserve UOMConversionRatioAR(UOMSetNamesMaxCnt - 1, UBound(UOMSetNameAR))
+                        End If
                         If Not UOMConversionRatioAR(I, UOMNdx) = 0 Then
                             n = n
                         End If

@@ -412,6 +412,21 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub UnitSetsReadForIIFTakeMoreUnitsThanTheTablesStartWith()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Pack" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
+                       String.Concat(Enumerable.Range(2, 30).Select(Function(N) "<RelatedUnit><Name>Pack of " & N & "</Name><Abbreviation>p" & N & "</Abbreviation><ConversionRatio>" & N & "</ConversionRatio></RelatedUnit>")) &
+                       "</UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(0).StatusCode)
+                   Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
+               End Sub)
+
+        Assert.Equal(31D, qbCommon.UOMConversionDict("PACK" & Id.ToUpper & ":PACK OF 31"))
+    End Sub
+
+    <Fact>
     Public Sub UnitSetsReadForIIFGoOnPastASetWithOnlyItsBaseUnit()
         P.OnUi(Sub()
                    qbCommon.QBOpen()
