@@ -48,6 +48,7 @@ Partial Module qbCommon
             CheckUOMBounds(True)
             CommonM.WhereAT = "UOM eelse add name if there "
             QBAddVal(UnitOfMeasureQuery.ORListQuery.FullNameList, pName, False)
+            UnitOfMeasureQuery.ORListQuery.ListFilter.ActiveStatus.SetValue(pActive)
             UOMNdx = 0
         End If
 

@@ -26,15 +26,15 @@ Partial Module qbCommon
         UnitOfMeasureQuery = RequestMsgSetQ.AppendUnitOfMeasureSetQueryRq
         If pListID <> "" Then
             '2.8.5  Renamed ListList to ORListQuery
-            UnitOfMeasureQuery.ORListQuery.ListFilter.ActiveStatus.SetValue(pActive)
+            UnitOfMeasureQuery.ORListQuery.ListIDList.Add(pListID)
         ElseIf pName <> "" Then
-            UnitOfMeasureQuery.ORListQuery.ListFilter.ActiveStatus.SetValue(pActive)
+            UnitOfMeasureQuery.ORListQuery.FullNameList.Add(pName)
         Else
             ' Only the unfiltered query clears the collections and calls CheckUOMBounds with True.
             CollectionClear(UnitOfMeasureSetCollection, "")
             CollectionClear(UnitOfMeasureCollection, "")
             CheckUOMBounds(True, 20, 10, -4, False)
-            QBAddVal(UnitOfMeasureQuery.ORListQuery.FullNameList, pName, False)
+            UnitOfMeasureQuery.ORListQuery.ListFilter.ActiveStatus.SetValue(pActive)
         End If
         ResponseMsgSetQ = QBSessionManager.DoRequests(RequestMsgSetQ)
         rsList = ResponseMsgSetQ.ResponseList

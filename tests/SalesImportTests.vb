@@ -442,6 +442,24 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub UnitSetsReadByNameReadThatSetAndReadUnfilteredTakeInactiveSetsToo()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Time" & Id & "</Name><IsActive>false</IsActive><UnitOfMeasureType>Time</UnitOfMeasureType><BaseUnit><Name>Hour</Name><Abbreviation>hr</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Day" & Id & "</Name><UnitOfMeasureType>Time</UnitOfMeasureType><BaseUnit><Name>Day</Name><Abbreviation>d</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
+                   Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF("Time" & Id))
+                   Assert.Equal({"TIME" & Id.ToUpper}, qbCommon.UOMNameDict.Keys)
+                   ' Unfiltered, with all sets asked for as the program's start asks.
+                   Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
+                   Assert.Contains("TIME" & Id.ToUpper, qbCommon.UOMNameDict.Keys)
+                   Assert.True(qbCommon.UnitOfMeasureQuerySub("", "", Interop.QBFC16.ENActiveStatus.asAll))
+                   Assert.Contains("Time" & Id, qbCommon.UOMSetNameAR)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GroupExpandedOnAnInvoiceSharesTheRowsPriceAmongItsMembers()
         P.OnUi(Sub()
                    qbCommon.QBOpen()
