@@ -171,7 +171,7 @@ Partial Module qbCommon
             ' made.
             DoEvents()
             If bStop Then
-                bStopIgnore = False : retB = 2
+                bStop = False : retB = 2
                 FormMain.lblMsg.Text = "User Cancelled (IQS002245)"
                 GoTo ExitSub
             End If
@@ -230,7 +230,7 @@ Partial Module qbCommon
                 CheckItemXBounds(False, 2000, 1000, -33)
                 DoEvents()
                 If bStop Then
-                    bStopIgnore = False : retB = 2
+                    bStop = False : retB = 2
                     FormMain.lblMsg.Text = "User Cancelled (IQS002319)"
                     GoTo ExitSub
                 End If

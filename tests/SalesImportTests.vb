@@ -190,6 +190,20 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub ItemLookupStoppedAsItIsSentLeavesTheNextLookupToRun()
+        P.OnUi(Sub()
+                   qbCommon.QBOpen()
+                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                       "<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq></QBXMLMsgsRq></QBXML>")
+                   Assert.Equal(0, Rs.ResponseList.GetAt(0).StatusCode)
+                   ' Stop is clicked (and confirmed) while the lookup yields to the form before sending.
+                   aTransImporterM.FormMain.BeginInvoke(Sub() aTransImporterM.FormMain.cmdStop.PerformClick())
+                   Assert.False(qbCommon.ItemQuerySub("Fit" & Id))
+                   Assert.True(qbCommon.ItemQuerySub("Fit" & Id))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AddingItemsWithoutAnIncomeAccountIsRefusedBeforeAnythingPosts()
         Dim Income As String = Nothing
         Assert.False(Import("Invoice", {InvoiceHeader,
