@@ -122,7 +122,8 @@ Module FTPCommonSFTP
                                  Optional ByVal pURL As String = "", Optional ByRef pOutReason As String = "") As Boolean
 
         sFTPGetFiles = DoSFTP($"LIST",
-                              pURL:=pURL,
+                              pURL:=If(pURL = "", aTransImporterM.FormFTPSettings.txtFTPURL.Text, pURL),
+                              pUser:=aTransImporterM.FormFTPSettings.txtFTPUser.Text, pPW:=Trim(aTransImporterM.FormFTPSettings.txtFTPPw.Text),
                               pRemoteFFn:=pRemotePath,
                               pOutListLO:=pOutLines,
                               pOutLenLO:=pOutLenLO,
@@ -132,7 +133,7 @@ Module FTPCommonSFTP
     Public Function sFTPDelete(ByVal pName As String, Optional ByRef pOutReason As String = "") As Boolean
         Dim I As Integer
 
-        sFTPDelete = DoSFTP("DELETE", pRemoteFFn:=pName, pReportErr:=True, pOutReason:=pOutReason)
+        sFTPDelete = DoSFTP("DELETE", aTransImporterM.FormFTPSettings.txtFTPURL.Text, aTransImporterM.FormFTPSettings.txtFTPUser.Text, Trim(aTransImporterM.FormFTPSettings.txtFTPPw.Text), pRemoteFFn:=pName, pReportErr:=True, pOutReason:=pOutReason)
         Dim sTxt As String = "s FTP Delete exit " & sFTPDelete & " " & pOutReason & " file=" & pName
         fnDebug(sTxt, 5, False, True, True, False, False, False, 2000000, 0, "")
         Exit Function
@@ -140,7 +141,7 @@ Module FTPCommonSFTP
 
     Public Function sFTPRename(ByVal pName As String, ByVal pNewName As String, ByVal pOverWrite As Boolean, Optional ByRef pOutReason As String = "") As Boolean
 
-        sFTPRename = DoSFTP("RENAME", pRemoteFFn:=pName, pNewFFn:=pNewName, pReportErr:=True, pOutReason:=pOutReason)
+        sFTPRename = DoSFTP("RENAME", aTransImporterM.FormFTPSettings.txtFTPURL.Text, aTransImporterM.FormFTPSettings.txtFTPUser.Text, Trim(aTransImporterM.FormFTPSettings.txtFTPPw.Text), pRemoteFFn:=pName, pNewFFn:=pNewName, pReportErr:=True, pOutReason:=pOutReason)
 
     End Function
 
@@ -148,7 +149,7 @@ Module FTPCommonSFTP
 
         Dim sTxt As String = ""
         pOutListLO = Nothing
-        If DoSFTP("LIST",
+        If DoSFTP("LIST", aTransImporterM.FormFTPSettings.txtFTPURL.Text, aTransImporterM.FormFTPSettings.txtFTPUser.Text, Trim(aTransImporterM.FormFTPSettings.txtFTPPw.Text),
                   pRemoteFFn:=pRemotePath,
                   pOutListLO:=pOutListLO, pOutLenLO:=pOutLenLO, pDirectoriesOK:=True, pOutReason:=pOutReason) = False Then
 

@@ -81,6 +81,22 @@ Public Class FtpTests
     End Sub
 
     <Fact>
+    Public Sub SftpListRenameAndDeleteHelpersWorkOnTheServerOfTheSettings()
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing, Files As New List(Of String), Dirs As List(Of String) = Nothing
+                   SettingsFor(SftpUrl, SrvDir & "sftp/in", SrvDir & "sftp/in/", Name)
+
+                   Assert.True(FTPCommonSFTP.sFTPGetFiles(SrvDir & "sftp/in", Files, pOutReason:=Reason), Reason)
+                   Assert.Contains(Name, Files)
+                   Assert.True(FTPCommonSFTP.sFTPGetDirectories(SrvDir & "sftp", pOutListLO:=Dirs, pOutReason:=Reason), Reason)
+                   Assert.Contains("done", Dirs)
+                   Assert.True(FTPCommonSFTP.sFTPRename(SrvDir & "sftp/in/" & Name, SrvDir & "sftp/in/" & Name & ".old", False, Reason), Reason)
+                   Assert.True(FTPCommonSFTP.sFTPDelete(SrvDir & "sftp/in/" & Name & ".old", Reason), Reason)
+                   Assert.False(File.Exists(SrvDir & "sftp/in/" & Name & ".old") OrElse File.Exists(SrvDir & "sftp/in/" & Name))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FtpWrongPasswordIsReportedAndNothingDownloaded()
         P.OnUi(Sub()
                    Dim Name As String = Nothing, Reason As String = Nothing
