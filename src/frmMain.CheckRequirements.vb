@@ -201,7 +201,7 @@ Partial Friend Class frmMain
             sMoveFolder = frm.txtDispMoveToFolder.Text
             ' Text with no backslash splits into a single element. It is then taken as a folder
             ' name under DataPath, so "Done" becomes DataPath & "Done". Any text with a backslash
-            ' is used as typed.
+            ' is used as typed. The token %qbn% then becomes the company name.
             CommonM.sAR3 = Split(frm.txtDispMoveToFolder.Text, "\")
             CommonM.sar3Cnt = CShort(UBound(CommonM.sAR3))
             If CommonM.sar3Cnt < 0 Then
@@ -210,6 +210,7 @@ Partial Friend Class frmMain
             Else
                 sMoveFolder = frm.txtDispMoveToFolder.Text
             End If
+            sMoveFolder = Replace(sMoveFolder, "%qbn%", QBCompanyName)
             ' The folder must exist only when the move disposition is chosen. Other dispositions
             ' ignore the folder text.
             If frm.optDispMoveFile.Checked Then

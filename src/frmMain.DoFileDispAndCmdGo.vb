@@ -111,7 +111,8 @@ Partial Friend Class frmMain
             sar2 = Split(FormMain.txtDispMoveToFolder.Text, "\")
             sar2Cnt = UBound(sar2)
             ' A bare folder name with no backslash, e.g. Done, is placed under OSCommon.DataPath.
-            ' Anything containing a backslash is used as typed.
+            ' Anything containing a backslash is used as typed. The token %qbn% then becomes the
+            ' company name, as the folder monitoring check reads it.
             Select Case sar2Cnt
                 Case Is < 0
                     fcntr = fcntr
@@ -120,6 +121,7 @@ Partial Friend Class frmMain
                 Case Else
                     fNameToMoveTo = FormMain.txtDispMoveToFolder.Text
             End Select
+            fNameToMoveTo = Replace(fNameToMoveTo, "%qbn%", QBCompanyName)
             'for the file name w/o the file ext - need to pull this off the raw file
             'as well as the chance that it ISNT obvious like this file but is a pth\file.dat
             ' my test is diff for this

@@ -223,15 +223,16 @@ DoneExit:
             pOutReason = Me.lblMsg.Text
         End If
 
-        ' A folder name without a backslash is taken as relative to ProdPath: "Done" becomes
-        ' ProdPath & "Done\". The token %qbn% is then replaced with the company name.
+        ' A folder name without a backslash is taken as relative to DataPath, as the file
+        ' disposition moves it: "Done" becomes DataPath & "Done\". The token %qbn% is then
+        ' replaced with the company name.
         If scr = "" Then
             L = L
         Else
             sAR = Split(scr, "\")
             sarCnt = UBound(sAR)
             If sarCnt = 0 Then
-                scr = ProdPath & scr
+                scr = OSCommon.DataPath & scr
                 scr = SlashAdd(scr, "\")
             End If
             scr = Replace(scr, "%qbn%", QBCompanyName)
@@ -303,11 +304,11 @@ DoneExit:
                 chkFolderMonitoringActive.Checked = False
                 GoTo DoneExit
             Else
-                If FormMain.txtDispMoveToFolder.Text <> "" Then
-                    ' The move-to folder must already exist. Otherwise monitoring is reported as
-                    ' invalid and the menu state is left unchanged.
-                    If Not SysFileObj.FolderExists(FormMain.txtDispMoveToFolder.Text) Then
-                        lblMsg.Text = "Move to folder is invalid " & FormMain.txtDispMoveToFolder.Text
+                If scr <> "" Then
+                    ' The move-to folder, as resolved above, must already exist. Otherwise
+                    ' monitoring is reported as invalid and the menu state is left unchanged.
+                    If Not SysFileObj.FolderExists(scr) Then
+                        lblMsg.Text = "Move to folder is invalid " & scr
                         DoErrorsNoReturn(lblMsg.Text, "INFO" & vbTab & lblMsg.Text,
                                        "YES to continue, NO to terminate",
                                        vbYesNo, 7, True, False, True, False, Nothing)

@@ -424,7 +424,11 @@ DispDone:
         Dim Cancel As Boolean = eventArgs.Cancel
         txtDispMoveToFolder.Text = Trim(txtDispMoveToFolder.Text)
         Dim vTemp As String = Trim(txtDispMoveToFolder.Text)
-        If optDispRenameFileDont.Checked = False AndAlso Not My.Computer.FileSystem.DirectoryExists(txtDispMoveToFolder.Text) Then
+        ' A bare folder name is taken under DataPath and %qbn% becomes the company name, as the
+        ' file disposition reads the folder.
+        If vTemp <> "" AndAlso InStr(vTemp, "\") = 0 Then vTemp = OSCommon.DataPath & vTemp
+        vTemp = Replace(vTemp, "%qbn%", QBCompanyName)
+        If optDispRenameFileDont.Checked = False AndAlso Not My.Computer.FileSystem.DirectoryExists(vTemp) Then
             If optDispMoveFile.Checked Then eventArgs.Cancel = True
             lblMsg.Text = "Move to folder is invalid " & txtDispMoveToFolder.Text
             MsgBox(lblMsg.Text)

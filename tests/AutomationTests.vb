@@ -162,10 +162,11 @@ Public Class AutomationTests
 
     ''' <summary>
     ''' Starts monitoring from the File menu with a file of each of pWaiting already in the folder,
-    ''' then writes the file of pNew (if any) into it, and waits for all their invoices.
+    ''' then writes the file of pNew (if any) into it, and waits for all their invoices. Each file is
+    ''' renamed .DONE, or moved to the folder pMoveTo (if given).
     ''' </summary>
-    Private Function Monitored(pSecs As String, pWaiting As String(), Optional pNew As String = Nothing) As Boolean
-        Dim Seen As Boolean = False, WasNotConsolidated As Boolean
+    Private Function Monitored(pSecs As String, pWaiting As String(), Optional pNew As String = Nothing, Optional pMoveTo As String = Nothing) As Boolean
+        Dim Seen As Boolean = False, WasNotConsolidated As Boolean, WasMoveTo As String = Nothing
         For Each Ref As String In pWaiting
             WriteInvoice(Path.Combine(InFolder, "mon" & Ref & ".csv"), Ref)
         Next
@@ -173,6 +174,8 @@ Public Class AutomationTests
                    InvoiceSettings("mon*.csv")
                    With aTransImporterM.FormMain
                        .txtFolderMonitoringSecs.Text = pSecs
+                       WasMoveTo = .txtDispMoveToFolder.Text
+                       If pMoveTo IsNot Nothing Then .optDispMoveFile.Checked = True : .txtDispMoveToFolder.Text = pMoveTo
                        WasNotConsolidated = .chkConsolidatedInputNO.Checked : .chkConsolidatedInputNO.Checked = False
                        .mnuFolderMonitorStart_Click(Nothing, Nothing)
                    End With
@@ -188,6 +191,7 @@ Public Class AutomationTests
             P.OnUi(Sub()
                        aTransImporterM.FormMain.mnuFolderMonitorStop_Click(Nothing, Nothing)
                        aTransImporterM.FormMain.chkConsolidatedInputNO.Checked = WasNotConsolidated
+                       aTransImporterM.FormMain.txtDispMoveToFolder.Text = WasMoveTo
                    End Sub)
         End Try
         Return Seen
@@ -203,6 +207,32 @@ Public Class AutomationTests
     <Fact>
     Public Sub InstantFolderMonitoringImportsAFileThatAppears()
         Assert.True(Monitored("0", {}, "W" & Id))
+    End Sub
+
+    ''' <summary>A move-to folder given by a bare name is under the input folder, %qbn% standing for the company's name.</summary>
+    <Fact>
+    Public Sub FolderMonitoringMovesEachFileToAFolderNamedUnderTheInputFolder()
+        Dim Done As String = Path.Combine(InFolder, "done" & qbCommon.QBCompanyName & Id)
+        Directory.CreateDirectory(Done)
+        Assert.True(Monitored("10", {"M" & Id}, pMoveTo:="done%qbn%" & Id))
+        Assert.DoesNotMatch("Move to folder is invalid .*" & Id, P.ErrLog())
+        Assert.True(File.Exists(Path.Combine(Done, "monM" & Id & ".csv")))
+    End Sub
+
+    <Fact>
+    Public Sub MoveToFolderNamedUnderTheInputFolderIsAcceptedWhenTyped()
+        Directory.CreateDirectory(Path.Combine(InFolder, "done" & qbCommon.QBCompanyName & Id))
+        P.OnUi(Sub()
+                   InvoiceSettings("*.csv")
+                   Dim Leaving As New ComponentModel.CancelEventArgs
+                   With aTransImporterM.FormMain
+                       Dim WasMoveTo As String = .txtDispMoveToFolder.Text
+                       .optDispMoveFile.Checked = True : .txtDispMoveToFolder.Text = "done%qbn%" & Id
+                       GetType(frmMain).GetMethod("txtDispMoveToFolder_Validating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormMain, {Nothing, Leaving})
+                       .txtDispMoveToFolder.Text = WasMoveTo : .optDispRenameFileDone.Checked = True
+                   End With
+                   Assert.False(Leaving.Cancel)
+               End Sub)
     End Sub
 
     ''' <summary>Customers, items and vendors added in the package since the start.</summary>
