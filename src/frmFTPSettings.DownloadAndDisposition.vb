@@ -224,12 +224,11 @@ Partial Public Class frmFTPSettings
                             End If
                         ElseIf optFTPDispMoveToFolder.Checked AndAlso Trim(txtDispMoveFileFolder.Text <> Nothing) Then
                             'rename (move) file to a new directory
-                            zDT = Replace(txtDispMoveFileFolder.Text & zDest, "//", "/")
+                            zDT = Replace(SlashAdd(txtDispMoveFileFolder.Text, "/") & Mid(zDest, InStrRev(zDest, "/") + 1), "//", "/")
                             zS = zS
-                            ' The slash is removed only after the target is built, so the source
-                            ' becomes relative while the target keeps the full path. Folder
-                            ' "/done/" with "/in/a.csv" gives source "in/a.csv" and target
-                            ' "/done/in/a.csv".
+                            ' The target is the folder and the bare file name, and the source
+                            ' becomes relative. Folder "/done" with "/in/a.csv" gives source
+                            ' "in/a.csv" and target "/done/a.csv".
                             If zDest.StartsWith("/") Then
                                 zDest = Mid(zDest, 2)
                             End If
@@ -421,9 +420,9 @@ Partial Public Class frmFTPSettings
                                         zS = zS
                                     End If
                                 ElseIf optFTPDispMoveToFolder.Checked AndAlso Trim(txtDispMoveFileFolder.Text <> Nothing) Then 'rename (move) file to a new directory
-                                    ' "//" is collapsed, so folder "/done/" and "a.csv" give
-                                    ' "/done/a.csv".
-                                    zDT = Replace(txtDispMoveFileFolder.Text & zWhatDT, "//", "/")
+                                    ' A slash is put after the folder and "//" collapsed, so
+                                    ' folder "/done" or "/done/" and "a.csv" give "/done/a.csv".
+                                    zDT = Replace(SlashAdd(txtDispMoveFileFolder.Text, "/") & zWhatDT, "//", "/")
                                     zS = zS
                                     If zWhatDT.StartsWith("/") Then
                                         zWhatDT = Mid(zWhatDT, 2)

@@ -126,6 +126,25 @@ Public Class FtpTests
     End Sub
 
     <Theory>
+    <InlineData(FtpUrl, "/in", "ftp/", "/done")>
+    <InlineData(SftpUrl, SrvDir & "sftp/in", "sftp/", SrvDir & "sftp/done")>
+    Public Sub DownloadMovesTheFileIntoTheFolderNamed(pUrl As String, pFolder As String, pServed As String, pMoveTo As String)
+        P.OnUi(Sub()
+                   Dim Name As String = Nothing, Reason As String = Nothing
+                   Dim F = SettingsFor(pUrl, pFolder, SrvDir & pServed & "in/", Name)
+                   F.optFTPDispAfterDownloadEach.Checked = True
+                   F.optFTPDispMoveToFolder.Checked = True
+                   F.txtDispMoveFileFolder.Text = pMoveTo
+
+                   Assert.True(F.DoCmdDownloadAll(aTransImporterM.FormMain.txtPattern.Text, Reason), Reason)
+
+                   Assert.True(File.Exists(SrvDir & pServed & "done/" & Name))
+                   Assert.False(File.Exists(SrvDir & pServed & "in/" & Name))
+                   File.Delete(SrvDir & pServed & "done/" & Name)
+               End Sub)
+    End Sub
+
+    <Theory>
     <InlineData(FtpUrl, "/in", "ftp/in/")>
     <InlineData(SftpUrl, SrvDir & "sftp/in", "sftp/in/")>
     Public Sub DownloadRenamesWithThePrefixInTheFilesFolder(pUrl As String, pFolder As String, pServed As String)
