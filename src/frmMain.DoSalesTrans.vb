@@ -311,7 +311,7 @@ Partial Friend Class frmMain
                                     S = UCase(Sx1)
 
                                     Ndx = Col2Int(cboCol.Item(1).Text, Nothing, "")
-                                    For LastRow = Ndx To WS.UsedRange.Columns.Count Step Cnt
+                                    For LastRow = Ndx To UsedColsSht Step Cnt
                                         If HdrFlds(LastRow).ToUpper.Contains(S) Then Exit For
                                     Next
                                     ' LastRow becomes the column distance from the first item
