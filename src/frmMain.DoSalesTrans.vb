@@ -295,7 +295,7 @@ Partial Friend Class frmMain
                             ' A quoted or #-prefixed maximum names a header instead of a count.
                             ' Surrounding quotes are stripped, so "Total" in quotes becomes Total.
                             ' Header columns are then scanned from the first item column in steps
-                            ' of Cnt.
+                            ' of Cnt, or of 1 when Cnt is blank or 0.
                             If txtHorizontalMax.Text.StartsWith(EDQ) OrElse txtHorizontalMax.Text.StartsWith("#") Then
                                 LastRow = 999
                                 If txtHorizontalMax.Text.StartsWith(EDQ) Then
@@ -311,7 +311,7 @@ Partial Friend Class frmMain
                                     S = UCase(Sx1)
 
                                     Ndx = Col2Int(cboCol.Item(1).Text, Nothing, "")
-                                    For LastRow = Ndx To UsedColsSht Step Cnt
+                                    For LastRow = Ndx To UsedColsSht Step Math.Max(Cnt, 1S)
                                         If HdrFlds(LastRow).ToUpper.Contains(S) Then Exit For
                                     Next
                                     ' LastRow becomes the column distance from the first item
