@@ -314,12 +314,12 @@ Partial Friend Class frmMain
                                     For LastRow = Ndx To UsedColsSht Step Math.Max(Cnt, 1S)
                                         If HdrFlds(LastRow).ToUpper.Contains(S) Then Exit For
                                     Next
-                                    ' LastRow becomes the column distance from the first item
-                                    ' column to the matching header. For example, a first item
-                                    ' column of 5 and a match at column 11 give 6. If nothing
-                                    ' matches, the loop leaves LastRow one step past the
+                                    ' LastRow becomes the index of the group that starts at the
+                                    ' matching header. For example, a first item column of 5,
+                                    ' groups of 2 columns and a match at column 11 give 3. If
+                                    ' nothing matches, the loop leaves LastRow one step past the
                                     ' used-column count.
-                                    LastRow = LastRow - Ndx
+                                    LastRow = (LastRow - Ndx) \ Math.Max(Cnt, 1S)
 
                                 End If
 

@@ -68,6 +68,35 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub HorizontalMaximumNamedByAHeadingTakesTheGroupsUpToThatHeading()
+        ' Item groups of item and quantity from column D on; the maximum, in quotes, names the
+        ' heading of the last group to take.
+        Dim WasPV As Short
+        Dim ImportGroups = Sub(pFldCnt As String, pRef As String) Assert.True(Import("Invoice",
+                {"Name,Date,Ref #,Item 1,Qty 1,Item 2,Qty 2,Item 3,Qty 3", "Smith" & Id & ",2024-05-01," & pRef & ",Widget" & Id & ",1,Gadget" & Id & ",2,Extra" & Id & ",3"},
+                Sub()
+                    WasPV = CommonM.thisPV : CommonM.thisPV = 8
+                    With aTransImporterM.FormMain
+                        .cboCol(18).Text = "" : .cboCol(35).Text = "B" : .cboCol(36).Text = "C" : .cboCol(4).Text = "E" : .cboCol(7).Text = "" : .cboCol(2).Text = ""
+                        .txtHorizontalFldCnt.Text = pFldCnt : .txtHorizontalMax.Text = """Item 2""" : .chkHorizontalItems(3).Checked = True
+                    End With
+                End Sub,
+                Sub()
+                    With aTransImporterM.FormMain
+                        .txtHorizontalFldCnt.Text = "" : .txtHorizontalMax.Text = "" : .chkHorizontalItems(3).Checked = False
+                    End With
+                    CommonM.thisPV = WasPV
+                End Sub))
+        Dim ItemsOf = Function(pRef As String) P.Txn("Invoice", pRef).Elements("InvoiceLineRet").Select(Function(L) L.Element("ItemRef").Element("FullName").Value & " " & CStr(L.Element("Quantity")))
+
+        ImportGroups("2", "H" & Id)
+        Assert.Equal({"Widget" & Id & " 1", "Gadget" & Id & " 2"}, ItemsOf("H" & Id))
+        ' With no group width only the first group is read.
+        ImportGroups("", "K" & Id)
+        Assert.Equal({"Widget" & Id & " 1"}, ItemsOf("K" & Id))
+    End Sub
+
+    <Fact>
     Public Sub SalesReceiptTakesItsPaymentMethod()
         Assert.True(Import("Sales Receipt", {InvoiceHeader & ",S1,S2,S3,S City,S State,S Post Code,Ref # 2,Payment Method",
                                              "Smith" & Id & ",,,Widget" & Id & ",Blue widget,3,4.50,2024-01-17,R" & Id & ",,,,,,,,,,,,,,Check",
