@@ -517,7 +517,6 @@ CustMsgFound:
                                 FOB, Terms, sDueDate, Accnt4QB, Accnt,
                                 True, False, "", "", "") Then GoTo NormalExit
 
-            ChargeAdd = RequestMsgSet.AppendChargeAddRq()
             TrnsAdd = ChargeAdd
         ElseIf FormInternal.optTempSalesReceipt.Checked Then
             QBTag = "SalesReceiptAddRs"    ' Sales Receipt
