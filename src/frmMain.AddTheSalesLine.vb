@@ -157,7 +157,9 @@ Partial Friend Class frmMain
         ElseIf FormInternal.optTempStatementCharges.Checked = True Then
             'ChargeLineAddRs
             QBTag = "ChargeLineAddRs"
-            CommonM.B = True
+            ' The line goes on the charge the header built, which keeps the header's due date and
+            ' class.
+            CommonM.B = False
 
             AddTheSalesLine = qbCommon.ChargeLineAddSub(qbCommon.CustomerNm, qbCommon.Item, qbCommon.QtyStr, qbCommon.PriceStr, qbCommon.LineAmtStr, qbCommon.Desc, sTrnsDate, ServiceDate, "", "", "", "", "", "", "", "", "", Nothing, Nothing, "", TheRefNo, "", "", "", "", Accnt3, Accnt, CommonM.B, False, "", "", "")
 

@@ -153,6 +153,7 @@ Public Class SalesImportTests
         Assert.Equal("Support" & Id, Charge.Element("ItemRef").Element("FullName").Value)
         Assert.Equal("50.00", Charge.Element("BalanceRemaining").Value)
         Assert.Equal("2024-01-31", Charge.Element("TxnDate").Value)
+        Assert.Equal("2024-02-29", CStr(Charge.Element("DueDate")))
     End Sub
 
     <Fact>
