@@ -290,7 +290,8 @@ Partial Friend Class frmMain
                 Exit Try
             End If
 
-            If Not (pObj Is Nothing) AndAlso Not (Bb(0) = True) Then
+            ' Only customers, vendors and items have column mappings; other lists write nothing.
+            If Not (pObj Is Nothing) AndAlso Not (Bb(0) = True) AndAlso TCmbColAr IsNot Nothing Then
                 'Here we collect valid column names and txn lines and values and at end call sub to check lengths
                 Cnt = 0
                 ReDim TSOAR(30)

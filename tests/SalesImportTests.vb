@@ -192,6 +192,19 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub CustomFieldsOfAnEmployeeRecordAreSkippedWithoutAnError()
+        P.OnUi(Sub()
+                   Dim Emp As Interop.QBFC16.IEmployeeRet = Nothing
+                   Assert.True(qbCommon.EmployeeAddSub("Emp" & Id))
+                   Assert.True(qbCommon.EmployeeQuerySub("Emp" & Id, pOutEmployeeRet:=Emp))
+                   ' The record and the reason, as DoCustomFldsLists takes them by reference.
+                   Dim Args As Object() = {Emp, ""}
+                   GetType(frmMain).GetMethod("DoCustomFldsLists", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormMain, Args)
+                   Assert.Equal("", Args(1))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CustomerAddedWithAJobStatusNumberGetsThatStatus()
         P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id, pJobStatus:="5")))
 
