@@ -122,7 +122,7 @@ Partial Module qbCommon
                     CommonHeadingsM.GetIfThereEither(pAccntPayable2, BankAcctCol, False, Nothing, nxtFlds, False, False, "", 0, True, -4, "", "")
                 End If
             End If
-            QBSetVal(BillPaymentCreditCardAdd.APAccountRef.FullName, pAccntPayable, False, False, False, "", True, CurrencyPurchaseFormat, "")
+            QBSetVal(BillPaymentCreditCardAdd.APAccountRef.FullName, pAccntPayable2, False, False, False, "", True, CurrencyPurchaseFormat, "")
 
 
             BillPaymentCreditCardAddOK = True

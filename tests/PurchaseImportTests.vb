@@ -205,12 +205,17 @@ Public Class PurchaseImportTests
         Assert.Equal("70.00", P.Txn("Bill", "A" & Id).Element("OpenAmount").Value)
     End Sub
 
-    <Fact>
-    Public Sub BillPaymentCheckWithAccountsInTheHeaderRowTakesThePayablesAccountFromAccnt2()
-        Company("<AccountAddRq><AccountAdd><Name>Payables" & Id & "</Name><AccountType>AccountsPayable</AccountType></AccountAdd></AccountAddRq>")
+    <Theory>
+    <InlineData("Bank", "BillPaymentCheck", "BankAccountRef")>
+    <InlineData("Card", "BillPaymentCreditCard", "CreditCardAccountRef")>
+    Public Sub BillPaymentWithAccountsInTheHeaderRowTakesThePayablesAccountFromAccnt2(pPaidFrom As String, pKind As String, pPaidFromRef As String)
+        Company("<AccountAddRq><AccountAdd><Name>Payables" & Id & "</Name><AccountType>AccountsPayable</AccountType></AccountAdd></AccountAddRq>",
+                "<AccountAddRq><AccountAdd><Name>Card" & Id & "</Name><AccountType>CreditCard</AccountType></AccountAdd></AccountAddRq>")
+        ' The program reads the accounts again, as at its start, so it knows the card account.
+        P.OnUi(Sub() Assert.True(aTransImporterM.FormMain.GetLists()))
         Assert.True(Import("Bill", {BillHeader, "Parts" & Id & ",,,,Parts,,45.00,2024-02-02,B" & Id & ",,,,,,,,,,Supplies" & Id}))
-        ' The header row names the bank account (Trans Accnt, G) and the payables account (Accnt2, J).
-        Assert.True(Import("Bill Payment Check", {"Name,Date,Ref #,Line Amt,Paying#,Memo,Bank" & Id & ",Accnt1,Item Name,Payables" & Id,
+        ' The header row names the bank or card account (Trans Accnt, G) and the payables account (Accnt2, J).
+        Assert.True(Import("Bill Payment Check", {"Name,Date,Ref #,Line Amt,Paying#,Memo," & pPaidFrom & Id & ",Accnt1,Item Name,Payables" & Id,
                                                   "Parts" & Id & ",2024-02-05,1" & Id & ",45.00,,by amount,,,,"},
                            Sub()
                                aTransImporterM.FormMain.optBPAutoApplyByAmt.Checked = True
@@ -222,8 +227,8 @@ Public Class PurchaseImportTests
                                aTransImporterM.FormMain.optBPApplyByTrans.Checked = True
                            End Sub))
 
-        Dim Payment = P.Txn("BillPaymentCheck", "1" & Id)
-        Assert.Equal({"Bank" & Id, "Payables" & Id}, {Ref(Payment, "BankAccountRef"), Ref(Payment, "APAccountRef")})
+        Dim Payment = P.Txn(pKind, "1" & Id)
+        Assert.Equal({pPaidFrom & Id, "Payables" & Id}, {Ref(Payment, pPaidFromRef), Ref(Payment, "APAccountRef")})
     End Sub
 
     <Fact>
