@@ -191,6 +191,18 @@ Public Class ProgramFixture
         Return Xml.Linq.XDocument.Load(CompanyFile).Root.Elements(pKind & "Ret")
     End Function
 
+    ''' <summary>Adds list records to the company through the program's own session, as a user adds them in the package.</summary>
+    Public Sub Company(ParamArray pAdds As String())
+        OnUi(Sub()
+                 qbCommon.QBOpen()
+                 Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
+                                                                           String.Concat(pAdds) & "</QBXMLMsgsRq></QBXML>")
+                 For I As Integer = 0 To Rs.ResponseList.Count - 1
+                     Assert.Equal(0, Rs.ResponseList.GetAt(I).StatusCode)
+                 Next
+             End Sub)
+    End Sub
+
     Public Function Txn(pKind As String, pRefNo As String) As Xml.Linq.XElement
         Return Records(pKind).Single(Function(T) CStr(T.Element("RefNumber")) = pRefNo)
     End Function

@@ -23,18 +23,6 @@ Public Class PurchaseImportTests
         Return P.Import(InFolder, pSample.Replace(" ", "") & Id & ".csv", pSample, pLines, pSet, pReset)
     End Function
 
-    ''' <summary>Adds list records to the company through the program's own session, as a user adds them in the package.</summary>
-    Private Sub Company(ParamArray pAdds As String())
-        P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                                                                             String.Concat(pAdds) & "</QBXMLMsgsRq></QBXML>")
-                   For I As Integer = 0 To Rs.ResponseList.Count - 1
-                       Assert.Equal(0, Rs.ResponseList.GetAt(I).StatusCode)
-                   Next
-               End Sub)
-    End Sub
-
     Private Function Named(pKind As String, pName As String) As XElement
         Return P.Records(pKind).Single(Function(R) CStr(R.Element("Name")) = pName)
     End Function
@@ -126,9 +114,9 @@ Public Class PurchaseImportTests
 
     <Fact>
     Public Sub VendorCreditQueryForOnlyPaidOrOnlyUnpaidCreditsTakesThoseCredits()
-        Company("<VendorAddRq><VendorAdd><Name>Parts" & Id & "</Name></VendorAdd></VendorAddRq>",
-                "<VendorCreditAddRq><VendorCreditAdd><VendorRef><FullName>Parts" & Id & "</FullName></VendorRef><RefNumber>P" & Id & "</RefNumber><IsPaid>true</IsPaid></VendorCreditAdd></VendorCreditAddRq>",
-                "<VendorCreditAddRq><VendorCreditAdd><VendorRef><FullName>Parts" & Id & "</FullName></VendorRef><RefNumber>U" & Id & "</RefNumber><IsPaid>false</IsPaid></VendorCreditAdd></VendorCreditAddRq>")
+        P.Company("<VendorAddRq><VendorAdd><Name>Parts" & Id & "</Name></VendorAdd></VendorAddRq>",
+                  "<VendorCreditAddRq><VendorCreditAdd><VendorRef><FullName>Parts" & Id & "</FullName></VendorRef><RefNumber>P" & Id & "</RefNumber><IsPaid>true</IsPaid></VendorCreditAdd></VendorCreditAddRq>",
+                  "<VendorCreditAddRq><VendorCreditAdd><VendorRef><FullName>Parts" & Id & "</FullName></VendorRef><RefNumber>U" & Id & "</RefNumber><IsPaid>false</IsPaid></VendorCreditAdd></VendorCreditAddRq>")
         Dim Taken As New List(Of String)
         P.OnUi(Sub()
                    For Each Status In {xcEnumVendorCreditPaidStatus.enPaidRoOnlyPaids, xcEnumVendorCreditPaidStatus.enUnPaidStr}
@@ -209,8 +197,8 @@ Public Class PurchaseImportTests
     <InlineData("Bank", "BillPaymentCheck", "BankAccountRef")>
     <InlineData("Card", "BillPaymentCreditCard", "CreditCardAccountRef")>
     Public Sub BillPaymentWithAccountsInTheHeaderRowTakesThePayablesAccountFromAccnt2(pPaidFrom As String, pKind As String, pPaidFromRef As String)
-        Company("<AccountAddRq><AccountAdd><Name>Payables" & Id & "</Name><AccountType>AccountsPayable</AccountType></AccountAdd></AccountAddRq>",
-                "<AccountAddRq><AccountAdd><Name>Card" & Id & "</Name><AccountType>CreditCard</AccountType></AccountAdd></AccountAddRq>")
+        P.Company("<AccountAddRq><AccountAdd><Name>Payables" & Id & "</Name><AccountType>AccountsPayable</AccountType></AccountAdd></AccountAddRq>",
+                  "<AccountAddRq><AccountAdd><Name>Card" & Id & "</Name><AccountType>CreditCard</AccountType></AccountAdd></AccountAddRq>")
         ' The program reads the accounts again, as at its start, so it knows the card account.
         P.OnUi(Sub() Assert.True(aTransImporterM.FormMain.GetLists()))
         Assert.True(Import("Bill", {BillHeader, "Parts" & Id & ",,,,Parts,,45.00,2024-02-02,B" & Id & ",,,,,,,,,,Supplies" & Id}))
@@ -275,7 +263,7 @@ Public Class PurchaseImportTests
 
     <Fact>
     Public Sub TimeTrackingRecordsTheHoursOfTheNameAddedForIt()
-        Company("<CustomerAddRq><CustomerAdd><Name>Cust" & Id & "</Name></CustomerAdd></CustomerAddRq>")
+        P.Company("<CustomerAddRq><CustomerAdd><Name>Cust" & Id & "</Name></CustomerAdd></CustomerAddRq>")
         Assert.True(Import("Time Tracking", {"Name,Date,Quantity,Item Name,Payroll Item,Billable,Desc,Price,Line Entity Name,Class",
                                              "Pat" & Id & ",2024-01-15,7.5,Consult" & Id & ",,B,Setup at customer site,75.00,Cust" & Id & ",",
                                              "Pat" & Id & ",2024-01-16,3,Consult" & Id & ",,N,Internal training,,,"}))
@@ -291,9 +279,9 @@ Public Class PurchaseImportTests
 
     <Fact>
     Public Sub TimeTrackingRecordsTheHoursOfTheVendorFoundByAccountNumber()
-        Company("<VendorAddRq><VendorAdd><Name>Acme" & Id & "</Name><AccountNumber>VA" & Id & "</AccountNumber></VendorAdd></VendorAddRq>",
-                "<VendorAddRq><VendorAdd><Name>Zed" & Id & "</Name></VendorAdd></VendorAddRq>",
-                "<OtherNameAddRq><OtherNameAdd><Name>Oth" & Id & "</Name></OtherNameAdd></OtherNameAddRq>")
+        P.Company("<VendorAddRq><VendorAdd><Name>Acme" & Id & "</Name><AccountNumber>VA" & Id & "</AccountNumber></VendorAdd></VendorAddRq>",
+                  "<VendorAddRq><VendorAdd><Name>Zed" & Id & "</Name></VendorAdd></VendorAddRq>",
+                  "<OtherNameAddRq><OtherNameAdd><Name>Oth" & Id & "</Name></OtherNameAdd></OtherNameAddRq>")
         P.OnUi(Sub() aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing))
         Assert.True(Import("Time Tracking", {"Name,Date,Quantity,Item Name,Payroll Item,Billable,Desc,Price,Line Entity Name,Class,Accnt No",
                                              ",2024-01-17,2,Consult" & Id & ",,N,Review " & Id & ",,,,VA" & Id},
@@ -304,10 +292,10 @@ Public Class PurchaseImportTests
 
     <Fact>
     Public Sub TransferInventoryMovesTheRowsOfOneRefInOneTransfer()
-        Company("<InventorySiteAddRq><InventorySiteAdd><Name>From" & Id & "</Name></InventorySiteAdd></InventorySiteAddRq>",
-                "<InventorySiteAddRq><InventorySiteAdd><Name>To" & Id & "</Name></InventorySiteAdd></InventorySiteAddRq>",
-                "<ItemInventoryAddRq><ItemInventoryAdd><Name>Widget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>",
-                "<ItemInventoryAddRq><ItemInventoryAdd><Name>Gadget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>")
+        P.Company("<InventorySiteAddRq><InventorySiteAdd><Name>From" & Id & "</Name></InventorySiteAdd></InventorySiteAddRq>",
+                  "<InventorySiteAddRq><InventorySiteAdd><Name>To" & Id & "</Name></InventorySiteAdd></InventorySiteAddRq>",
+                  "<ItemInventoryAddRq><ItemInventoryAdd><Name>Widget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>",
+                  "<ItemInventoryAddRq><ItemInventoryAdd><Name>Gadget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>")
         Assert.True(Import("Transfer Inventory", {"Item Name,Quantity,Accnt1,Accnt2,Date,Ref #",
                                                   "Widget" & Id & ",25,From" & Id & ",To" & Id & ",2024-01-26,T" & Id,
                                                   "Gadget" & Id & ",10,From" & Id & ",To" & Id & ",2024-01-26,T" & Id}))
@@ -405,7 +393,7 @@ Public Class PurchaseImportTests
 
     <Fact>
     Public Sub InventoryAdjustmentAddsTheQuantityToTheItem()
-        Company("<ItemInventoryAddRq><ItemInventoryAdd><Name>Widget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>")
+        P.Company("<ItemInventoryAddRq><ItemInventoryAdd><Name>Widget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>")
         Assert.True(Import("Transfer Inventory", {"Item Name,Quantity,Accnt1,Accnt2,Date,Ref #", "Widget" & Id & ",25,Adjust" & Id & ",,2024-01-26,A" & Id},
                            Sub()
                                aTransImporterM.FormMain.chkInventoryAdjustments.Checked = True
@@ -464,8 +452,8 @@ Public Class PurchaseImportTests
 
     <Fact>
     Public Sub ItemAssemblyImportBuildsTheAssemblyFromItsRows()
-        Company("<ItemInventoryAddRq><ItemInventoryAdd><Name>Widget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>",
-                "<ItemInventoryAddRq><ItemInventoryAdd><Name>Gadget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>")
+        P.Company("<ItemInventoryAddRq><ItemInventoryAdd><Name>Widget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>",
+                  "<ItemInventoryAddRq><ItemInventoryAdd><Name>Gadget" & Id & "</Name></ItemInventoryAdd></ItemInventoryAddRq>")
         Dim Cells As String() = Nothing
         Assert.True(Import("Vendors", {"Assembly,Desc,Price,Cost,Item Name,Quantity", "Kit" & Id & ",Widget kit,20.00,9.00,Widget" & Id & ",2", ",,,,Gadget" & Id & ",1"},
                            Sub()
@@ -538,7 +526,7 @@ Public Class PurchaseImportTests
 
     <Fact>
     Public Sub InventoryAdjustmentsOfOneItemInARowLeaveTheQuantityTheSecondAskedFor()
-        Company("<ItemInventoryAddRq><ItemInventoryAdd><Name>Buoy" & Id & "</Name><QuantityOnHand>120</QuantityOnHand></ItemInventoryAdd></ItemInventoryAddRq>")
+        P.Company("<ItemInventoryAddRq><ItemInventoryAdd><Name>Buoy" & Id & "</Name><QuantityOnHand>120</QuantityOnHand></ItemInventoryAdd></ItemInventoryAddRq>")
         ' Set to 110 (NewQuantity), then 10 taken off (QuantityDifference) what is now on hand.
         For Each Qty In {"110", "10"}
             Assert.True(Import("Transfer Inventory", {"Item Name,Quantity,Accnt1,Accnt2,Date,Ref #", "Buoy" & Id & "," & Qty & ",Adjust" & Id & ",,2024-01-27,R" & Id},

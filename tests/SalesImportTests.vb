@@ -234,11 +234,8 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub ItemLookupStoppedAsItIsSentLeavesTheNextLookupToRun()
+        P.Company("<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>")
         P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(0).StatusCode)
                    ' Stop is clicked (and confirmed) while the lookup yields to the form before sending.
                    aTransImporterM.FormMain.BeginInvoke(Sub() aTransImporterM.FormMain.cmdStop.PerformClick())
                    Assert.False(qbCommon.ItemQuerySub("Fit" & Id))
@@ -382,13 +379,8 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub InvoiceNamingASalesOrderWithAGroupLineIsLinkedToIt()
-        P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
-                       "<ItemGroupAddRq><ItemGroupAdd><Name>Kit" & Id & "</Name><ItemGroupLine><ItemRef><FullName>Fit" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine></ItemGroupAdd></ItemGroupAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
-               End Sub)
+        P.Company("<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+                  "<ItemGroupAddRq><ItemGroupAdd><Name>Kit" & Id & "</Name><ItemGroupLine><ItemRef><FullName>Fit" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine></ItemGroupAdd></ItemGroupAddRq>")
         Assert.True(Import("Sales Order", {InvoiceHeader,
                                            "Smith" & Id & ",,,Widget" & Id & ",Blue widget,20,4.50,2024-02-01,O" & Id,
                                            "Smith" & Id & ",,,Kit" & Id & ",Service kit,1,,2024-02-01,O" & Id}))
@@ -405,12 +397,10 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub PaymentDepositedByItsTypeGoesToTheBankListedForThatType()
+        P.Company("<AccountAddRq><AccountAdd><Name>Checks" & Id & "</Name><AccountType>Bank</AccountType></AccountAdd></AccountAddRq>" &
+                  "<AccountAddRq><AccountAdd><Name>Till" & Id & "</Name><AccountType>Bank</AccountType></AccountAdd></AccountAddRq>")
         P.OnUi(Sub()
                    Assert.True(qbCommon.CustomerAddSub("Smith" & Id))
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<AccountAddRq><AccountAdd><Name>Checks" & Id & "</Name><AccountType>Bank</AccountType></AccountAdd></AccountAddRq>" &
-                       "<AccountAddRq><AccountAdd><Name>Till" & Id & "</Name><AccountType>Bank</AccountType></AccountAdd></AccountAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
                End Sub)
         ' Auto deposit of the payments of the types listed: checks into the first bank, cash into the second.
         Assert.True(Import("Receive Payment", {"Name,Date,Ref #,Line Amt,Paying#,Memo,Payment Method",
@@ -436,14 +426,11 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub InvoiceRowInARelatedUnitCountsItInBaseUnits()
+        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Count" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
+                  "<RelatedUnit><Name>Dozen</Name><Abbreviation>dz</Abbreviation><ConversionRatio>12</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                  "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Length" & Id & "</Name><UnitOfMeasureType>Length</UnitOfMeasureType><BaseUnit><Name>Foot</Name><Abbreviation>ft</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                  "<ItemServiceAddRq><ItemServiceAdd><Name>Egg" & Id & "</Name><UnitOfMeasureSetRef><FullName>Count" & Id & "</FullName></UnitOfMeasureSetRef><SalesOrPurchase><Price>0.50</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>")
         P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Count" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
-                       "<RelatedUnit><Name>Dozen</Name><Abbreviation>dz</Abbreviation><ConversionRatio>12</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Length" & Id & "</Name><UnitOfMeasureType>Length</UnitOfMeasureType><BaseUnit><Name>Foot</Name><Abbreviation>ft</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
-                       "<ItemServiceAddRq><ItemServiceAdd><Name>Egg" & Id & "</Name><UnitOfMeasureSetRef><FullName>Count" & Id & "</FullName></UnitOfMeasureSetRef><SalesOrPurchase><Price>0.50</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(2).StatusCode)
                    ' The program reads the sets as it starts; read again, the set without related units comes last.
                    Assert.True(qbCommon.UnitOfMeasureQuerySub())
                End Sub)
@@ -456,12 +443,9 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub UnitSetsReadForIIFHoldTheRatiosOfTheirRelatedUnits()
+        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Weight" & Id & "</Name><UnitOfMeasureType>Weight</UnitOfMeasureType><BaseUnit><Name>Pound</Name><Abbreviation>lb</Abbreviation></BaseUnit>" &
+                  "<RelatedUnit><Name>Ton</Name><Abbreviation>t</Abbreviation><ConversionRatio>2000</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>")
         P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Weight" & Id & "</Name><UnitOfMeasureType>Weight</UnitOfMeasureType><BaseUnit><Name>Pound</Name><Abbreviation>lb</Abbreviation></BaseUnit>" &
-                       "<RelatedUnit><Name>Ton</Name><Abbreviation>t</Abbreviation><ConversionRatio>2000</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(0).StatusCode)
                    Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
                End Sub)
 
@@ -470,13 +454,10 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub UnitSetsReadForIIFTakeMoreUnitsThanTheTablesStartWith()
+        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Pack" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
+                  String.Concat(Enumerable.Range(2, 30).Select(Function(N) "<RelatedUnit><Name>Pack of " & N & "</Name><Abbreviation>p" & N & "</Abbreviation><ConversionRatio>" & N & "</ConversionRatio></RelatedUnit>")) &
+                  "</UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>")
         P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Pack" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
-                       String.Concat(Enumerable.Range(2, 30).Select(Function(N) "<RelatedUnit><Name>Pack of " & N & "</Name><Abbreviation>p" & N & "</Abbreviation><ConversionRatio>" & N & "</ConversionRatio></RelatedUnit>")) &
-                       "</UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(0).StatusCode)
                    Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
                End Sub)
 
@@ -485,12 +466,9 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub UnitSetsReadForIIFGoOnPastASetWithOnlyItsBaseUnit()
+        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Area" & Id & "</Name><UnitOfMeasureType>Area</UnitOfMeasureType><BaseUnit><Name>Acre</Name><Abbreviation>ac</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                  "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Volume" & Id & "</Name><UnitOfMeasureType>Volume</UnitOfMeasureType><BaseUnit><Name>Pint</Name><Abbreviation>pt</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>")
         P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Area" & Id & "</Name><UnitOfMeasureType>Area</UnitOfMeasureType><BaseUnit><Name>Acre</Name><Abbreviation>ac</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Volume" & Id & "</Name><UnitOfMeasureType>Volume</UnitOfMeasureType><BaseUnit><Name>Pint</Name><Abbreviation>pt</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
                    Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
                End Sub)
 
@@ -500,12 +478,9 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub UnitSetsReadByNameReadThatSetAndReadUnfilteredTakeInactiveSetsToo()
+        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Time" & Id & "</Name><IsActive>false</IsActive><UnitOfMeasureType>Time</UnitOfMeasureType><BaseUnit><Name>Hour</Name><Abbreviation>hr</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                  "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Day" & Id & "</Name><UnitOfMeasureType>Time</UnitOfMeasureType><BaseUnit><Name>Day</Name><Abbreviation>d</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>")
         P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Time" & Id & "</Name><IsActive>false</IsActive><UnitOfMeasureType>Time</UnitOfMeasureType><BaseUnit><Name>Hour</Name><Abbreviation>hr</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
-                       "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Day" & Id & "</Name><UnitOfMeasureType>Time</UnitOfMeasureType><BaseUnit><Name>Day</Name><Abbreviation>d</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(1).StatusCode)
                    Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF("Time" & Id))
                    Assert.Equal({"TIME" & Id.ToUpper}, qbCommon.UOMNameDict.Keys)
                    ' Unfiltered, with all sets asked for as the program's start asks.
@@ -518,15 +493,10 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub GroupExpandedOnAnInvoiceSharesTheRowsPriceAmongItsMembers()
-        P.OnUi(Sub()
-                   qbCommon.QBOpen()
-                   Dim Rs = qbCommon.QBSessionManager.DoRequestsFromXMLString("<?xml version=""1.0""?><?qbxml version=""13.0""?><QBXML><QBXMLMsgsRq onError=""stopOnError"">" &
-                       "<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
-                       "<ItemServiceAddRq><ItemServiceAdd><Name>Tune" & Id & "</Name><SalesOrPurchase><Price>20.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
-                       "<ItemGroupAddRq><ItemGroupAdd><Name>Kit" & Id & "</Name><ItemGroupLine><ItemRef><FullName>Fit" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine>" &
-                       "<ItemGroupLine><ItemRef><FullName>Tune" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine></ItemGroupAdd></ItemGroupAddRq></QBXMLMsgsRq></QBXML>")
-                   Assert.Equal(0, Rs.ResponseList.GetAt(2).StatusCode)
-               End Sub)
+        P.Company("<ItemServiceAddRq><ItemServiceAdd><Name>Fit" & Id & "</Name><SalesOrPurchase><Price>10.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+                  "<ItemServiceAddRq><ItemServiceAdd><Name>Tune" & Id & "</Name><SalesOrPurchase><Price>20.00</Price><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>" &
+                  "<ItemGroupAddRq><ItemGroupAdd><Name>Kit" & Id & "</Name><ItemGroupLine><ItemRef><FullName>Fit" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine>" &
+                  "<ItemGroupLine><ItemRef><FullName>Tune" & Id & "</FullName></ItemRef><Quantity>1</Quantity></ItemGroupLine></ItemGroupAdd></ItemGroupAddRq>")
         ' Group expansion (Platinum) spreads the group row over one line per member.
         Dim WasPV As Short
         Assert.True(Import("Invoice", {InvoiceHeader, "Smith" & Id & ",,,Kit" & Id & ",Service kit,1,30.00,2024-04-01,G" & Id},
