@@ -560,7 +560,7 @@ ErrorHandler:
                                 .txtRowHeader.Text = lValue
                             Else
                                 If UCase(sV) = "ROWSTARTDATA" Then
-                                    .txtRowHeader.Text = lValue
+                                    .txtRowStart.Text = lValue
                                 Else
                                     If UCase(sV) = "ROWHEADER" Then .txtRowHeader.Text = lValue Else If UCase(sV) = "MAXBLANKROWS" Then .txtMaxBlankRows.Text = lValue
                                 End If

@@ -182,6 +182,19 @@ Public Class InputTests
     End Sub
 
     <Fact>
+    Public Sub MapFileKeywordsSetTheHeaderRowAndTheDataStartRow()
+        ' A map file's layout keywords fill the header row and data start row boxes the input is read with.
+        Dim Map As String = NewFile("rows.map")
+        File.WriteAllLines(Map, {"ROWHEADER=3", "ROWSTARTDATA=5"})
+        P.OnUi(Sub()
+                   PlainSettings()
+                   Assert.True(CommonHeadingsM.MappingHouseKeeper(Map))
+                   Assert.Equal({"3", "5"}, {aTransImporterM.FormMain.txtRowHeader.Text, aTransImporterM.FormMain.txtRowStart.Text})
+                   PlainSettings()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WithNamedCellsADropDownNamingACellReadsThatCell()
         ' Option 41 (Using Named Cells in Column Dropdowns): B2 is the cell of the sheet read,
         ' not a heading.
