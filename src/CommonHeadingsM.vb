@@ -800,15 +800,15 @@ ErrorHandler:
             Ndx = 138 : lPgmNames(Ndx) = "CC" : pgmFCC = Ndx : Ndx += 1
             Ndx = 39 : lPgmNames(Ndx) = "DueDate" : pgmFDueDate = Ndx : Ndx += 1
             Ndx = 7 : lPgmNames(Ndx) = "Desc" : pgmFDesc = Ndx : Ndx += 1
-            Ndx = 8 : lPgmNames(Ndx) = "Desc2" : pgmFDesc = Ndx : Ndx += 1
-            Ndx = 9 : lPgmNames(Ndx) = "Desc3" : pgmFDesc2 = Ndx : Ndx += 1
-            Ndx = 10 : lPgmNames(Ndx) = "Desc4" : pgmFDesc3 = Ndx : Ndx += 1
-            Ndx = 11 : lPgmNames(Ndx) = "Desc5" : pgmFDesc4 = Ndx : Ndx += 1
-            Ndx = 12 : lPgmNames(Ndx) = "Desc6" : pgmFDesc5 = Ndx : Ndx += 1
-            Ndx = 13 : lPgmNames(Ndx) = "Desc7" : pgmFDesc6 = Ndx : Ndx += 1
-            Ndx = 14 : lPgmNames(Ndx) = "Desc8" : pgmFDesc7 = Ndx : Ndx += 1
-            Ndx = 15 : lPgmNames(Ndx) = "Desc9" : pgmFDesc8 = Ndx : Ndx += 1
-            Ndx = 16 : lPgmNames(Ndx) = "Desc10" : pgmFDesc9 = Ndx : Ndx += 1
+            Ndx = 8 : lPgmNames(Ndx) = "Desc2" : pgmFDesc2 = Ndx : Ndx += 1
+            Ndx = 9 : lPgmNames(Ndx) = "Desc3" : pgmFDesc3 = Ndx : Ndx += 1
+            Ndx = 10 : lPgmNames(Ndx) = "Desc4" : pgmFDesc4 = Ndx : Ndx += 1
+            Ndx = 11 : lPgmNames(Ndx) = "Desc5" : pgmFDesc5 = Ndx : Ndx += 1
+            Ndx = 12 : lPgmNames(Ndx) = "Desc6" : pgmFDesc6 = Ndx : Ndx += 1
+            Ndx = 13 : lPgmNames(Ndx) = "Desc7" : pgmFDesc7 = Ndx : Ndx += 1
+            Ndx = 14 : lPgmNames(Ndx) = "Desc8" : pgmFDesc8 = Ndx : Ndx += 1
+            Ndx = 15 : lPgmNames(Ndx) = "Desc9" : pgmFDesc9 = Ndx : Ndx += 1
+            Ndx = 16 : lPgmNames(Ndx) = "Desc10" : pgmFDesc10 = Ndx : Ndx += 1
             Ndx = 16 : lPgmNames(Ndx) = "Desc11" : pgmFDescB = Ndx : Ndx += 1
             Ndx = 16 : lPgmNames(Ndx) = "Desc12" : pgmFDescB2 = Ndx : Ndx += 1
             Ndx = 16 : lPgmNames(Ndx) = "Desc13" : pgmFDescB3 = Ndx : Ndx += 1
