@@ -809,12 +809,12 @@ ErrorHandler:
             Ndx = 14 : lPgmNames(Ndx) = "Desc8" : pgmFDesc8 = Ndx : Ndx += 1
             Ndx = 15 : lPgmNames(Ndx) = "Desc9" : pgmFDesc9 = Ndx : Ndx += 1
             Ndx = 16 : lPgmNames(Ndx) = "Desc10" : pgmFDesc10 = Ndx : Ndx += 1
-            Ndx = 16 : lPgmNames(Ndx) = "Desc11" : pgmFDescB = Ndx : Ndx += 1
-            Ndx = 16 : lPgmNames(Ndx) = "Desc12" : pgmFDescB2 = Ndx : Ndx += 1
-            Ndx = 16 : lPgmNames(Ndx) = "Desc13" : pgmFDescB3 = Ndx : Ndx += 1
-            Ndx = 16 : lPgmNames(Ndx) = "Desc14" : pgmFDescB4 = Ndx : Ndx += 1
-            Ndx = 16 : lPgmNames(Ndx) = "Desc15" : pgmFDescB5 = Ndx : Ndx += 1
-            Ndx = 16 : lPgmNames(Ndx) = "Desc16" : pgmFDescB6 = Ndx : Ndx += 1
+            Ndx = 109 : lPgmNames(Ndx) = "Desc11" : pgmFDescB = Ndx : Ndx += 1
+            Ndx = 110 : lPgmNames(Ndx) = "Desc12" : pgmFDescB2 = Ndx : Ndx += 1
+            Ndx = 111 : lPgmNames(Ndx) = "Desc13" : pgmFDescB3 = Ndx : Ndx += 1
+            Ndx = 112 : lPgmNames(Ndx) = "Desc14" : pgmFDescB4 = Ndx : Ndx += 1
+            Ndx = 113 : lPgmNames(Ndx) = "Desc15" : pgmFDescB5 = Ndx : Ndx += 1
+            Ndx = 114 : lPgmNames(Ndx) = "Desc16" : pgmFDescB6 = Ndx : Ndx += 1
             Ndx = 44 : lPgmNames(Ndx) = "Memo" : pgmFMemo = Ndx : Ndx += 1
             Ndx = 4 : lPgmNames(Ndx) = "Qty" : pgmFQty = Ndx : Ndx += 1
             Ndx = 40 : lPgmNames(Ndx) = "ShipDate" : pgmFShipDate = Ndx : Ndx += 1

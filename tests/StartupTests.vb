@@ -28,9 +28,11 @@ Public Class StartupTests
                        Assert.Contains(.cboAccnt(0).Items.Cast(Of Object), Function(I) CStr(I).StartsWith("Sales ") AndAlso CStr(I).EndsWith("~Income"))
                        Assert.Contains(.cboDepositAutoPaymentPM.Items.Cast(Of Object), Function(I) CStr(I).StartsWith("Check ") AndAlso CStr(I).EndsWith("~Check"))
                    End With
-                   ' Each description field takes the number of its drop-down (Desc is 7, Desc 10 is 16).
-                   Assert.Equal(Enumerable.Range(7, 10), {CommonHeadingsM.pgmFDesc, CommonHeadingsM.pgmFDesc2, CommonHeadingsM.pgmFDesc3, CommonHeadingsM.pgmFDesc4, CommonHeadingsM.pgmFDesc5,
-                                CommonHeadingsM.pgmFDesc6, CommonHeadingsM.pgmFDesc7, CommonHeadingsM.pgmFDesc8, CommonHeadingsM.pgmFDesc9, CommonHeadingsM.pgmFDesc10}.Select(Function(N) CInt(N)))
+                   ' Each description field takes the number of its drop-down (Desc is 7, Desc 10 is 16, the
+                   ' six more that GetDesc reads are 109 to 114).
+                   Assert.Equal(Enumerable.Range(7, 10).Concat(Enumerable.Range(109, 6)), {CommonHeadingsM.pgmFDesc, CommonHeadingsM.pgmFDesc2, CommonHeadingsM.pgmFDesc3, CommonHeadingsM.pgmFDesc4,
+                                CommonHeadingsM.pgmFDesc5, CommonHeadingsM.pgmFDesc6, CommonHeadingsM.pgmFDesc7, CommonHeadingsM.pgmFDesc8, CommonHeadingsM.pgmFDesc9, CommonHeadingsM.pgmFDesc10,
+                                CommonHeadingsM.pgmFDescB, CommonHeadingsM.pgmFDescB2, CommonHeadingsM.pgmFDescB3, CommonHeadingsM.pgmFDescB4, CommonHeadingsM.pgmFDescB5, CommonHeadingsM.pgmFDescB6}.Select(Function(N) CInt(N)))
                    ' The error log holds the licence check's report and no exception.
                    Assert.Contains("CRITICAL" & vbTab & "TransImporter4 is not licensed for " & ProgramFixture.CompanyName, P.StartErrLog)
                    Assert.DoesNotContain(" Err=", P.StartErrLog)
