@@ -251,10 +251,10 @@ ErrorHandler:
                                     ' one map line feeds at most one program field.
                                     If iOthNdxAR(Ncntr) >= 0 Then GoTo NextOthNmLoop
                                     iOthNdxAR(Ncntr) = iCntr  ''ndx in pFld to store into ar pos onthe left PgmMapNmAR
-                                    If UCase(pFlds(iCntr)) = UCase(sMapOrderNoName) AndAlso Len(sMapOrderNoName) > 0 AndAlso iMapOrderNoNameCol > -1 Then
+                                    If UCase(pFlds(iCntr)) = UCase(sMapOrderNoName) AndAlso Len(sMapOrderNoName) > 0 AndAlso iMapOrderNoNameCol < 0 Then
                                         iMapOrderNoNameCol = iCntr
                                     End If
-                                    If UCase(pFlds(iCntr)) = UCase(sMapORderDateName) AndAlso Len(sMapORderDateName) > 0 AndAlso iMapOrderDateNameCol > -1 Then
+                                    If UCase(pFlds(iCntr)) = UCase(sMapORderDateName) AndAlso Len(sMapORderDateName) > 0 AndAlso iMapOrderDateNameCol < 0 Then
                                         iMapOrderDateNameCol = iCntr
                                     End If
                                     ' Only program fields newly mapped here count toward the
