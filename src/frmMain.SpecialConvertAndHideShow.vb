@@ -86,7 +86,9 @@ Partial Friend Class frmMain
 		FileOpen(44, TheFFN, OpenMode.Output)
 		TStart = DateAndTime.Timer
 		DStart = Now
-		MaxToDo = UsedRowsInt
+		' A sheet's pass over row Row takes row Row + 1 as the next row, so the last pass is on the
+		' row before the last used row; the empty row past the used range is not a continuation.
+		MaxToDo = If(DoingXLS AndAlso UsedRowsInt > 1, UsedRowsInt - 1, UsedRowsInt)
 		Row = 1
 		Do While Row <= MaxToDo
 			Junk = False

@@ -485,18 +485,31 @@ Public Class InputTests
         Dim Fn As String = NewFile("special.csv")
         Dim Lines As String() = {"Ref,B,C,D,E,F,G,H,I,Memo", "1,b,c,d,e,f,g,h,i,Widget", ",,,,,,,,,blue", "2,b,c,d,e,f,g,h,i,Gadget"}
         File.WriteAllLines(Fn, Lines)
-        P.OnUi(Sub()
-                   With aTransImporterM.FormMain
-                       Dim WasPath As String = .filInput.Path, WasPattern As String = .filInput.Pattern, WasShown As Boolean() = {.cmdSpecialConvert.Visible, .cmdSpecialConvert.Enabled}
-                       .filInput.Path = Path.GetDirectoryName(Fn) & "\" : .filInput.Pattern = "*.csv"
-                       .filInput.SetSelected(.filInput.Items.IndexOf("special.csv"), True)
-                       .cmdSpecialConvert.Visible = True : .cmdSpecialConvert.Enabled = True ' as a start with SpecialConvert.ini
-                       .cmdSpecialConvert.PerformClick()
-                       .cmdSpecialConvert.Visible = WasShown(0) : .cmdSpecialConvert.Enabled = WasShown(1)
-                       .filInput.Path = WasPath : .filInput.Pattern = WasPattern
-                   End With
-               End Sub)
+        Dim Book As String = NewFile("special.xlsx") ' the same rows in a workbook
+        Using WB As New ClosedXML.Excel.XLWorkbook()
+            Dim Sheet = WB.Worksheets.Add("Sheet1")
+            For R = 0 To 3
+                For C = 0 To 9
+                    Sheet.Cell(R + 1, C + 1).Value = Lines(R).Split(","c)(C)
+                Next
+            Next
+            WB.SaveAs(Book)
+        End Using
+        For Each F In {Fn, Book}
+            P.OnUi(Sub()
+                       With aTransImporterM.FormMain
+                           Dim WasPath As String = .filInput.Path, WasPattern As String = .filInput.Pattern, WasShown As Boolean() = {.cmdSpecialConvert.Visible, .cmdSpecialConvert.Enabled}
+                           .filInput.Path = Path.GetDirectoryName(F) & "\" : .filInput.Pattern = "*" & Path.GetExtension(F)
+                           .filInput.SetSelected(.filInput.Items.IndexOf(Path.GetFileName(F)), True)
+                           .cmdSpecialConvert.Visible = True : .cmdSpecialConvert.Enabled = True ' as a start with SpecialConvert.ini
+                           .cmdSpecialConvert.PerformClick()
+                           .cmdSpecialConvert.Visible = WasShown(0) : .cmdSpecialConvert.Enabled = WasShown(1)
+                           .filInput.Path = WasPath : .filInput.Pattern = WasPattern
+                       End With
+                   End Sub)
+        Next
         Assert.Equal({Lines(0), Lines(1) & "\lblue", Lines(3)}.Select(Function(L) L.Replace(",", vbTab)), File.ReadAllLines(Fn & ".tdt"))
+        Assert.Equal({Lines(0), Lines(1) & "\lblue", Lines(3)}.Select(Function(L) L.Replace(",", vbTab) & vbTab & vbTab & vbTab), File.ReadAllLines(Book & ".tdt"))
     End Sub
 
     <Fact>
