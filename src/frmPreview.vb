@@ -463,7 +463,8 @@ exitinterations:
                         Not CBO.Text.StartsWith("""") AndAlso
                         Not CBO.Text.StartsWith("<") Then
                         ' Reads two cells of the mapped column, the header row and the row after
-                        ' it. With column C and header row 4 this is C4:C5.
+                        ' it. With column C and header row 4 this is C4:C5. With start row 1 or
+                        ' blank the header row is clamped to 1 and the start row is row 1 too.
                         sFirstLine = CBO.Text + CStr(myRowStartLess1) + (":") +
                              CBO.Text + CStr(myRowStartLess1 + 1)
                         ' WhereAT holds the ExcelXX tag only while cells are read. It changes to
@@ -472,6 +473,7 @@ exitinterations:
                         WhereAT = ExcelXX
                         MyColNo = Col2Int(CBO.Text, Nothing, "")
                         War = myWS.Range(sFirstLine).Value
+                        If CInt(Val(FormMain.txtRowStart.Text)) <= myRowStartLess1 Then war(2, 1) = war(1, 1)
                     Else
                         K = GetCTLIndex(CBO)
                         ' Called twice with the same control index. The first call, with no field
@@ -833,6 +835,7 @@ CheckCell:
                     MyColNo = Col2Int(CBO.Text, Nothing, "")
                     If DoingXLS Then
                         War = MyWS.Range(sFirstLine).Value
+                        If MyRowStart <= MyRowStartLess1 Then War(2, 1) = War(1, 1)
                     Else
                         War(1, 1) = PrevFlds(MyColNo)
                         War(2, 1) = Flds(MyColNo)

@@ -367,8 +367,10 @@ Public Class InputTests
                        .cboCol(3).Text = "D"
                        Try
                            Assert.Equal({"Item|Widget|B", "Price|4.5|D"}, Preview(Fn))
+                           .txtRowStart.Text = "1" ' header and start row both row 1, as a text file shows
+                           Assert.Equal({"Item|Item|B", "Price|Price|D"}, Preview(Fn))
                        Finally
-                           .cboSheet.Text = ""
+                           .cboSheet.Text = "" : .txtRowStart.Text = "2"
                        End Try
                    End With
                End Sub)
