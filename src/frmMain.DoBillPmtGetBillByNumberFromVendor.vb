@@ -68,8 +68,8 @@ Partial Friend Class frmMain
                         If Not BillCollection Is Nothing Then
                             If BillCollection.Count > 0 Then 'have to check becasue it will reuse last bill query until this query is different
                                 ' The bill data is reused only when the vendor is the same as on
-                                ' the previous call. B is forced True so the not-found check below
-                                ' passes.
+                                ' the previous call and that call paid no bill. B is forced True so
+                                ' the not-found check below passes.
                                 If TheName = TheNamePrev Then
                                     B = True
                                     GoTo SkipReQuery
@@ -87,7 +87,7 @@ Partial Friend Class frmMain
                 End If
                 Cur = 5
                 ' The name is recorded before the query, so the next line for this vendor can skip
-                ' the query.
+                ' the query unless this line pays a bill.
                 TheNamePrev = TheName
                 LabelUpdate(lblMsgCurr, "Getting Bills from QuickBooks for " & TheName, True, False, 5)
                 x = "DBPGBYNFV No TxnID, calling Bill Query sub from IIF NOT Paid Name=" & TrnsFlds(tNdxAR(pgmFName))
@@ -339,6 +339,9 @@ SkipReQuery:
                 ' The ReDim at the start of the next call clears these marks.
                 TrnsBalAmtAR(BillIndex) = -TrnsBalAmtAR(BillIndex)
                 TrnsNoAR(BillIndex) = "~" & TrnsNoAR(BillIndex)
+                ' The bill data read above still holds this bill's balance before this payment,
+                ' so the next line for this vendor queries again.
+                TheNamePrev = ""
                 Cnt += 1
                 ItFnd = True
                 ' Without the report, only one bill is paid per file line. With the report, the

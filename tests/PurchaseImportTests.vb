@@ -162,10 +162,13 @@ Public Class PurchaseImportTests
     Public Sub BillPaymentCheckPaysTheBillItNamesUpToItsOpenAmount()
         Assert.True(Import("Bill", {BillHeader,
                                     "Parts" & Id & ",,,,Parts,,100.00,2024-02-01,A" & Id & ",,,,,,,,,,Supplies" & Id,
-                                    "Parts" & Id & ",,,,Parts,,60.00,2024-02-02,B" & Id & ",,,,,,,,,,Supplies" & Id}))
+                                    "Parts" & Id & ",,,,Parts,,60.00,2024-02-02,B" & Id & ",,,,,,,,,,Supplies" & Id,
+                                    "Parts" & Id & ",,,,Parts,,80.00,2024-02-03,C" & Id & ",,,,,,,,,,Supplies" & Id}))
         Assert.True(Import("Bill Payment Check", {PaymentHeader,
                                                   "Parts" & Id & ",2024-02-05,1" & Id & ",60.00,B" & Id & ",for B,Bank" & Id,
-                                                  "Parts" & Id & ",2024-02-06,2" & Id & ",150.00,A" & Id & ",for A,Bank" & Id}))
+                                                  "Parts" & Id & ",2024-02-06,2" & Id & ",150.00,A" & Id & ",for A,Bank" & Id,
+                                                  "Parts" & Id & ",2024-02-07,3" & Id & ",50.00,C" & Id & ",for C,Bank" & Id,
+                                                  "Parts" & Id & ",2024-02-08,4" & Id & ",50.00,C" & Id & ",for C,Bank" & Id}))
 
         Dim Payment = P.Txn("BillPaymentCheck", "1" & Id)
         Assert.Equal("Bank" & Id, Ref(Payment, "BankAccountRef"))
@@ -175,6 +178,9 @@ Public Class PurchaseImportTests
         ' A payment above what is open pays the open amount.
         Assert.Equal("100.00", P.Txn("BillPaymentCheck", "2" & Id).Element("Amount").Value)
         Assert.Equal("true", P.Txn("Bill", "A" & Id).Element("IsPaid").Value)
+        ' The next payment on the same bill pays what the first left open.
+        Assert.Equal("30.00", P.Txn("BillPaymentCheck", "4" & Id).Element("Amount").Value)
+        Assert.Equal("0.00", P.Txn("Bill", "C" & Id).Element("OpenAmount").Value)
     End Sub
 
     <Fact>
