@@ -43,7 +43,8 @@ Partial Friend Class frmMain
 
 		Dim InvoiceRet As IInvoiceRet
 
-		' False by default so every jump to Skip_All reports failure.
+		' False by default so every jump to Skip_All reports failure, but for the payment kept
+		' without pDoRPDel.
 		DoCMRefund = False
 
 		Dim InCntWorkedPosted As Integer
@@ -625,9 +626,8 @@ These_Might_Be_CreditMemos:
 
 
 									' With pDoRPDel the receive payment is deleted right after it
-									' is added. Without it, the call leaves through Skip_All, so
-									' it returns False even though the payment was added and
-									' logged.
+									' is added. Without it, the call leaves through Skip_All and
+									' returns True, as the payment was added and logged.
 									If pDoRPDel Then
 										'does not work with OLD EXCEL as it stops on error
 										If qbCommon.TxnDelSub(RefundCheckID, ENTxnDelType.ettdtReceivePayment, pOutReason) = False Then
@@ -640,6 +640,7 @@ These_Might_Be_CreditMemos:
 										DoWriteLog(AName, "", FullAmt, FullRefNo, "TRNS", RefundCheckID, qbCommon.ReceivePaymentRet, "Added / Deleted ", "")
 									Else
 										DoWriteLog(AName, "", FullAmt, FullRefNo, "TRNS", RefundCheckID, qbCommon.ReceivePaymentRet, "Added", "")
+										DoCMRefund = True
 										GoTo Skip_All
 									End If
 								End If
