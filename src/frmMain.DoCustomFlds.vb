@@ -316,8 +316,8 @@ Partial Friend Class frmMain
                         sAR = Split(TSOAR(WorkColM), vbTab)
                         sarCnt = UBound(sAR)
                         ' The ListID of the record being updated is the key for every
-                        ' data-extension write in this loop.
-                        sLID = pObj.listid.getValue
+                        ' data-extension write in this loop. A record being added has none.
+                        If Microsoft.VisualBasic.Left(SubListRet, 1) = "R" Then sLID = pObj.listid.getValue
                         If sarCnt > 0 Then
                             If sAR(0) <> "" And sAR(1) <> "" Then
                                 ' Custom fields are written only on Ret objects, since an existing

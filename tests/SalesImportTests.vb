@@ -205,6 +205,27 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub CustomFieldsOfACustomerAddRecordAreSkippedWithoutAnError()
+        P.OnUi(Sub()
+                   Dim F = aTransImporterM.FormCustomFlds
+                   If CommonM.Flds Is Nothing Then CommonM.Flds = {""}
+                   F.optCFCustomerUpdate(1).Checked = True
+                   F.cboColCFCust(0).Text = """Blue"""
+                   F.cboCFCust(0).Text = "Color" & Id
+                   ' A record being added has no ListID yet, and its custom fields are written only on a record that exists.
+                   Dim Args As Object() = {New Interop.QBFC16.ICustomerAdd, ""}
+                   Try
+                       GetType(frmMain).GetMethod("DoCustomFldsLists", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormMain, Args)
+                   Finally
+                       F.optCFCustomerUpdate(0).Checked = True
+                       F.cboColCFCust(0).Text = ""
+                       F.cboCFCust(0).Text = ""
+                   End Try
+                   Assert.Equal("", Args(1))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CustomerAddedWithAJobStatusNumberGetsThatStatus()
         P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id, pJobStatus:="5")))
 
