@@ -158,7 +158,7 @@ get_out:
     End Function
 
     Public Function GetQtyWithPerOld(pItem As String, pQtyStr As String,
-                                  pOutCFUnitsPerStr As String, pOutCFUnitsPerDbl As Double,
+                                  ByRef pOutCFUnitsPerStr As String, ByRef pOutCFUnitsPerDbl As Double,
                                    Optional ByRef pOutReason As String = "") As String
         Dim CFUnitsPer As String = UCase(FormSettings.cboCFItemUnitsPer.Text)
         Dim Qty As String = pQtyStr

@@ -226,6 +226,16 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub OldUnitsPerConversionHandsItsUnitsPerOutputsBack()
+        P.OnUi(Sub()
+                   Dim UnitsPer As String = "x", Factor As Double = 1
+                   Assert.Equal("5", aTransImporterM.GetQtyWithPerOld("", "5", UnitsPer, Factor))
+                   ' A blank item has no Units Per field: blank, and -8888 for the factor.
+                   Assert.Equal({"", "-8888"}, {UnitsPer, CStr(Factor)})
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CustomerAddedWithAJobStatusNumberGetsThatStatus()
         P.OnUi(Sub() Assert.True(qbCommon.CustomerAddSub("Smith" & Id, pJobStatus:="5")))
 
