@@ -43,8 +43,8 @@ Partial Friend Class frmMain
 
 		Dim InvoiceRet As IInvoiceRet
 
-		' False by default so every jump to Skip_All reports failure, but for the payment kept
-		' without pDoRPDel.
+		' False by default so every jump to Skip_All reports failure, except the one after a
+		' payment added and kept without pDoRPDel.
 		DoCMRefund = False
 
 		Dim InCntWorkedPosted As Integer

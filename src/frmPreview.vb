@@ -473,7 +473,7 @@ exitinterations:
                         WhereAT = ExcelXX
                         MyColNo = Col2Int(CBO.Text, Nothing, "")
                         War = myWS.Range(sFirstLine).Value
-                        If CInt(Val(FormMain.txtRowStart.Text)) <= myRowStartLess1 Then war(2, 1) = war(1, 1)
+                        If CInt(Val(FormMain.txtRowStart.Text)) <= myRowStartLess1 Then War(2, 1) = War(1, 1)
                     Else
                         K = GetCTLIndex(CBO)
                         ' Called twice with the same control index. The first call, with no field
