@@ -348,7 +348,7 @@ L0:
             Else
 
                 iniFFn = LorveTorProdPath & "\" & iniFn
-
+                ff2 = RegistryStuff.regQuery_A_Key(RegistryHive.LocalMachine, "Software\LorveTor\TIM400", "Config", True, "")
                 If ff2 = "1" Then
                     iniFFn = iniFFnInUserData
                     bProdPathInUserAppData = True

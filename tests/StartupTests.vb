@@ -39,6 +39,33 @@ Public Class StartupTests
                End Sub)
     End Sub
 
+    ''' <summary>The settings-file step of the start (GetINIFFN "CM") against what the registry
+    ''' stores for the program (Config "1": the user-data copy, as the check call stores "0").</summary>
+    <Fact>
+    Public Sub SettingsFileStepFollowsTheStoredConfiguration()
+        Const Key As String = "Software\LorveTor\TIM400"
+        Dim HadKey As Boolean = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Key) IsNot Nothing
+        P.OnUi(Sub()
+                   Dim Was As String() = {CommonM.iniFFn, CommonM.iniFFnInPgmfiles, OSCommon.ProdPath, CommonM.Msg}
+                   Try
+                       Microsoft.Win32.Registry.SetValue("HKEY_LOCAL_MACHINE\" & Key, "Config", "1")
+                       CommonM.GetINIFFN("CM", False, "")
+                       Assert.True(CommonM.bIniInUserAppData)
+                       Assert.True(CommonM.bProdPathInUserAppData)
+                   Finally
+                       CommonM.iniFFn = Was(0) : CommonM.iniFFnInPgmfiles = Was(1) : OSCommon.ProdPath = Was(2) : CommonM.Msg = Was(3)
+                       CommonM.bIniInUserAppData = False : CommonM.bProdPathInUserAppData = False
+                       If HadKey Then
+                           Using K = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Key, True)
+                               K.DeleteValue("Config", False)
+                           End Using
+                       Else
+                           Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(Key, False)
+                       End If
+                   End Try
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub StartWithListCachingLoadsTheItemsAndVendorsTheSettingsCachedWithoutAnError()
         Dim Logged As Integer = P.ErrLog().Length
