@@ -386,6 +386,7 @@ L0:
                     Catch ex As Exception
                         Dim i As Integer
                         i = i
+                        Throw
                     End Try
                     Ern = Err.Number
                     Erd = Err.Description

@@ -40,9 +40,10 @@ Public Class StartupTests
     End Sub
 
     ''' <summary>The settings-file step of the start (GetINIFFN "CM") against what the registry
-    ''' stores for the program (Config "1": the user-data copy, as the check call stores "0").</summary>
+    ''' stores for the program (Config "1": the user-data copy, as the check call stores "0"),
+    ''' and with the copy of the program folder that a first start makes.</summary>
     <Fact>
-    Public Sub SettingsFileStepFollowsTheStoredConfiguration()
+    Public Sub SettingsFileStepFollowsTheStoredConfigurationAndReportsAFailedCopy()
         Const Key As String = "Software\LorveTor\TIM400"
         Dim HadKey As Boolean = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Key) IsNot Nothing
         P.OnUi(Sub()
@@ -52,6 +53,15 @@ Public Class StartupTests
                        CommonM.GetINIFFN("CM", False, "")
                        Assert.True(CommonM.bIniInUserAppData)
                        Assert.True(CommonM.bProdPathInUserAppData)
+                       ' The copy of the program folder into a working folder that already holds one of
+                       ' its files fails: reported, and Program Files used.
+                       OSCommon.ProdPath = Path.Combine(P.Root, "CopyFails") & "\"
+                       Directory.CreateDirectory(OSCommon.ProdPath)
+                       File.WriteAllText(OSCommon.ProdPath & "SampleInvoice.csv", "")
+                       Dim Reason As String = ""
+                       CommonM.GetINIFFN("CM", True, Reason)
+                       Assert.StartsWith("Could not create/copy Program Files data to Shared Docs", Reason)
+                       Assert.Equal(OSCommon.LorveTorProductProgramFiles, OSCommon.ProdPath)
                    Finally
                        CommonM.iniFFn = Was(0) : CommonM.iniFFnInPgmfiles = Was(1) : OSCommon.ProdPath = Was(2) : CommonM.Msg = Was(3)
                        CommonM.bIniInUserAppData = False : CommonM.bProdPathInUserAppData = False
