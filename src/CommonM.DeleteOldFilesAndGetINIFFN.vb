@@ -318,9 +318,9 @@ L0:
         Try
 
 
-            ' Saves the current iniFFn as the Program Files path before any branch below can
-            ' change iniFFn.
-            iniFFnInPgmfiles = iniFFn
+            ' Saves the current iniFFn as the Program Files path, unless it is the user-data copy,
+            ' before any branch below can change iniFFn.
+            If iniFFn <> iniFFnInUserData Then iniFFnInPgmfiles = iniFFn
             If pWhere = "chk" Then
                 If thisPV < 9 Then
                     bIniInUserAppData = False
