@@ -54,7 +54,7 @@ Partial Module qbCommon
             EstimateAdd.IsActive.SetValue(fPending)
         End If
 
-        DoSalesAddr(EstimateAdd, pBAddrAR)
+        DoSalesAddr(EstimateAdd, pBAddrAR, pSAddrAR)
         ' Tax-included pricing is set only outside the US and only when option 15 is checked.
         If Not QBCountry = "US" Then
             If FormMain.lstOptSettings.GetItemChecked(15) Then

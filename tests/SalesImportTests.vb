@@ -126,12 +126,13 @@ Public Class SalesImportTests
 
     <Fact>
     Public Sub EstimateIsPricedByItsMarkup()
-        Assert.True(Import("Estimate", {InvoiceHeader,
-                                        "Smith" & Id & ",,,Layout" & Id & ",Store layout review,6,75.00,2024-01-05,E" & Id}))
+        Assert.True(Import("Estimate", {InvoiceHeader & ",S1,S2,S3,S City,S State,S Post Code",
+                                        "Smith" & Id & ",,,Layout" & Id & ",Store layout review,6,75.00,2024-01-05,E" & Id & ",,,,,,,Dock 4,,,Riverton,IL,62561"}))
 
         Dim Est = P.Txn("Estimate", "E" & Id)
         Assert.Equal("450.00", Est.Element("TotalAmount").Value)
         Assert.Equal("Store layout review", Est.Element("EstimateLineRet").Element("Desc").Value)
+        Assert.Equal("Riverton", Est.Element("ShipAddress").Element("City").Value)
     End Sub
 
     <Fact>
