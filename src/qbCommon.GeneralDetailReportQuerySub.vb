@@ -50,6 +50,7 @@ Partial Module qbCommon
 
             B = IsNothing(pListID) OrElse (pListID = "")
             If Not B AndAlso Not IsArray(pListID) Then
+                QBAddVal(lGeneralDetailReportQueryRq.ReportEntityFilter.ORReportEntityFilter.ListIDList, pListID, False)
                 B = True
             End If
 

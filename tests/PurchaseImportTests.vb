@@ -199,6 +199,19 @@ Public Class PurchaseImportTests
         Assert.Equal("70.00", P.Txn("Bill", "A" & Id).Element("OpenAmount").Value)
     End Sub
 
+    <Fact>
+    Public Sub UnpaidBillsReportForAVendorsListIDHasOnlyThatVendorsBills()
+        Assert.True(Import("Bill", {BillHeader,
+                                    "Parts" & Id & ",,,,Parts,,100.00,2024-02-01,A" & Id & ",,,,,,,,,,Supplies" & Id,
+                                    "Tools" & Id & ",,,,Tools,,60.00,2024-02-02,B" & Id & ",,,,,,,,,,Supplies" & Id}))
+        Dim VendorID As String = Named("Vendor", "Parts" & Id).Element("ListID").Value
+        Dim Titles As String() = Nothing, Data As String(,) = Nothing, Totals As String(,) = Nothing
+        P.OnUi(Sub() Assert.True(qbCommon.GeneralDetailReportQuerySub(Titles, Data, Totals, "", VendorID, "", "", Interop.QBFC16.ENGeneralDetailReportType.gdrtUnpaidBillsDetail,
+                                                                     pColsLO:=New List(Of Interop.QBFC16.ENIncludeColumn) From {Interop.QBFC16.ENIncludeColumn.icName})))
+        Dim NameCol As Integer = Array.IndexOf(Titles, "Name")
+        Assert.Equal({"Parts" & Id}, Enumerable.Range(0, Data.GetLength(0)).Select(Function(R) Data(R, NameCol)).Where(Function(N) N <> "").Distinct)
+    End Sub
+
     <Theory>
     <InlineData("Bank", "BillPaymentCheck", "BankAccountRef")>
     <InlineData("Card", "BillPaymentCreditCard", "CreditCardAccountRef")>
