@@ -283,6 +283,9 @@ Partial Module qbCommon
                                 lColTitleText = lColData.value.GetValue()
                                 If IsNumeric(lColTitleText) Then
                                 End If
+                                ' Kept as the subtotal values are above.
+                                pRepTotalAR(iRowData, lColID) = lColTitleText
+                                If pPutTotalInReportArray AndAlso pRepDataAR(iRowData, lColID) = "" Then pRepDataAR(iRowData, lColID) = lColTitleText
                             End If
                             If lColData.dataType IsNot Nothing Then
                                 lDataType = lColData.dataType.GetValue()

@@ -209,7 +209,9 @@ Public Class PurchaseImportTests
         P.OnUi(Sub() Assert.True(qbCommon.GeneralDetailReportQuerySub(Titles, Data, Totals, "", VendorID, "", "", Interop.QBFC16.ENGeneralDetailReportType.gdrtUnpaidBillsDetail,
                                                                      pColsLO:=New List(Of Interop.QBFC16.ENIncludeColumn) From {Interop.QBFC16.ENIncludeColumn.icName})))
         Dim NameCol As Integer = Array.IndexOf(Titles, "Name")
-        Assert.Equal({"Parts" & Id}, Enumerable.Range(0, Data.GetLength(0)).Select(Function(R) Data(R, NameCol)).Where(Function(N) N <> "").Distinct)
+        Assert.Equal({"Parts" & Id}, Enumerable.Range(0, Data.GetLength(0)).Select(Function(R) Data(R, NameCol)).Where(Function(N) N Like "*" & Id))
+        ' The report's closing total row is kept in the totals and in the data, in the row after the bill's.
+        Assert.Equal({"TOTAL", "TOTAL"}, {Totals(1, 1), Data(1, 1)})
     End Sub
 
     <Theory>
