@@ -63,7 +63,7 @@ Partial Module qbCommon
         ItemSitesQuery = RequestMsgSet.AppendItemSitesQueryRq
         RequestMsgSet.Attributes.OnError = 0
         ItemSitesQuery.ActiveStatus.SetValue(pActive)
-        QBAddVal(ItemSitesQuery.ORItemSitesQuery.ItemSitesFilter.ORItemSitesFilter.ItemSiteFilter.ItemFilter.ORItemFilter.FullNameList, pSiteName, False)
+        QBAddVal(ItemSitesQuery.ORItemSitesQuery.ItemSitesFilter.ORItemSitesFilter.ItemSiteFilter.SiteFilter.ORSiteFilter.FullNameList, pSiteName, False)
 
         If Len(pListID) > 0 Then
             ItemSitesQuery.ORItemSitesQuery.ListIDList.Add(pListID)

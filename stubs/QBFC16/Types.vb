@@ -2117,6 +2117,7 @@ Namespace Interop.QBFC16
         Inherits QBObject
         Public Property FullNameList As New IBSTRList
         Public Property ItemFilter As New IItemFilter
+        Public Property SiteFilter As New ISiteFilter
     End Class
 
     Public Class IItemSitesFilter
@@ -2854,6 +2855,11 @@ Namespace Interop.QBFC16
     Public Class IORSalesTaxLineRet
         Inherits QBObject
         Public Property Amount As New IQBAmountType
+    End Class
+
+    Public Class IORSiteFilter
+        Inherits QBObject
+        Public Property FullNameList As New IBSTRList
     End Class
 
     Public Class IORTermsRet
@@ -3730,6 +3736,11 @@ Namespace Interop.QBFC16
     Public Class IShippingLineRet
         Inherits QBObject
         Public Property Amount As New IQBAmountType
+    End Class
+
+    Public Class ISiteFilter
+        Inherits QBObject
+        Public Property ORSiteFilter As New IORSiteFilter
     End Class
 
     Public Class IStandardTermsAdd
