@@ -195,7 +195,6 @@ Partial Module qbCommon
 
         fnDebug("SalesOrder Query Sub count=" & SalesOrderRetList.Count, 5, False, True, True, False, False, False, 2000000, 0, "")
 
-        LineLoopCount = 0
         For OrderNdx = 0 To SalesOrderRetList.Count - 1
           ' This counts every order returned, including rejected ones. The status label reports it
           ' as the total.
@@ -249,6 +248,7 @@ Partial Module qbCommon
           ' With no line patterns every order passes. Otherwise an order is kept only if at least
           ' one line matches either Like pattern. The patterns are uppercased first.
           ExistsOK = pLineDescMustHave = "" AndAlso pLineItemMustHave = ""
+          LineLoopCount = 0
           If Not SalesOrderRet.ORSalesOrderLineRetList Is Nothing Then
             For LineNdx As Short = 0 To SalesOrderRet.ORSalesOrderLineRetList.Count - 1
               If SalesOrderRet.ORSalesOrderLineRetList.Count <= 0 OrElse LineNdx < 0 Then
@@ -285,7 +285,7 @@ Partial Module qbCommon
                 End If
               End If
               LineLoopCount = LineLoopCount + 1
-              ' The count resets for each batch. More than 30000 lines in one batch shows the message
+              ' The count resets for each order. More than 30000 lines in one order shows the message
               ' and returns False.
               If LineLoopCount > 30000 Then
                 'this has to stop here

@@ -125,6 +125,21 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
+    Public Sub SalesOrderQueryTakesAnswerWhoseOrdersHaveOver30000LinesInAll()
+        Dim Order As String = "<SalesOrderAddRq><SalesOrderAdd><CustomerRef><FullName>Big" & Id & "</FullName></CustomerRef>" &
+                              String.Concat(Enumerable.Repeat("<SalesOrderLineAdd><Desc>Bolt</Desc></SalesOrderLineAdd>", 15001)) & "</SalesOrderAdd></SalesOrderAddRq>"
+        P.Company("<CustomerAddRq><CustomerAdd><Name>Big" & Id & "</Name></CustomerAdd></CustomerAddRq>", Order, Order)
+        Dim Orders As List(Of Interop.QBFC16.ISalesOrderRet) = Nothing
+        Try
+            P.OnUi(Sub() Assert.True(qbCommon.SalesOrderQuerySub("Big" & Id, pTrnsLO:=Orders)))
+            Assert.Equal(2, Orders.Count)
+        Finally
+            P.Company(P.Records("SalesOrder").Where(Function(O) O.Element("CustomerRef").Element("FullName").Value = "Big" & Id).
+                      Select(Function(O) "<TxnDelRq><TxnDel><TxnDelType>SalesOrder</TxnDelType><TxnID>" & O.Element("TxnID").Value & "</TxnID></TxnDel></TxnDelRq>").ToArray)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EstimateIsPricedByItsMarkup()
         Assert.True(Import("Estimate", {InvoiceHeader & ",S1,S2,S3,S City,S State,S Post Code",
                                         "Smith" & Id & ",,,Layout" & Id & ",Store layout review,6,75.00,2024-01-05,E" & Id & ",,,,,,,Dock 4,,,Riverton,IL,62561"}))
