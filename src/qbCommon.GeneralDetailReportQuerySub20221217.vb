@@ -58,7 +58,7 @@ Partial Friend Module qbCommon
                 QBAddVal(GeneralDetailReportQueryRq.ReportEntityFilter.ORReportEntityFilter.FullNameList, pName)
             End If
 
-            B = IsNothing(pListID) OrElse pListID = "" : If Not B AndAlso Not IsArray(pListID) Then B = True
+            B = IsNothing(pListID) OrElse pListID = "" : If Not B AndAlso Not IsArray(pListID) Then QBAddVal(GeneralDetailReportQueryRq.ReportEntityFilter.ORReportEntityFilter.ListIDList, pListID, False) : B = True
             If Not B Then
             End If
             GeneralDetailReportQueryRq.ReportDetailLevelFilter.SetValue(pDetailLevel)
@@ -263,6 +263,9 @@ Partial Friend Module qbCommon
                                 AName = ColData.value.GetValue() ' The value of this specific data element.
                                 If IsNumeric(AName) Then
                                 End If
+                                ' Kept as the subtotal values are above.
+                                pRepTotalAR(ii, Col) = AName
+                                If pPutTotalInReportArray AndAlso pRepDataAR(ii, Col) = "" Then pRepDataAR(ii, Col) = AName
                                 ColTitleCnt = ColTitleCnt
                             End If
                             If ColData.dataType IsNot Nothing Then
