@@ -852,9 +852,9 @@ Err_Renamed:
                         ThisCacheCustomerNdx = CustomerNdx
                         CustomerNdx = CustomerNdx + 1
                         sWhatU = "N"
+                        'mark objects used for caching
+                        CustomerCollection.Add(CustomerDeltaRet)
                     End If
-                    'mark objects used for caching
-                    CustomerCollection.Add(CustomerDeltaRet)
                     If Not IsNothing(pOutIndAR) Then
                         pOutIndAR(cAR) = sWhatU
                     End If
@@ -1003,9 +1003,8 @@ Err_Renamed:
                         ThisCacheVendorNdx = VendorNdx
                         VendorNdx = VendorNdx + 1
                         sWhatU = "N"
-
+                        VendorCollection.Add(VendorDeltaRet)
                     End If
-                    VendorCollection.Add(VendorDeltaRet)
                     If Not IsNothing(pOutIndAR) Then
                         pOutIndAR(cAR) = sWhatU
                     End If
@@ -1285,9 +1284,9 @@ Err_Renamed:
                 ThisCacheItemNdx = k
                 ItemXNdx = k + 1
                 sWhatU = "N"
-AddToItemCollection:
                 'mark objects used for caching
                 qbCommon.ItemCollection.Add(ORItemDeltaRet)
+AddToItemCollection:
                 pOutIndAR(cAR) = sWhatU
                 cAR = cAR + 1
             Next

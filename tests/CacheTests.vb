@@ -71,6 +71,27 @@ Public Class CacheTests
                    Assert.True(CommonM.CollectionReplace(One, 1, "Only changed"))
                    Assert.Equal({"Only changed"}, One.Cast(Of String))
                End Sub)
+        ' A delta of the customers and vendors just loaded finds each in the cache ("I"): each is
+        ' replaced in its place and not added again, so the lists keep their length.
+        P.Company("<CustomerAddRq><CustomerAdd><Name>DCust" & Id & "</Name></CustomerAdd></CustomerAddRq>",
+                  "<VendorAddRq><VendorAdd><Name>DVend" & Id & "</Name></VendorAdd></VendorAddRq>")
+        P.OnUi(Sub()
+                   Dim B = aTransImporterM.FormSettingsBase
+                   aTransImporterM.FormMain.mnuLoadQBCustomers_Click(Nothing, Nothing)
+                   aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing)
+                   Dim Counts As Integer() = {qbCommon.CustomerCollection.Count, qbCommon.VendorCollection.Count}
+                   QBCache.CacheFileDateMod = Date.FromOADate(0)
+                   B.chkCacheDeltaQuery.Checked = True
+                   B.dtpCacheLastQDate.Value = Today : B.dtpCacheLastQTime.Value = Today
+                   Dim C As Object = New String() {}, V As Object = New String() {}
+                   Try
+                       QBCache.CacheAddDeltaCustomers(C) : QBCache.CacheAddDeltaVendors(V)
+                   Finally
+                       B.chkCacheDeltaQuery.Checked = False
+                   End Try
+                   Assert.Equal({"I", "I"}, {C(0), V(0)})
+                   Assert.Equal(Counts, {qbCommon.CustomerCollection.Count, qbCommon.VendorCollection.Count})
+               End Sub)
     End Sub
 
     <Fact>
