@@ -758,7 +758,7 @@ Err_Renamed:
                     TmpIn = Trim(Left(TmpIn, j - 1))
                 End If
                 .dtpCacheLastQDate.Value = CDate(TmpIn)
-                .dtpCacheLastQTime.Value = CDate(TmpIn2)
+                .dtpCacheLastQTime.Value = CDate(TmpIn & " " & TmpIn2)
                 CacheDateDone = CDate(TmpIn)
                 CacheTimeDone = CDate(TmpIn2)
             End If
@@ -911,7 +911,7 @@ Err_Renamed:
                     TmpIn = Trim(Left(TmpIn, j - 1))
                 End If
                 .dtpCacheLastQDate.Value = CDate(TmpIn)
-                .dtpCacheLastQTime.Value = CDate(TmpIn2)
+                .dtpCacheLastQTime.Value = CDate(TmpIn & " " & TmpIn2)
                 CacheDateDone = CDate(TmpIn)
                 CacheTimeDone = CDate(TmpIn2)
             End If
@@ -1179,7 +1179,7 @@ Err_Renamed:
 
             ' These values become the cache time that WriteQBCacheFromAR puts in the header.
             aTransImporterM.FormSettingsBase.dtpCacheLastQDate.Value = Today
-            aTransImporterM.FormSettingsBase.dtpCacheLastQTime.Value = TimeOfDay
+            aTransImporterM.FormSettingsBase.dtpCacheLastQTime.Value = Now
             Dim cAR As Integer
             Dim OrigCnt As Integer
 

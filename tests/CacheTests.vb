@@ -71,26 +71,28 @@ Public Class CacheTests
                    Assert.True(CommonM.CollectionReplace(One, 1, "Only changed"))
                    Assert.Equal({"Only changed"}, One.Cast(Of String))
                End Sub)
-        ' A delta of the customers and vendors just loaded finds each in the cache ("I"): each is
-        ' replaced in its place and not added again, so the lists keep their length.
+        ' A delta of the customers, vendors and items just loaded, from a cache file of today, finds
+        ' each in the cache ("I"): each is replaced in its place and not added again, so the lists
+        ' keep their length (the items grow only by those the delta finds new, "N").
         P.Company("<CustomerAddRq><CustomerAdd><Name>DCust" & Id & "</Name></CustomerAdd></CustomerAddRq>",
-                  "<VendorAddRq><VendorAdd><Name>DVend" & Id & "</Name></VendorAdd></VendorAddRq>")
+                  "<VendorAddRq><VendorAdd><Name>DVend" & Id & "</Name></VendorAdd></VendorAddRq>",
+                  "<ItemServiceAddRq><ItemServiceAdd><Name>DItem" & Id & "</Name><SalesOrPurchase><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>")
         P.OnUi(Sub()
                    Dim B = aTransImporterM.FormSettingsBase
                    aTransImporterM.FormMain.mnuLoadQBCustomers_Click(Nothing, Nothing)
                    aTransImporterM.FormMain.mnuLoadQBVendors_Click(Nothing, Nothing)
-                   Dim Counts As Integer() = {qbCommon.CustomerCollection.Count, qbCommon.VendorCollection.Count}
-                   QBCache.CacheFileDateMod = Date.FromOADate(0)
+                   aTransImporterM.FormMain.mnuLoadQBItems_Click(Nothing, Nothing)
+                   Dim Counts As Integer() = {qbCommon.CustomerCollection.Count, qbCommon.VendorCollection.Count, qbCommon.ItemCollection.Count}
+                   QBCache.CacheFileDateMod = Today
                    B.chkCacheDeltaQuery.Checked = True
-                   B.dtpCacheLastQDate.Value = Today : B.dtpCacheLastQTime.Value = Today
-                   Dim C As Object = New String() {}, V As Object = New String() {}
+                   Dim C As Object = New String() {}, V As Object = New String() {}, I As Object = New String() {}
                    Try
-                       QBCache.CacheAddDeltaCustomers(C) : QBCache.CacheAddDeltaVendors(V)
+                       QBCache.CacheAddDeltaCustomers(C) : QBCache.CacheAddDeltaVendors(V) : QBCache.CacheAddDeltaItems(I)
                    Finally
                        B.chkCacheDeltaQuery.Checked = False
                    End Try
-                   Assert.Equal({"I", "I"}, {C(0), V(0)})
-                   Assert.Equal(Counts, {qbCommon.CustomerCollection.Count, qbCommon.VendorCollection.Count})
+                   Assert.Equal({"I", "I", "I"}, {C(0), V(0), I(0)})
+                   Assert.Equal(Counts, {qbCommon.CustomerCollection.Count, qbCommon.VendorCollection.Count, qbCommon.ItemCollection.Count - CType(I, Object()).Count(Function(X) X = "N")})
                End Sub)
     End Sub
 
