@@ -208,36 +208,35 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
-    Public Sub CustomFieldsOfAnEmployeeRecordAreSkippedWithoutAnError()
+    Public Sub CustomFieldsOfAnEmployeeOrOfACustomerBeingAddedAreSkippedWithoutAnError()
         P.OnUi(Sub()
+                   ' The record and the reason, as DoCustomFldsLists takes them by reference; the reason it leaves.
+                   Dim Write = Function(Rec As Object) As Object
+                                   Dim Args As Object() = {Rec, ""}
+                                   GetType(frmMain).GetMethod("DoCustomFldsLists", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormMain, Args)
+                                   Return Args(1)
+                               End Function
+                   ' An employee record, a list type with no custom field mappings.
                    Dim Emp As Interop.QBFC16.IEmployeeRet = Nothing
                    Assert.True(qbCommon.EmployeeAddSub("Emp" & Id))
                    Assert.True(qbCommon.EmployeeQuerySub("Emp" & Id, pOutEmployeeRet:=Emp))
-                   ' The record and the reason, as DoCustomFldsLists takes them by reference.
-                   Dim Args As Object() = {Emp, ""}
-                   GetType(frmMain).GetMethod("DoCustomFldsLists", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormMain, Args)
-                   Assert.Equal("", Args(1))
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub CustomFieldsOfACustomerAddRecordAreSkippedWithoutAnError()
-        P.OnUi(Sub()
+                   Assert.Equal("", Write(Emp))
+                   ' A customer being added, with a mapped column: it has no ListID yet, and its custom
+                   ' fields are written only on a record that exists.
                    Dim F = aTransImporterM.FormCustomFlds
                    If CommonM.Flds Is Nothing Then CommonM.Flds = {""}
                    F.optCFCustomerUpdate(1).Checked = True
                    F.cboColCFCust(0).Text = """Blue"""
                    F.cboCFCust(0).Text = "Color" & Id
-                   ' A record being added has no ListID yet, and its custom fields are written only on a record that exists.
-                   Dim Args As Object() = {New Interop.QBFC16.ICustomerAdd, ""}
+                   Dim Reason As Object
                    Try
-                       GetType(frmMain).GetMethod("DoCustomFldsLists", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(aTransImporterM.FormMain, Args)
+                       Reason = Write(New Interop.QBFC16.ICustomerAdd)
                    Finally
                        F.optCFCustomerUpdate(0).Checked = True
                        F.cboColCFCust(0).Text = ""
                        F.cboCFCust(0).Text = ""
                    End Try
-                   Assert.Equal("", Args(1))
+                   Assert.Equal("", Reason)
                End Sub)
     End Sub
 
@@ -489,38 +488,23 @@ Public Class SalesImportTests
     End Sub
 
     <Fact>
-    Public Sub UnitSetsReadForIIFHoldTheRatiosOfTheirRelatedUnits()
-        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Weight" & Id & "</Name><UnitOfMeasureType>Weight</UnitOfMeasureType><BaseUnit><Name>Pound</Name><Abbreviation>lb</Abbreviation></BaseUnit>" &
-                  "<RelatedUnit><Name>Ton</Name><Abbreviation>t</Abbreviation><ConversionRatio>2000</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>")
-        P.OnUi(Sub()
-                   Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
-               End Sub)
-
-        Assert.Equal(2000D, qbCommon.UOMConversionDict("WEIGHT" & Id.ToUpper & ":TON"))
-    End Sub
-
-    <Fact>
-    Public Sub UnitSetsReadForIIFTakeMoreUnitsThanTheTablesStartWith()
-        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Pack" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
+    Public Sub UnitSetsReadForIIFHoldTheRatiosOfEverySet()
+        ' Two sets with only their base unit, then one related unit, then more units than the tables start with.
+        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Area" & Id & "</Name><UnitOfMeasureType>Area</UnitOfMeasureType><BaseUnit><Name>Acre</Name><Abbreviation>ac</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
+                  "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Volume" & Id & "</Name><UnitOfMeasureType>Volume</UnitOfMeasureType><BaseUnit><Name>Pint</Name><Abbreviation>pt</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>",
+                  "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Weight" & Id & "</Name><UnitOfMeasureType>Weight</UnitOfMeasureType><BaseUnit><Name>Pound</Name><Abbreviation>lb</Abbreviation></BaseUnit>" &
+                  "<RelatedUnit><Name>Ton</Name><Abbreviation>t</Abbreviation><ConversionRatio>2000</ConversionRatio></RelatedUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>",
+                  "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Pack" & Id & "</Name><UnitOfMeasureType>Count</UnitOfMeasureType><BaseUnit><Name>Each</Name><Abbreviation>ea</Abbreviation></BaseUnit>" &
                   String.Concat(Enumerable.Range(2, 30).Select(Function(N) "<RelatedUnit><Name>Pack of " & N & "</Name><Abbreviation>p" & N & "</Abbreviation><ConversionRatio>" & N & "</ConversionRatio></RelatedUnit>")) &
                   "</UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>")
         P.OnUi(Sub()
                    Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
                End Sub)
 
-        Assert.Equal(31D, qbCommon.UOMConversionDict("PACK" & Id.ToUpper & ":PACK OF 31"))
-    End Sub
-
-    <Fact>
-    Public Sub UnitSetsReadForIIFGoOnPastASetWithOnlyItsBaseUnit()
-        P.Company("<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Area" & Id & "</Name><UnitOfMeasureType>Area</UnitOfMeasureType><BaseUnit><Name>Acre</Name><Abbreviation>ac</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>" &
-                  "<UnitOfMeasureSetAddRq><UnitOfMeasureSetAdd><Name>Volume" & Id & "</Name><UnitOfMeasureType>Volume</UnitOfMeasureType><BaseUnit><Name>Pint</Name><Abbreviation>pt</Abbreviation></BaseUnit></UnitOfMeasureSetAdd></UnitOfMeasureSetAddRq>")
-        P.OnUi(Sub()
-                   Assert.True(qbCommon.UnitOfMeasureQuerySubFromIIF())
-               End Sub)
-
         ' The set read after the first is loaded too.
         Assert.Equal("Pint", qbCommon.UOMNameDict("VOLUME" & Id.ToUpper)(0))
+        Assert.Equal(2000D, qbCommon.UOMConversionDict("WEIGHT" & Id.ToUpper & ":TON"))
+        Assert.Equal(31D, qbCommon.UOMConversionDict("PACK" & Id.ToUpper & ":PACK OF 31"))
     End Sub
 
     <Fact>
