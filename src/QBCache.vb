@@ -967,7 +967,7 @@ Err_Renamed:
                             If VendorRet Is Nothing Then
                                 fnDebug("Gl, replacing cache Vendor collection from nothing to " & S1U)
                             Else
-                                S1V = UCase(CObj(VendorRet).FullName.GetValue)
+                                S1V = UCase(CObj(VendorRet).Name.GetValue)
                                 fnDebug("GL, Replacing cache Vendor collection from " & S1V & " to " & S1U)
                             End If
                             ListID = S2

@@ -4203,7 +4203,6 @@ Namespace Interop.QBFC16
         Public Property CustomerRef As New IQBBaseRef
         Public Property DataExtRetList As New IDataExtRetList
         Public Property EditSequence As New IQBIDType
-        Public Property FullName As New IQBStringType
         Public Property ListID As New IQBIDType
         Public Property Name As New IQBStringType
         Public Property Other As New IQBStringType
