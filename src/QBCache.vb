@@ -1287,7 +1287,7 @@ Err_Renamed:
                 'mark objects used for caching
                 qbCommon.ItemCollection.Add(ORItemDeltaRet)
 AddToItemCollection:
-                pOutIndAR(cAR) = sWhatU
+                If Not IsNothing(pOutIndAR) Then pOutIndAR(cAR) = sWhatU
                 cAR = cAR + 1
             Next
             CollectionClear(ItemDeltaCollection)

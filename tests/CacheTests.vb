@@ -73,7 +73,8 @@ Public Class CacheTests
                End Sub)
         ' A delta of the customers, vendors and items just loaded, from a cache file of today, finds
         ' each in the cache ("I"): each is replaced in its place and not added again, so the lists
-        ' keep their length (the items grow only by those the delta finds new, "N").
+        ' keep their length (the items grow only by those the delta finds new, "N"). An item delta
+        ' run without the output array merges too.
         P.Company("<CustomerAddRq><CustomerAdd><Name>DCust" & Id & "</Name></CustomerAdd></CustomerAddRq>",
                   "<VendorAddRq><VendorAdd><Name>DVend" & Id & "</Name></VendorAdd></VendorAddRq>",
                   "<ItemServiceAddRq><ItemServiceAdd><Name>DItem" & Id & "</Name><SalesOrPurchase><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>")
@@ -87,7 +88,8 @@ Public Class CacheTests
                    B.chkCacheDeltaQuery.Checked = True
                    Dim C As Object = New String() {}, V As Object = New String() {}, I As Object = New String() {}
                    Try
-                       QBCache.CacheAddDeltaCustomers(C) : QBCache.CacheAddDeltaVendors(V) : QBCache.CacheAddDeltaItems(I)
+                       QBCache.CacheAddDeltaCustomers(C) : QBCache.CacheAddDeltaItems(I) : QBCache.CacheAddDeltaVendors(V)
+                       Assert.True(QBCache.CacheAddDeltaItems())
                    Finally
                        B.chkCacheDeltaQuery.Checked = False
                    End Try
