@@ -1326,7 +1326,7 @@ Err_Renamed:
         pOutTxnIDAR = New String() {}
         qbCommon.RequestMsgSetD.ClearRequests()
 
-        ListDeletedQuery = CObj(qbCommon.QBSessionManager).AppendListDeletedQueryRq()
+        ListDeletedQuery = qbCommon.RequestMsgSetD.AppendListDeletedQueryRq()
 
 
         Dim i As Integer
@@ -1339,9 +1339,9 @@ Err_Renamed:
         QBSetVal(ListDeletedQuery.DeletedDateRangeFilter.FromDeletedDate, pFromDate)
         QBSetVal(ListDeletedQuery.DeletedDateRangeFilter.ToDeletedDate, pToDate)
 
-        qbCommon.RequestMsgSetD = CType(qbCommon.QBSessionManager.DoRequests(qbCommon.RequestMsgSet), IMsgSetRequest)
+        qbCommon.ResponseMsgSetD = qbCommon.QBSessionManager.DoRequests(qbCommon.RequestMsgSetD)
 
-        qbCommon.ResponseList = CObj(qbCommon.RequestMsgSetD).ResponseList
+        qbCommon.ResponseList = qbCommon.ResponseMsgSetD.ResponseList
         qbCommon.Response = qbCommon.ResponseList.GetAt(0)
         ' Only status code 0 with a detail fills the outputs. Other status codes leave them empty
         ' without raising an error.

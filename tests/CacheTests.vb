@@ -74,7 +74,7 @@ Public Class CacheTests
         ' A delta of the customers, vendors and items just loaded, from a cache file of today, finds
         ' each in the cache ("I"): each is replaced in its place and not added again, so the lists
         ' keep their length (the items grow only by those the delta finds new, "N"). An item delta
-        ' run without the output array merges too.
+        ' run without the output array merges too, and the query of the items deleted since runs.
         P.Company("<CustomerAddRq><CustomerAdd><Name>DCust" & Id & "</Name></CustomerAdd></CustomerAddRq>",
                   "<VendorAddRq><VendorAdd><Name>DVend" & Id & "</Name></VendorAdd></VendorAddRq>",
                   "<ItemServiceAddRq><ItemServiceAdd><Name>DItem" & Id & "</Name><SalesOrPurchase><AccountRef><FullName>Sales</FullName></AccountRef></SalesOrPurchase></ItemServiceAdd></ItemServiceAddRq>")
@@ -90,6 +90,9 @@ Public Class CacheTests
                    Try
                        QBCache.CacheAddDeltaCustomers(C) : QBCache.CacheAddDeltaItems(I) : QBCache.CacheAddDeltaVendors(V)
                        Assert.True(QBCache.CacheAddDeltaItems())
+                       Dim Deleted As String() = Nothing
+                       QBCache.ListDeletedQuerySub({Interop.QBFC16.ENListDelType.ldtItemService}, Nothing, CStr(Today), CStr(Today), Deleted)
+                       Assert.Empty(Deleted)
                    Finally
                        B.chkCacheDeltaQuery.Checked = False
                    End Try

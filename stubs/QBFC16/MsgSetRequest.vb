@@ -84,6 +84,7 @@ Namespace Interop.QBFC16
         Function AppendItemSubtotalQueryRq() As IItemSubtotalQuery
         Function AppendJournalEntryAddRq() As IJournalEntryAdd
         Function AppendJournalEntryQueryRq() As IJournalEntryQuery
+        Function AppendListDeletedQueryRq() As IListDeletedQuery
         Function AppendListDisplayModRq() As IListDisplayMod
         Function AppendOtherNameAddRq() As IOtherNameAdd
         Function AppendOtherNameQueryRq() As IOtherNameQuery
@@ -443,6 +444,10 @@ Namespace Interop.QBFC16
 
         Public Function AppendJournalEntryQueryRq() As IJournalEntryQuery Implements IMsgSetRequest.AppendJournalEntryQueryRq
             Return AppendRq(New IJournalEntryQuery)
+        End Function
+
+        Public Function AppendListDeletedQueryRq() As IListDeletedQuery Implements IMsgSetRequest.AppendListDeletedQueryRq
+            Return AppendRq(New IListDeletedQuery)
         End Function
 
         Public Function AppendListDisplayModRq() As IListDisplayMod Implements IMsgSetRequest.AppendListDisplayModRq
