@@ -260,10 +260,11 @@ Module QBCache
                         DoErrorsNoReturn(Msg, "WARNING" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate, Cancel to cancel operation", MsgBoxStyle.YesNoCancel, 7, True, False, True, False)
                         ' Cancel returns False but keeps caching enabled. Any other answer except
                         ' Yes turns caching off and returns False.
-                        If retB = MsgBoxResult.Cancel Then Return False
+                        If retB = MsgBoxResult.Cancel Then FileClose(ZS) : Return False
                         If Not retB = MsgBoxResult.Yes Then
                             frmSettingsBase.chkCacheEnabled.CheckState = CheckState.Unchecked
                             aTransImporterM.CacheStatusOrigStr = "D"
+                            FileClose(ZS)
                             Exit Function
                         End If
                     End If
@@ -338,6 +339,7 @@ Err_Renamed:
         End If
         ' After the prompt the load ends with False, and the rows already read stay in the arrays.
         DoErrorsNoReturn(Msg, "CRITICAL" & vbTab & vbTab & vbTab & Msg, "YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, True, False)
+        If ZS > 0 Then FileClose(ZS)
         Return False
     End Function
     ''' <summary>

@@ -71,6 +71,21 @@ Public Class CacheTests
                    Assert.True(CommonM.CollectionReplace(One, 1, "Only changed"))
                    Assert.Equal({"Only changed"}, One.Cast(Of String))
                End Sub)
+        ' A list cache file whose load ends in the error handler (an item dictionary index past its
+        ' limit; the box is answered Yes) is closed again, so nothing holds it open afterwards.
+        P.OnUi(Sub()
+                   Dim B = aTransImporterM.FormSettingsBase
+                   B.chkCacheEnabled.Checked = True
+                   Try
+                       QBCache.CacheHouseKeeper()
+                       File.WriteAllLines(QBCache.QBCacheFFn, {"!CUSTITEMDICT" & vbTab & "INDEX" & vbTab & "LABEL", "CUSTITEMDICT" & vbTab & "600" & vbTab & "Colour"})
+                       Assert.False(QBCache.BuildListARsFromCache())
+                       File.Open(QBCache.QBCacheFFn, FileMode.Open, FileAccess.Read, FileShare.None).Close()
+                   Finally
+                       B.chkCacheEnabled.Checked = False
+                       File.Delete(QBCache.QBCacheFFn)
+                   End Try
+               End Sub)
         ' A delta of the customers, vendors and items just loaded, from a cache file of today, finds
         ' each in the cache ("I"): each is replaced in its place and not added again, so the lists
         ' keep their length (the items grow only by those the delta finds new, "N"). An item delta
