@@ -17,8 +17,7 @@ Partial Module qbCommon
         ' Clears earlier requests so DoRequests sends only the set query appended below.
         RequestMsgSetQ.ClearRequests()
 
-        ' Recreated on every call because the Add calls below throw on a key that is already
-        ' present.
+        ' Recreated on every call, so no entry of an earlier call stays.
         UOMNameDict = New Dictionary(Of String, String()) ' clear dictionary NOTES names may contain comma, so can't stringbuilder
         UOMAbvDict = New Dictionary(Of String, String())
         UOMConversionDict = New Dictionary(Of String, Decimal)
@@ -218,8 +217,8 @@ Partial Module qbCommon
                         UOMConversionRatioAR(I, UOMNdx) = ValDecSymFun(TCnvRto, "")
                         ' The key is SET:UNIT in upper case; "Weight" and "Pound" give
                         ' "WEIGHT:POUND". This dictionary is recreated on every call. A repeated
-                        ' key throws and ends in the error handler.
-                        UOMConversionDict.Add(Tname.ToUpper & ":" & T.ToUpper, Convert.ToDecimal(TCnvRto))
+                        ' key keeps the first ratio.
+                        If Not UOMConversionDict.ContainsKey(Tname.ToUpper & ":" & T.ToUpper) Then UOMConversionDict.Add(Tname.ToUpper & ":" & T.ToUpper, Convert.ToDecimal(TCnvRto))
                         ' Adds 20 columns when the next column would fall past the end. With
                         ' columns 0 to 20 and a count of 20, column 21 is needed, so the bound
                         ' becomes 40. ReDim Preserve can change only the last dimension, so the
@@ -252,9 +251,9 @@ Partial Module qbCommon
                     UOMNdx += 1
                 End If
                 ' Keys are upper-cased set names. Lookups must upper-case too. A second set with
-                ' the same name throws and goes to the error handler.
-                UOMNameDict.Add(Tname.ToUpper, R)
-                UOMAbvDict.Add(Tname.ToUpper, R2)
+                ' the same name is not stored; the first one's units stay.
+                If Not UOMNameDict.ContainsKey(Tname.ToUpper) Then UOMNameDict.Add(Tname.ToUpper, R)
+                If Not UOMAbvDict.ContainsKey(Tname.ToUpper) Then UOMAbvDict.Add(Tname.ToUpper, R2)
             Next
         Next
         WhereAT = "UOMQS, Almost Done"
