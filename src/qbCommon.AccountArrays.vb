@@ -55,7 +55,7 @@ Partial Module qbCommon
             If bOK = False Then iX = iX : GoTo EXITP
 
             WhereAT = "After Accounts 222"
-            sMSg = lOR.Type.GetAsString : sMT = sMSg
+            sMSg = lOR.Type.GetAsString : sMT = lOR.Type.GetValue
             WhereAT = "After Accounts 222111"
             ' A negative type skips the type and description steps. The arrays were already filled
             ' by AddAccntToAR.

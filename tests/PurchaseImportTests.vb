@@ -82,6 +82,18 @@ Public Class PurchaseImportTests
                            End Sub))
 
         Assert.Equal("OtherExpense", Named("Account", "Supplies" & Id).Element("AccountType").Value)
+        ' With Verify Purchase Accounts Immediately the account is added and recorded before the bill, without an error.
+        Dim Logged As Integer = P.ErrLog().Length
+        Assert.True(P.Import(InFolder, "Verify" & Id & ".csv", "Bill", {BillHeader, "Office" & Id & ",,,,Toner,,30.00,2024-01-13,D" & Id & ",,,,,,,,,,Postage" & Id},
+                             Sub()
+                                 WasPV = CommonM.thisPV : CommonM.thisPV = 8
+                                 aTransImporterM.FormMain.lstOptSettingsPremier.SetItemChecked(6, True)
+                             End Sub,
+                             Sub()
+                                 aTransImporterM.FormMain.lstOptSettingsPremier.SetItemChecked(6, False)
+                                 CommonM.thisPV = WasPV
+                             End Sub))
+        Assert.DoesNotContain("ERROR", P.ErrLog().Substring(Logged))
     End Sub
 
     <Fact>
