@@ -89,7 +89,7 @@ Partial Module qbCommon
 
         If ThisAccntNdx > -1 Then
             WhereAT = "after Accounts 222555"
-            If bX = False Then
+            If bX = False And Not (lOR Is Nothing) Then
                 bOK = AddAccntToAR(pAccount, lOR, pAccntType, False)
             Else
                 bOK = True
