@@ -533,10 +533,10 @@ ErrorHandler:
                 If Right(MapKeyValAR(MapKeyMax), 1) = Chr(34) Then MapKeyValAR(MapKeyMax) = Left(MapKeyValAR(MapKeyMax), Len(MapKeyValAR(MapKeyMax)) - 1)
                 With My.Forms.frmMain
                     ' "KEY=" with nothing after it takes column B instead, trimmed but not
-                    ' upper-cased. The IMPORTTYPE and layout handling below then does not run for
-                    ' that line.
+                    ' upper-cased, or stays empty when there is no column B. The IMPORTTYPE and
+                    ' layout handling below then does not run for that line.
                     If Len(MapKeyValAR(MapKeyMax)) = 0 Then
-                        MapKeyValAR(MapKeyMax) = Trim(sLine(1))
+                        If iFlds > 0 Then MapKeyValAR(MapKeyMax) = Trim(sLine(1))
                     Else
                         If UCase(sV) = "IMPORTTYPE" Then
                             ' The import type is reduced to the initials of its words,

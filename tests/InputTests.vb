@@ -191,6 +191,12 @@ Public Class InputTests
                    Assert.True(CommonHeadingsM.MappingHouseKeeper(Map))
                    Assert.Equal({"3", "5"}, {aTransImporterM.FormMain.txtRowHeader.Text, aTransImporterM.FormMain.txtRowStart.Text})
                    PlainSettings()
+                   ' A first line ending in its declared delimiter sets it; a keyword with no value
+                   ' and no column B does not stop the rest of the map loading.
+                   File.WriteAllLines(Map, {"DLM=|", "MAXBLANKROWS=", "ROWHEADER=4|Heading row", "ROWSTARTDATA=6"})
+                   Assert.True(CommonHeadingsM.MappingHouseKeeper(Map))
+                   Assert.Equal({"4", "6"}, {aTransImporterM.FormMain.txtRowHeader.Text, aTransImporterM.FormMain.txtRowStart.Text})
+                   PlainSettings()
                End Sub)
     End Sub
 
