@@ -459,10 +459,10 @@ ErrorHandler:
             sMapLine = LineInput(19) : iLineCount += 1 : sMapLine = Trim(sMapLine)
             If iLineCount = 1 Then
                 numPorts = InStr(UCase(sMapLine), "DLM=")
-                ' The delimiter is the one character after "DLM=" on the trimmed first line, and
-                ' it must not be the last character. "DLM=|x" gives "|", but "DLM=|" at the end of
-                ' the line is ignored and the tab/comma rule applies instead.
-                If numPorts > 0 AndAlso numPorts + 4 < Len(sMapLine) Then
+                ' The delimiter is the one character after "DLM=" on the trimmed first line.
+                ' "DLM=|x" and "DLM=|" both give "|"; "DLM=" with nothing after it is ignored and
+                ' the tab/comma rule applies instead.
+                If numPorts > 0 AndAlso numPorts + 4 <= Len(sMapLine) Then
                     lSplitChar = Mid(sMapLine, numPorts + 4, 1)
                 Else
                     ' Without DLM=, a first line with no tab but at least one comma switches the
