@@ -26,6 +26,8 @@ Public Class ProgramFixture
     Public StartBoxes As String(), StartMessage As String, StartErrLog As String
     Private UiThread As Thread
     Private Ui As Control
+    ''' <summary>The program thread's message loop, ended at Dispose.</summary>
+    Private ReadOnly MessageLoop As New ApplicationContext
 
     Public Sub New()
         For Each SubDir As String In {"Public", "ProgramData", "ProgramFiles\LorveTor\TransImporter4", "User\AppData\Roaming", "User\AppData\Local"}
@@ -59,7 +61,7 @@ Public Class ProgramFixture
                                   Finally
                                       Ready.Set()
                                   End Try
-                                  If Failure Is Nothing Then Application.Run()
+                                  If Failure Is Nothing Then Application.Run(MessageLoop)
                               End Sub)
         UiThread.IsBackground = True
         UiThread.SetApartmentState(ApartmentState.STA)
@@ -218,6 +220,10 @@ Public Class ProgramFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The message loop is ended (its forms are left open: closing the main form ends the
+        ' program), so the test host does not exit with the loop still running, which sometimes hung it.
+        Ui.BeginInvoke(Sub() MessageLoop.ExitThread())
+        UiThread.Join(30 * 1000)
         Try
             Directory.Delete(Root, True)
         Catch ex As IOException
